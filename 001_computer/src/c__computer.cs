@@ -2,6 +2,8 @@ using PBWebApp;
 using Sybase.PowerBuilder;
 using Sybase.PowerBuilder.DB;
 using Sybase.PowerBuilder.Web;
+using works;
+using computer;
 using System;
 using System.ComponentModel;
 using System.Data;
@@ -44,7 +46,7 @@ public partial class c__computer : PBApplication
         }
     }
 
-    [PBFunction("getdecryption", new string[] { "ref string", "string" }, PBModifier.Public, PBFunctionType.External, "CurveParser.dll")]
+    [PBFunction("getdecryption", new string[] { "ref string", "string" }, PBModifier.PUBLIC, PBFunctionType.External, "CurveParser.dll")]
     public static void getdecryption(ref PBString psw, PBString pswchar)
     {
         StringBuilder pswvb;

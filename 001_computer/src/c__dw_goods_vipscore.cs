@@ -118,7 +118,7 @@ public partial class c__dw_goods_vipscore : c__w_basewin_base
             countSelect,
             new IPBValue[] { (IPBValue)goodsNo },
             countResult,
-            new PBDataType[] { (PBDataType)7 },
+            new PBDataType[] { PBDataType.Int },
             c__computer.GetCurrentApplication().front);
         goodsCount = (PBInt)countResult[0];
         if ((bool)((PBLong)goodsCount < (PBLong)new PBInt(1)))
@@ -254,7 +254,7 @@ public partial class c__dw_goods_vipscore : c__w_basewin_base
             this.BringToTop = new PBBoolean(true);
             this.TextSize = new PBInt(-9);
             this.Weight = new PBInt(400);
-            this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312CharSet);
+            this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
             this.FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
             this.FaceName = new PBString("宋体");
             this.TextColor = (PBLong)new PBInt(255);
@@ -294,7 +294,7 @@ public partial class c__dw_goods_vipscore : c__w_basewin_base
             this.BringToTop = new PBBoolean(true);
             this.TextSize = new PBInt(-9);
             this.Weight = new PBInt(400);
-            this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312CharSet);
+            this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
             this.FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
             this.FaceName = new PBString("宋体");
             this.TextColor = (PBLong)new PBInt(255);
@@ -333,11 +333,11 @@ public partial class c__dw_goods_vipscore : c__w_basewin_base
             this.BringToTop = new PBBoolean(true);
             this.TextSize = new PBInt(-9);
             this.Weight = new PBInt(400);
-            this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312CharSet);
+            this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
             this.FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
             this.FaceName = new PBString("宋体");
             this.TextColor = new PBLong(33554432);
-            this.BorderStyle = new PBBorderStyleValue(PBBorderStyle.StyleLowered);
+            this.BorderStyle = new PBBorderStyleValue(PBBorderStyle.Lowered);
             this.ID = "sle_1";
             this.OnInitialUpdate();
         }
@@ -371,7 +371,7 @@ public partial class c__dw_goods_vipscore : c__w_basewin_base
             this.BringToTop = new PBBoolean(true);
             this.TextSize = new PBInt(-9);
             this.Weight = new PBInt(400);
-            this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312CharSet);
+            this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
             this.FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
             this.FaceName = new PBString("宋体");
             this.TextColor = (PBLong)new PBInt(255);
@@ -410,11 +410,11 @@ public partial class c__dw_goods_vipscore : c__w_basewin_base
             this.BringToTop = new PBBoolean(true);
             this.TextSize = new PBInt(-9);
             this.Weight = new PBInt(400);
-            this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312CharSet);
+            this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
             this.FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
             this.FaceName = new PBString("宋体");
             this.TextColor = new PBLong(33554432);
-            this.BorderStyle = new PBBorderStyleValue(PBBorderStyle.StyleLowered);
+            this.BorderStyle = new PBBorderStyleValue(PBBorderStyle.Lowered);
             this.ID = "sle_2";
             this.OnInitialUpdate();
         }
@@ -448,7 +448,7 @@ public partial class c__dw_goods_vipscore : c__w_basewin_base
             this.BringToTop = new PBBoolean(true);
             this.TextSize = new PBInt(-9);
             this.Weight = new PBInt(400);
-            this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312CharSet);
+            this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
             this.FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
             this.FaceName = new PBString("宋体");
             this.TextColor = (PBLong)new PBInt(255);

@@ -1,5 +1,6 @@
 using Sybase.PowerBuilder;
 using Sybase.PowerBuilder.Web;
+using PBSystemFunctions = Sybase.PowerBuilder.PBSystemFunctions;
 
 
 
@@ -260,7 +261,7 @@ public partial class c__dw_subdisc : c__w_basewin_base2
 			this.BringToTop = true;
 			this.TextSize = -9;
 			this.Weight = 400;
-			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.Ansi);
+			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.ANSI);
 			this.FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			this.FontFamily = new PBFontFamilyValue(PBFontFamily.Swiss);
 			this.FaceName = "Tahoma";
@@ -307,7 +308,7 @@ public partial class c__dw_subdisc : c__w_basewin_base2
 			this.BringToTop = true;
 			this.TextSize = -9;
 			this.Weight = 400;
-			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.Ansi);
+			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.ANSI);
 			this.FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			this.FontFamily = new PBFontFamilyValue(PBFontFamily.Swiss);
 			this.FaceName = "Tahoma";
@@ -365,7 +366,7 @@ public partial class c__dw_subdisc : c__w_basewin_base2
 			this.BringToTop = true;
 			this.TextSize = -9;
 			this.Weight = 400;
-			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.Ansi);
+			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.ANSI);
 			this.FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			this.FontFamily = new PBFontFamilyValue(PBFontFamily.Swiss);
 			this.FaceName = "Tahoma";
@@ -424,7 +425,7 @@ public partial class c__dw_subdisc : c__w_basewin_base2
 			this.BringToTop = true;
 			this.TextSize = -9;
 			this.Weight = 400;
-			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.Ansi);
+			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.ANSI);
 			this.FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			this.FontFamily = new PBFontFamilyValue(PBFontFamily.Swiss);
 			this.FaceName = "Tahoma";
@@ -454,7 +455,7 @@ public partial class c__dw_subdisc : c__w_basewin_base2
 			this.TabOrder = 10;
 			this.TextSize = -9;
 			this.Weight = 400;
-			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.Ansi);
+			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.ANSI);
 			this.FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			this.FontFamily = new PBFontFamilyValue(PBFontFamily.Swiss);
 			this.FaceName = "Tahoma";
@@ -482,7 +483,7 @@ public partial class c__dw_subdisc : c__w_basewin_base2
 			this.TabOrder = 20;
 			this.TextSize = -9;
 			this.Weight = 400;
-			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.Ansi);
+			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.ANSI);
 			this.FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			this.FontFamily = new PBFontFamilyValue(PBFontFamily.Swiss);
 			this.FaceName = "Tahoma";

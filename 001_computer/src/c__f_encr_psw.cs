@@ -25,11 +25,11 @@ public  class c__f_encr_psw : PBFunction_Object
         while ( c__computer.GetCurrentApplication().front.SQLCode == (PBLong)100 )
         {
             l_values = new IPBValue[] { l_return };
-            PBSQL.Fetch( PBSession.CurrentSession.rtthis, sp, new DBStatement( new DBOutputVarInfo[] { new DBOutputVarInfo( false ) }, DBFetchDirection.Next ), new PBDataType[] { PBDataType.PBString }, l_values );
+            PBSQL.Fetch( PBSession.CurrentSession.rtthis, sp, new DBStatement( new DBOutputVarInfo[] { new DBOutputVarInfo( false ) }, DBFetchDirection.Next ), new PBDataType[] { PBDataType.String }, l_values );
             l_return = (PBString)l_values[0];
         }
         l_values = new IPBValue[] { l_return };
-        PBSQL.Fetch( PBSession.CurrentSession.rtthis, sp, new DBStatement( new DBOutputVarInfo[] { new DBOutputVarInfo( false ) }, DBFetchDirection.Next ), new PBDataType[] { PBDataType.PBString }, l_values );
+        PBSQL.Fetch( PBSession.CurrentSession.rtthis, sp, new DBStatement( new DBOutputVarInfo[] { new DBOutputVarInfo( false ) }, DBFetchDirection.Next ), new PBDataType[] { PBDataType.String }, l_values );
         l_return = (PBString)l_values[0];
         PBSQL.Close( PBSession.CurrentSession.rtthis, sp );
         return l_return;

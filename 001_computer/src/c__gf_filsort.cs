@@ -1,6 +1,7 @@
 using Sybase.PowerBuilder;
 using PBDataWindow = Sybase.PowerBuilder.Web.PBDataWindow;
 using PBSystemFunctions = Sybase.PowerBuilder.Web.PBSystemFunctions;
+using computer;
 
 [PBGroupAttribute( "gf_filsort", PBGroupType.PBFunction, @"c:\311\filter.pbl", null )]
 public  class c__gf_filsort : PBFunction_Object {

@@ -12,7 +12,7 @@ public partial class c__w_basewin_base2 {
 			Height = new PBInt(124);
 			TextSize = new PBInt(-18);
 			Weight = new PBInt(700);
-			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312CharSet);
+			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
 			FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			FaceName = new PBString("宋体");
 			TextColor = new PBLong(16777215);

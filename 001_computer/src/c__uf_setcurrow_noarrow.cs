@@ -1,11 +1,12 @@
 using System;
 using Sybase.PowerBuilder;
 using Sybase.PowerBuilder.Web;
+using PBSystemFunctions = Sybase.PowerBuilder.PBSystemFunctions;
 
 [PBGroupAttribute("uf_setcurrow_noarrow", PBGroupType.LocalFunctionGroup, "c:\\311\\311.pbl", null )]
 public class c__uf_setcurrow_noarrow : PBFunction_Object
 {
-  [PBFunctionAttribute("uf_setcurrow_noarrow", new string[] {"datawindow"}, PBModifier.Public, PBFunctionType.Indirect)]
+  [PBFunctionAttribute("uf_setcurrow_noarrow", new string[] {"datawindow"}, PBModifier.PUBLIC, PBFunctionType.LocalFunction)]
   public static PBInt uf_setcurrow_noarrow( PBDataWindow argdw )
   {
     PBInt anylbkcolor = PBInt.DefaultValue; PBInt anylseg = PBInt.DefaultValue; PBInt anyrtab = PBInt.DefaultValue; PBInt anyr = PBInt.DefaultValue;

@@ -18,7 +18,7 @@ public partial class c__vu_filtercol : Sybase.PowerBuilder.Web.PBDataWindow {
     }
 
 
-    [PBFunction("of_init", new string[] { "datawindow", "string" }, Sybase.PowerBuilder.PBModifier.Public, Sybase.PowerBuilder.PBFunctionType.Function)]
+    [PBFunction("of_init", new string[] { "datawindow", "string" }, Sybase.PowerBuilder.PBModifier.PUBLIC, Sybase.PowerBuilder.PBFunctionType.Function)]
     public virtual void of_init(Sybase.PowerBuilder.Web.PBDataWindow adw_dw, PBString as_colname)  {
         Sybase.PowerBuilder.PBString ls_colText = PBString.DefaultValue;
         PBString ls_colname = PBString.DefaultValue;
@@ -77,7 +77,7 @@ public partial class c__vu_filtercol : Sybase.PowerBuilder.Web.PBDataWindow {
         ldwc_dwc.Sort();
     }
 
-    [PBFunction("of_getitem", new string[] { "datawindow", "string", "string", "long", "ref string" }, Sybase.PowerBuilder.PBModifier.Public, Sybase.PowerBuilder.PBFunctionType.Function)]
+    [PBFunction("of_getitem", new string[] { "datawindow", "string", "string", "long", "ref string" }, Sybase.PowerBuilder.PBModifier.PUBLIC, Sybase.PowerBuilder.PBFunctionType.Function)]
     public virtual Sybase.PowerBuilder.PBString of_getitem(Sybase.PowerBuilder.Web.PBDataWindow adw_dw, PBString as_col, PBString as_coltype, PBLong al_row, ref PBString as_display)  {
         PBString ls_colValue = PBString.DefaultValue;
         PBString ls_type = as_coltype;
@@ -105,7 +105,7 @@ public partial class c__vu_filtercol : Sybase.PowerBuilder.Web.PBDataWindow {
         return ls_colValue;
     }
 
-    [PBFunction("of_getfilstr", new string[] { }, Sybase.PowerBuilder.PBModifier.Public, Sybase.PowerBuilder.PBFunctionType.Function)]
+    [PBFunction("of_getfilstr", new string[] { }, Sybase.PowerBuilder.PBModifier.PUBLIC, Sybase.PowerBuilder.PBFunctionType.Function)]
     public virtual Sybase.PowerBuilder.PBString of_getfilstr()  {
         PBString ls_filStr = PBString.DefaultValue;
         PBString ls_operator = PBString.DefaultValue;

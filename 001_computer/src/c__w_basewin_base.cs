@@ -3,7 +3,7 @@ using Sybase.PowerBuilder;
 using Sybase.PowerBuilder.Web;
 using PBSystemFunctions = Sybase.PowerBuilder.Web.PBSystemFunctions;
 
-[PBGroup("w_basewin_base", PBGroupType.WINDOW, @"c:\311\311.pbl", null)][PBFieldInfoCollection(new Object[] {
+[PBGroup("w_basewin_base", PBGroupType.Window, @"c:\311\311.pbl", null)][PBFieldInfoCollection(new Object[] {
     "Width", 2546, typeof(PBInt),
     "Height", 1488, typeof(PBInt),
     "TitleBar", true, typeof(PBBoolean),
@@ -167,7 +167,7 @@ public partial class c__w_basewin_base : PBWindow
         this.dw_main.AcceptText();
         if ((bool) (this.dw_main.DeletedCount() + this.dw_main.ModifiedCount() > new PBInt(0)))
         {
-            li = PBSystemFunctions.MessageBox(new PBString("提示信息"), new PBString("退出时是否保存？"), new PBIconValue(PBIcon.QUESTION), new PBButtonValue(PBButton.YESNOCANCEL), new PBInt(1));
+            li = PBSystemFunctions.MessageBox(new PBString("提示信息"), new PBString("退出时是否保存？"), new PBIconValue(PBIcon.Question), new PBButtonValue(PBButton.YesNoCancel), new PBInt(1));
             if ((bool) (li == new PBInt(1)))
             {
                 this.ue_modok();
@@ -218,7 +218,7 @@ public partial class c__w_basewin_base : PBWindow
             this.VScrollBar = new PBBoolean(true);
             this.HSplitScroll = new PBBoolean(true);
             this.LiveScroll = new PBBoolean(true);
-            this.BorderStyle = new PBBorderStyleValue(PBBorderStyle.LOWERED);
+            this.BorderStyle = new PBBorderStyleValue(PBBorderStyle.Lowered);
             this.ID = "dw_main";
             this.OnInitialUpdate();
         }
@@ -253,14 +253,14 @@ public partial class c__w_basewin_base : PBWindow
             this.TextSize = new PBInt(-18);
             this.Weight = new PBInt(700);
             this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
-            this.FontPitch = new PBFontPitchValue(PBFontPitch.VARIABLE);
+            this.FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
             this.FaceName = new PBString("宋体");
             this.TextColor = new PBLong(16777215);
             this.BackColor = new PBLong(8421376);
             this.Text = new PBString("窗口标题");
-            this.Alignment = new PBAlignmentValue(PBAlignment.CENTER);
+            this.Alignment = new PBAlignmentValue(PBAlignment.Center);
             this.Border = new PBBoolean(true);
-            this.BorderStyle = new PBBorderStyleValue(PBBorderStyle.LOWERED);
+            this.BorderStyle = new PBBorderStyleValue(PBBorderStyle.Lowered);
             this.FocusRectangle = new PBBoolean(false);
             this.ID = "st_title";
             this.OnInitialUpdate();

@@ -1,5 +1,7 @@
 using Sybase.PowerBuilder;
 using Sybase.PowerBuilder.Web;
+using PBSystemFunctions = Sybase.PowerBuilder.Web.PBSystemFunctions;
+using works;
 
 [PBGroupAttribute("w_basewin_base2", PBGroupType.Window, "c:\\311\\311.pbl", null)]
 [PBFieldInfoCollectionAttribute(new object[]{"Width",2546,typeof(PBInt),"Height",1488,typeof(PBInt),"TitleBar",true,typeof(PBBoolean),"Title","Untitled",typeof(PBString),"MenuName","m_gift_operator",typeof(PBString),"ControlMenu",true,typeof(PBBoolean),"MinBox",true,typeof(PBBoolean),"MaxBox",true,typeof(PBBoolean),"Resizable",true,typeof(PBBoolean),"BackColor",67108864,typeof(PBLong),"Icon","AppIcon!",typeof(PBString),"Center",true,typeof(PBBoolean)})]
@@ -101,7 +103,7 @@ public partial class c__w_basewin_base2 : PBWindow {
 	[PBEventAttribute("destroy")]
 	public override void destroy()
 	{
-		if ((bool)PBSystemFunctions.IsValid(MenuID)) {
+		if ((bool)Sybase.PowerBuilder.PBSystemFunctions.IsValid(MenuID)) {
 			PBSession.CurrentSession.DestroyObject(MenuID);
 		}
 		PBSession.CurrentSession.DestroyObject(dw_head);

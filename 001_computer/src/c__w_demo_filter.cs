@@ -4,6 +4,8 @@ using System.ComponentModel;
 
 using Sybase.PowerBuilder;
 using Sybase.PowerBuilder.Web;
+using PBSystemFunctions = Sybase.PowerBuilder.Web.PBSystemFunctions;
+using computer;
 
 //TypeName: w_demo_filter
 [PBFieldInfoCollectionAttribute(new object[] { "Width", 0x9dd, typeof(PBInt), "Height", 0x580, typeof(PBInt), "TitleBar", true, typeof(PBBoolean), "Title", "Untitled", typeof(PBString), "ControlMenu", true, typeof(PBBoolean), "MinBox", true, typeof(PBBoolean), "MaxBox", true, typeof(PBBoolean), "Resizable", true, typeof(PBBoolean), "BackColor", 0x4000000L, typeof(PBLong), "Icon", "AppIcon!", typeof(PBString), "Center", true, typeof(PBBoolean) })]
@@ -38,7 +40,7 @@ public partial class c__w_demo_filter : PBWindow {
 
 			base.TextSize = new PBInt(-9);
 			base.Weight = new PBInt(400);
-			base.FontCharSet = new PBFontCharSetValue(PBFontCharSet.ChineseCharset);
+			base.FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
 			base.FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			base.FaceName = new PBString("宋体");
 			Text = new PBString("排序");
@@ -83,7 +85,7 @@ public partial class c__w_demo_filter : PBWindow {
 
 			base.TextSize = new PBInt(-9);
 			base.Weight = new PBInt(400);
-			base.FontCharSet = new PBFontCharSetValue(PBFontCharSet.ChineseCharset);
+			base.FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
 			base.FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			base.FaceName = new PBString("宋体");
 			Text = new PBString("过滤");
@@ -125,8 +127,9 @@ public partial class c__w_demo_filter : PBWindow {
 			base.HScrollBar = new PBBoolean(true);
 			base.VScrollBar = new PBBoolean(true);
 			base.LiveScroll = new PBBoolean(true);
-			base.BorderStyle = new PBBorderStyleValue(PBBorderStyle.StyleLowered);
+			base.BorderStyle = new PBBorderStyleValue(PBBorderStyle.Lowered);
 			base.ID = "dw_1";
+			KeyEvent += new PBM_EventHandler_key(ue_keydown);
 			OnInitialUpdate();
 		}
 

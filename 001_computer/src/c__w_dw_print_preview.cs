@@ -105,7 +105,7 @@ public partial class c__w_dw_print_preview : PBWindow {
 			HScrollBar = PBBoolean.True;
 			VScrollBar = PBBoolean.True;
 			LiveScroll = PBBoolean.True;
-			BorderStyle = new PBBorderStyleValue(PBBorderStyle.StyleLowered);
+			BorderStyle = new PBBorderStyleValue(PBBorderStyle.Lowered);
 			ID = "dw_print";
 			this.ScrollVerticalEvent += new PBM_EventHandler_l(scrollvertical);
 			this.RowFocusChangedEvent += new PBM_EventHandler_l(rowfocuschanged);
@@ -126,7 +126,7 @@ public partial class c__w_dw_print_preview : PBWindow {
 			BringToTop = PBBoolean.True;
 			TextSize = new PBInt(-9);
 			Weight = new PBInt(400);
-			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312CharSet);
+			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
 			FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			FaceName = new PBString("宋体");
 			TextColor = new PBLong(8388608);
@@ -173,7 +173,7 @@ public partial class c__w_dw_print_preview : PBWindow {
 			BringToTop = PBBoolean.True;
 			TextSize = new PBInt(-9);
 			Weight = new PBInt(400);
-			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312CharSet);
+			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
 			FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			FaceName = new PBString("宋体");
 			TextColor = new PBLong(8388608);
@@ -199,7 +199,7 @@ public partial class c__w_dw_print_preview : PBWindow {
 			BringToTop = PBBoolean.True;
 			TextSize = new PBInt(-9);
 			Weight = new PBInt(400);
-			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312CharSet);
+			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
 			FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			FaceName = new PBString("宋体");
 			TextColor = new PBLong(8388608);
@@ -226,7 +226,7 @@ public partial class c__w_dw_print_preview : PBWindow {
 			BringToTop = PBBoolean.True;
 			TextSize = new PBInt(-9);
 			Weight = new PBInt(400);
-			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312CharSet);
+			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
 			FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			FaceName = new PBString("宋体");
 			TextColor = new PBLong(255);
@@ -254,7 +254,7 @@ public partial class c__w_dw_print_preview : PBWindow {
 			BringToTop = PBBoolean.True;
 			TextSize = new PBInt(-9);
 			Weight = new PBInt(400);
-			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312CharSet);
+			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
 			FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			FaceName = new PBString("宋体");
 			TextColor = new PBLong(8388608);
@@ -305,7 +305,7 @@ public partial class c__w_dw_print_preview : PBWindow {
 			BringToTop = PBBoolean.True;
 			TextSize = new PBInt(-9);
 			Weight = new PBInt(400);
-			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312CharSet);
+			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
 			FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			FaceName = new PBString("宋体");
 			this.TextColor = new PBLong(33554432);
@@ -313,7 +313,7 @@ public partial class c__w_dw_print_preview : PBWindow {
 			this.Sorted = PBBoolean.False;
 			this.VScrollBar = PBBoolean.True;
 			this.Item.AssignFrom(new PBBoundedStringArray(new PBArray.ArrayBounds(new int[]{1,9}), new PBString[] { new PBString("500%"), new PBString("200%"), new PBString("150%"), new PBString("125%"), new PBString("100%"), new PBString("75%"), new PBString("50%"), new PBString("25%"), new PBString("10%")}));
-			BorderStyle = new PBBorderStyleValue(PBBorderStyle.StyleLowered);
+			BorderStyle = new PBBorderStyleValue(PBBorderStyle.Lowered);
 			ID = "ddlb_pre";
 			this.ModifiedEvent += new PBM_EventHandler(modified);
 			this.OnInitialUpdate();
@@ -345,7 +345,7 @@ public partial class c__w_dw_print_preview : PBWindow {
 			BringToTop = PBBoolean.True;
 			TextSize = new PBInt(-9);
 			Weight = new PBInt(400);
-			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312CharSet);
+			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
 			FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			FaceName = new PBString("宋体");
 			Text = new PBString("<");
@@ -379,7 +379,7 @@ public partial class c__w_dw_print_preview : PBWindow {
 			BringToTop = PBBoolean.True;
 			TextSize = new PBInt(-9);
 			Weight = new PBInt(400);
-			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312CharSet);
+			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
 			FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			FaceName = new PBString("宋体");
 			Text = new PBString(">");
@@ -461,7 +461,7 @@ public partial class c__w_dw_print_preview : PBWindow {
 			BringToTop = PBBoolean.True;
 			TextSize = new PBInt(-9);
 			Weight = new PBInt(400);
-			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312CharSet);
+			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
 			FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			FaceName = new PBString("宋体");
 			Text = new PBString("打印参数");
@@ -493,7 +493,7 @@ public partial class c__w_dw_print_preview : PBWindow {
 			BringToTop = PBBoolean.True;
 			TextSize = new PBInt(-9);
 			Weight = new PBInt(400);
-			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312CharSet);
+			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
 			FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			FaceName = new PBString("宋体");
 			Text = new PBString("打印机");
@@ -540,7 +540,7 @@ public partial class c__w_dw_print_preview : PBWindow {
 			BringToTop = PBBoolean.True;
 			TextSize = new PBInt(-9);
 			Weight = new PBInt(400);
-			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312CharSet);
+			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
 			FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			FaceName = new PBString("宋体");
 			Text = new PBString("打印");
@@ -570,7 +570,7 @@ public partial class c__w_dw_print_preview : PBWindow {
 			BringToTop = PBBoolean.True;
 			TextSize = new PBInt(-9);
 			Weight = new PBInt(400);
-			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312CharSet);
+			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
 			FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			FaceName = new PBString("宋体");
 			Text = new PBString("退出");
@@ -600,7 +600,7 @@ public partial class c__w_dw_print_preview : PBWindow {
 			BringToTop = PBBoolean.True;
 			TextSize = new PBInt(-9);
 			Weight = new PBInt(400);
-			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312CharSet);
+			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
 			FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			FaceName = new PBString("宋体");
 			Text = new PBString("首页");
@@ -631,7 +631,7 @@ public partial class c__w_dw_print_preview : PBWindow {
 			BringToTop = PBBoolean.True;
 			TextSize = new PBInt(-9);
 			Weight = new PBInt(400);
-			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312CharSet);
+			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
 			FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			FaceName = new PBString("宋体");
 			Text = new PBString("上页");
@@ -662,7 +662,7 @@ public partial class c__w_dw_print_preview : PBWindow {
 			BringToTop = PBBoolean.True;
 			TextSize = new PBInt(-9);
 			Weight = new PBInt(400);
-			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312CharSet);
+			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
 			FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			FaceName = new PBString("宋体");
 			Text = new PBString("下页");
@@ -693,7 +693,7 @@ public partial class c__w_dw_print_preview : PBWindow {
 			BringToTop = PBBoolean.True;
 			TextSize = new PBInt(-9);
 			Weight = new PBInt(400);
-			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312CharSet);
+			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
 			FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			FaceName = new PBString("宋体");
 			Text = new PBString("末页");

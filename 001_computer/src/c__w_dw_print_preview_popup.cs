@@ -1,11 +1,10 @@
 using System;
 using System.ComponentModel;
-using System.Windows.Forms;
 using Sybase.PowerBuilder;
 using Sybase.PowerBuilder.Web;
 using PBSystemFunctions = Sybase.PowerBuilder.PBSystemFunctions;
 
-[PBGroup("w_dw_print_preview_popup", PBGroupType.CODE, "c:\\311\\printview.pbl", null)]
+[PBGroup("w_dw_print_preview_popup", PBGroupType.Window, "c:\\311\\printview.pbl", null)]
 [PBFieldInfoCollection(new object[] { "X", 320, typeof(PBInt), "Y", 336, typeof(PBInt), "Width", 3227, typeof(PBInt), "Height", 1744, typeof(PBInt), "TitleBar", true, typeof(PBBoolean), "ControlMenu", true, typeof(PBBoolean), "MinBox", true, typeof(PBBoolean), "MaxBox", true, typeof(PBBoolean), "Resizable", true, typeof(PBBoolean), "BackColor", 79741120, typeof(PBLong) })]
 public partial class c__w_dw_print_preview_popup : PBWindow
 {
@@ -28,17 +27,17 @@ public partial class c__w_dw_print_preview_popup : PBWindow
 	public c__w_dw_print_preview_popup.c__cb_print cb_print = null;
 	public c__w_dw_print_preview_popup.c__cb_exit cb_exit = null;
 
-	[PBVariable(VariableTypeKind.INSTANCE, "ii_print_mode", null, "w_dw_print_preview_popup", 1, typeof(PBInt), PBModifier.PUBLIC, "ii_print_mode = 1")]
+	[PBVariable(VariableTypeKind.Instance, "ii_print_mode", null, "w_dw_print_preview_popup", 1, typeof(PBInt), PBModifier.PUBLIC, "ii_print_mode = 1")]
 	public PBInt ii_print_mode = new PBInt(1);
-	[PBVariable(VariableTypeKind.INSTANCE, "is_print_range", null, "w_dw_print_preview_popup", "0", typeof(PBString), PBModifier.PUBLIC, "is_print_range = '0'")]
+	[PBVariable(VariableTypeKind.Instance, "is_print_range", null, "w_dw_print_preview_popup", "0", typeof(PBString), PBModifier.PUBLIC, "is_print_range = '0'")]
 	public PBString is_print_range = new PBString("0");
-	[PBVariable(VariableTypeKind.INSTANCE, "ii_print_copies", null, "w_dw_print_preview_popup", 1, typeof(PBInt), PBModifier.PUBLIC, "ii_print_copies = 1")]
+	[PBVariable(VariableTypeKind.Instance, "ii_print_copies", null, "w_dw_print_preview_popup", 1, typeof(PBInt), PBModifier.PUBLIC, "ii_print_copies = 1")]
 	public PBInt ii_print_copies = new PBInt(1);
-	[PBVariable(VariableTypeKind.INSTANCE, "idw_data", null, "w_dw_print_preview_popup", null, null, PBModifier.PUBLIC, "")]
+	[PBVariable(VariableTypeKind.Instance, "idw_data", null, "w_dw_print_preview_popup", null, null, PBModifier.PUBLIC, "")]
 	public PBDataWindow idw_data = null;
-	[PBVariable(VariableTypeKind.INSTANCE, "ii_pagecount", null, "w_dw_print_preview_popup", null, null, PBModifier.PUBLIC, "")]
+	[PBVariable(VariableTypeKind.Instance, "ii_pagecount", null, "w_dw_print_preview_popup", null, null, PBModifier.PUBLIC, "")]
 	public PBInt ii_pagecount = PBInt.DefaultValue;
-	[PBVariable(VariableTypeKind.INSTANCE, "ib_printed", null, "w_dw_print_preview_popup", null, null, PBModifier.PUBLIC, "")]
+	[PBVariable(VariableTypeKind.Instance, "ib_printed", null, "w_dw_print_preview_popup", null, null, PBModifier.PUBLIC, "")]
 	public PBBoolean ib_printed = PBBoolean.DefaultValue;
 
 	public c__w_dw_print_preview_popup ()
@@ -233,7 +232,7 @@ public partial class c__w_dw_print_preview_popup : PBWindow
 			this.HScrollBar = new PBBoolean(true);
 			this.VScrollBar = new PBBoolean(true);
 			this.LiveScroll = new PBBoolean(true);
-			this.BorderStyle = new PBBorderStyleValue(PBBorderStyle.STYLELOWERED);
+			this.BorderStyle = new PBBorderStyleValue(PBBorderStyle.Lowered);
 			this.ID = "dw_print";
 			this.ScrollVerticalEvent += new PBM_EventHandler_l(this.scrollvertical);
 			this.RowFocusChangedEvent += new PBM_EventHandler_l(this.rowfocuschanged);
@@ -259,8 +258,8 @@ public partial class c__w_dw_print_preview_popup : PBWindow
 			this.BringToTop = new PBBoolean(true);
 			this.TextSize = new PBInt(-9);
 			this.Weight = new PBInt(400);
-			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312_CHARSET);
-			this.FontPitch = new PBFontPitchValue(PBFontPitch.VARIABLE);
+			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
+			this.FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			this.FaceName = new PBString("宋体");
 			this.TextColor = new PBLong(8388608);
 			this.BackColor = new PBLong(79741120);
@@ -313,8 +312,8 @@ public partial class c__w_dw_print_preview_popup : PBWindow
 			this.BringToTop = new PBBoolean(true);
 			this.TextSize = new PBInt(-9);
 			this.Weight = new PBInt(400);
-			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312_CHARSET);
-			this.FontPitch = new PBFontPitchValue(PBFontPitch.VARIABLE);
+			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
+			this.FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			this.FaceName = new PBString("宋体");
 			this.TextColor = new PBLong(8388608);
 			this.BackColor = new PBLong(79741120);
@@ -343,8 +342,8 @@ public partial class c__w_dw_print_preview_popup : PBWindow
 			this.BringToTop = new PBBoolean(true);
 			this.TextSize = new PBInt(-9);
 			this.Weight = new PBInt(400);
-			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312_CHARSET);
-			this.FontPitch = new PBFontPitchValue(PBFontPitch.VARIABLE);
+			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
+			this.FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			this.FaceName = new PBString("宋体");
 			this.TextColor = new PBLong(8388608);
 			this.BackColor = new PBLong(67108864);
@@ -374,15 +373,15 @@ public partial class c__w_dw_print_preview_popup : PBWindow
 			this.BringToTop = new PBBoolean(true);
 			this.TextSize = new PBInt(-9);
 			this.Weight = new PBInt(400);
-			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312_CHARSET);
-			this.FontPitch = new PBFontPitchValue(PBFontPitch.VARIABLE);
+			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
+			this.FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			this.FaceName = new PBString("宋体");
 			this.TextColor = new PBLong(255);
 			this.Text = new PBString("99/99");
 			this.Border = new PBBoolean(false);
-			this.Alignment = new PBAlignmentValue(PBAlignment.LEFT);
+			this.Alignment = new PBAlignmentValue(PBAlignment.Left);
 			this.DisplayOnly = new PBBoolean(true);
-			this.MaskDataType = new PBMaskDataTypeValue(PBMaskDataType.DATATYPE_STRING);
+			this.MaskDataType = new PBMaskDataTypeValue(PBMaskDataType.String);
 			this.Mask = new PBString("aaaaaa");
 			this.ID = "em_page";
 			this.OnInitialUpdate();
@@ -406,8 +405,8 @@ public partial class c__w_dw_print_preview_popup : PBWindow
 			this.BringToTop = new PBBoolean(true);
 			this.TextSize = new PBInt(-9);
 			this.Weight = new PBInt(400);
-			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312_CHARSET);
-			this.FontPitch = new PBFontPitchValue(PBFontPitch.VARIABLE);
+			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
+			this.FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			this.FaceName = new PBString("宋体");
 			this.TextColor = new PBLong(8388608);
 			this.BackColor = new PBLong(79741120);
@@ -461,15 +460,15 @@ public partial class c__w_dw_print_preview_popup : PBWindow
 			this.BringToTop = new PBBoolean(true);
 			this.TextSize = new PBInt(-9);
 			this.Weight = new PBInt(400);
-			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312_CHARSET);
-			this.FontPitch = new PBFontPitchValue(PBFontPitch.VARIABLE);
+			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
+			this.FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			this.FaceName = new PBString("宋体");
 			this.TextColor = new PBLong(33554432);
 			this.AllowEdit = new PBBoolean(true);
 			this.Sorted = new PBBoolean(false);
 			this.VScrollBar = new PBBoolean(true);
 			this.Item.AssignFrom(new PBBoundedStringArray(new PBArray.ArrayBounds(new int[]{1, 9}), new PBString[]{new PBString("500%"), new PBString("200%"), new PBString("150%"), new PBString("125%"), new PBString("100%"), new PBString("75%"), new PBString("50%"), new PBString("25%"), new PBString("10%")}) );
-			this.BorderStyle = new PBBorderStyleValue(PBBorderStyle.STYLELOWERED);
+			this.BorderStyle = new PBBorderStyleValue(PBBorderStyle.Lowered);
 			this.ID = "ddlb_pre";
 			this.ModifiedEvent += new PBM_EventHandler(this.modified);
 			this.OnInitialUpdate();
@@ -509,8 +508,8 @@ public partial class c__w_dw_print_preview_popup : PBWindow
 			this.BringToTop = new PBBoolean(true);
 			this.TextSize = new PBInt(-9);
 			this.Weight = new PBInt(400);
-			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312_CHARSET);
-			this.FontPitch = new PBFontPitchValue(PBFontPitch.VARIABLE);
+			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
+			this.FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			this.FaceName = new PBString("宋体");
 			this.Text = new PBString("<");
 			this.ID = "cb_font_1";
@@ -552,8 +551,8 @@ public partial class c__w_dw_print_preview_popup : PBWindow
 			this.BringToTop = new PBBoolean(true);
 			this.TextSize = new PBInt(-9);
 			this.Weight = new PBInt(400);
-			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312_CHARSET);
-			this.FontPitch = new PBFontPitchValue(PBFontPitch.VARIABLE);
+			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
+			this.FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			this.FaceName = new PBString("宋体");
 			this.Text = new PBString(">");
 			this.ID = "cb_font_2";
@@ -624,8 +623,8 @@ public partial class c__w_dw_print_preview_popup : PBWindow
 			this.BringToTop = new PBBoolean(true);
 			this.TextSize = new PBInt(-9);
 			this.Weight = new PBInt(400);
-			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312_CHARSET);
-			this.FontPitch = new PBFontPitchValue(PBFontPitch.VARIABLE);
+			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
+			this.FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			this.FaceName = new PBString("宋体");
 			this.Text = new PBString("首页");
 			this.ID = "cb_first";
@@ -663,8 +662,8 @@ public partial class c__w_dw_print_preview_popup : PBWindow
 			this.BringToTop = new PBBoolean(true);
 			this.TextSize = new PBInt(-9);
 			this.Weight = new PBInt(400);
-			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312_CHARSET);
-			this.FontPitch = new PBFontPitchValue(PBFontPitch.VARIABLE);
+			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
+			this.FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			this.FaceName = new PBString("宋体");
 			this.Text = new PBString("上页");
 			this.ID = "cb_prior";
@@ -702,8 +701,8 @@ public partial class c__w_dw_print_preview_popup : PBWindow
 			this.BringToTop = new PBBoolean(true);
 			this.TextSize = new PBInt(-9);
 			this.Weight = new PBInt(400);
-			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312_CHARSET);
-			this.FontPitch = new PBFontPitchValue(PBFontPitch.VARIABLE);
+			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
+			this.FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			this.FaceName = new PBString("宋体");
 			this.Text = new PBString("下页");
 			this.ID = "cb_next";
@@ -741,8 +740,8 @@ public partial class c__w_dw_print_preview_popup : PBWindow
 			this.BringToTop = new PBBoolean(true);
 			this.TextSize = new PBInt(-9);
 			this.Weight = new PBInt(400);
-			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312_CHARSET);
-			this.FontPitch = new PBFontPitchValue(PBFontPitch.VARIABLE);
+			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
+			this.FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			this.FaceName = new PBString("宋体");
 			this.Text = new PBString("末页");
 			this.ID = "cb_last";
@@ -806,8 +805,8 @@ public partial class c__w_dw_print_preview_popup : PBWindow
 			this.BringToTop = new PBBoolean(true);
 			this.TextSize = new PBInt(-9);
 			this.Weight = new PBInt(400);
-			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312_CHARSET);
-			this.FontPitch = new PBFontPitchValue(PBFontPitch.VARIABLE);
+			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
+			this.FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			this.FaceName = new PBString("宋体");
 			this.Text = new PBString("打印参数");
 			this.ID = "cb_option";
@@ -846,8 +845,8 @@ public partial class c__w_dw_print_preview_popup : PBWindow
 			this.BringToTop = new PBBoolean(true);
 			this.TextSize = new PBInt(-9);
 			this.Weight = new PBInt(400);
-			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312_CHARSET);
-			this.FontPitch = new PBFontPitchValue(PBFontPitch.VARIABLE);
+			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
+			this.FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			this.FaceName = new PBString("宋体");
 			this.Text = new PBString("打印机");
 			this.ID = "cb_printer";
@@ -885,8 +884,8 @@ public partial class c__w_dw_print_preview_popup : PBWindow
 			this.BringToTop = new PBBoolean(true);
 			this.TextSize = new PBInt(-9);
 			this.Weight = new PBInt(400);
-			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312_CHARSET);
-			this.FontPitch = new PBFontPitchValue(PBFontPitch.VARIABLE);
+			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
+			this.FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			this.FaceName = new PBString("宋体");
 			this.Text = new PBString("打印");
 			this.ID = "cb_print";
@@ -924,8 +923,8 @@ public partial class c__w_dw_print_preview_popup : PBWindow
 			this.BringToTop = new PBBoolean(true);
 			this.TextSize = new PBInt(-9);
 			this.Weight = new PBInt(400);
-			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312_CHARSET);
-			this.FontPitch = new PBFontPitchValue(PBFontPitch.VARIABLE);
+			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
+			this.FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			this.FaceName = new PBString("宋体");
 			this.Text = new PBString("退出");
 			this.ID = "cb_exit";

@@ -7,7 +7,7 @@ using PBDataStore = Sybase.PowerBuilder.Web.PBDataStore;
 using PBSystemFunctions = Sybase.PowerBuilder.PBSystemFunctions;
 
 [PBFieldInfoCollectionAttribute(new object[]{"Width",2258,typeof(PBInt),"Height",1684,typeof(PBInt),"TitleBar",true,typeof(PBBoolean),"Title","排序",typeof(PBString),"ControlMenu",true,typeof(PBBoolean),"BackColor",67108864,typeof(PBLong),"Icon","AppIcon!",typeof(PBString),"Center",true,typeof(PBBoolean)})]
-[PBGroup("w_dwsort",PBGroupType.PBWDW,@"c:\311\filter.pbl")]
+[PBGroup("w_dwsort",PBGroupType.Window,@"c:\311\filter.pbl")]
 public partial class c__w_dwsort : PBWindow
 {
 	public c__cb_3 cb_3 = null;
@@ -18,7 +18,7 @@ public partial class c__w_dwsort : PBWindow
 	[PBVariableAttribute(VariableTypeKind = VariableTypeKind.Variables, Name = "idw_dw", Type = "w_dwsort")]
 	public PBDataWindow idw_dw = null;
 
-	[PBFunctionAttribute("wf_getdwpropreties", new string[]{"datawindow", "ref datastore"}, PBModifier.Public, PBFunctionType.WindowFunction)]
+	[PBFunctionAttribute("wf_getdwpropreties", new string[]{"datawindow", "ref datastore"}, PBModifier.PUBLIC, PBFunctionType.Function)]
 	public virtual void wf_getdwpropreties_Sybase_PowerBuilder_Web_PBDataStore<T1>(PBDataWindow adw_dw, ref T1 ads_colpro) where T1 : PBDataStore
 	{
 		PBLong insertrow = PBLong.DefaultValue;
@@ -68,7 +68,7 @@ public partial class c__w_dwsort : PBWindow
 			Objs = PBSystemFunctions.Right(Objs,PBSystemFunctions.Len(Objs) - pos1);
 		}
 
-		ads_colpro.SetSort(new PBString("ls_colcname A"));
+		ads_colpro.SetSort(new PBString("colcname A"));
 		ads_colpro.Sort();
 	}
 
@@ -94,7 +94,7 @@ public partial class c__w_dwsort : PBWindow
 	}
 
 	[PBEvent("open")]
-	[PBEventTokenAttribute(PBEventTokens.PBOpen)]
+	[PBEventTokenAttribute(PBEventTokens.pbm_open)]
 	public override PBLong open()
 	{
 		PBLong rowcount = PBLong.DefaultValue;
@@ -133,7 +133,7 @@ public partial class c__w_dwsort : PBWindow
 	public class c__dw_2 : PBDataWindow
 	{
 		[PBEvent("clicked")]
-		[PBEventTokenAttribute(PBEventTokens.PBDwnIIildw)]
+		[PBEventTokenAttribute(PBEventTokens.pbm_dwnlbuttonclk)]
 		public override PBLong clicked(PBInt xpos, PBInt ypos, PBLong row, PBDWObject dwo)
 		{
 			PBLong rownum2 = PBLong.DefaultValue;
@@ -156,7 +156,7 @@ public partial class c__w_dwsort : PBWindow
 			Title = new PBString("none");
 			DataObject = new PBString("d_dwsort");
 			LiveScroll = new PBBoolean(true);
-			BorderStyle = new PBBorderStyleValue(PBBorderStyle.StyleLowered);
+			BorderStyle = new PBBorderStyleValue(PBBorderStyle.Lowered);
 			ID = "dw_2";
 			ClickedEvent += new PBM_EventHandler_dwn_iildw(this.clicked);
 			OnInitialUpdate();
@@ -172,7 +172,7 @@ public partial class c__w_dwsort : PBWindow
 	public class c__cb_3 : c__vu_cb_enter
 	{
 		[PBEvent("clicked")]
-		[PBEventTokenAttribute(PBEventTokens.PBDwnItem)]
+		[PBEventTokenAttribute(PBEventTokens.pbm_bnclicked)]
 		public override PBLong clicked()
 		{
 			PBLong rownum1 = PBLong.DefaultValue;
@@ -202,7 +202,7 @@ public partial class c__w_dwsort : PBWindow
 	public class c__cb_1 : c__vu_cb_enter
 	{
 		[PBEvent("clicked")]
-		[PBEventTokenAttribute(PBEventTokens.PBDwnItem)]
+		[PBEventTokenAttribute(PBEventTokens.pbm_bnclicked)]
 		public override PBLong clicked()
 		{
 			PBLong rownum1 = PBLong.DefaultValue;
@@ -263,7 +263,7 @@ public partial class c__w_dwsort : PBWindow
 	public class c__cb_2 : c__vu_cb_enter
 	{
 		[PBEvent("clicked")]
-		[PBEventTokenAttribute(PBEventTokens.PBDwnItem)]
+		[PBEventTokenAttribute(PBEventTokens.pbm_bnclicked)]
 		public override PBLong clicked()
 		{
 			PBLong rtn = PBLong.DefaultValue;
@@ -293,7 +293,7 @@ public partial class c__w_dwsort : PBWindow
 	public class c__dw_1 : PBDataWindow
 	{
 		[PBEvent("clicked")]
-		[PBEventTokenAttribute(PBEventTokens.PBDwnIIildw)]
+		[PBEventTokenAttribute(PBEventTokens.pbm_dwnlbuttonclk)]
 		public override PBLong clicked(PBInt xpos, PBInt ypos, PBLong row, PBDWObject dwo)
 		{
 			PBLong rownum1 = PBLong.DefaultValue;
@@ -320,7 +320,7 @@ public partial class c__w_dwsort : PBWindow
 			DataObject = new PBString("d_dwsort");
 			VScrollBar = new PBBoolean(true);
 			LiveScroll = new PBBoolean(true);
-			BorderStyle = new PBBorderStyleValue(PBBorderStyle.StyleLowered);
+			BorderStyle = new PBBorderStyleValue(PBBorderStyle.Lowered);
 			ID = "dw_1";
 			ClickedEvent += new PBM_EventHandler_dwn_iildw(this.clicked);
 			OnInitialUpdate();

@@ -18,7 +18,7 @@ using PBWebFunctions = Sybase.PowerBuilder.Web.PBSystemFunctions;
 )]
 public partial class c__w_filter : PBWindow
 {
-	[PBFunction("of_convertdatetime", new string[]{"string"}, PBModifier.None, PBFunctionType.PBEvent)]
+	[PBFunction("of_convertdatetime", new string[]{"string"}, PBModifier.None, PBFunctionType.Function)]
 	public virtual PBString of_convertdatetime(PBString al_string)
 	{
 		PBInt li_pos = PBInt.DefaultValue; PBString ldt_date = PBString.DefaultValue, ldt_time = PBString.DefaultValue;
@@ -46,7 +46,7 @@ public partial class c__w_filter : PBWindow
 			return "";
 	}
 
-	[PBFunction("of_isdatetime", new string[]{"string"}, PBModifier.None, PBFunctionType.PBEvent)]
+	[PBFunction("of_isdatetime", new string[]{"string"}, PBModifier.None, PBFunctionType.Function)]
 	public virtual PBBoolean of_isdatetime(PBString al_string)
 	{
 		PBInt li_pos = PBInt.DefaultValue; PBString ldt_date = PBString.DefaultValue, ldt_time = PBString.DefaultValue;
@@ -96,7 +96,7 @@ public partial class c__w_filter : PBWindow
 	}
 
 	[PBEvent("open")]
-	[PBEventToken(PBEventTokens.WM_write)]
+	[PBEventToken(PBEventTokens.pbm_open)]
 	public override PBLong open()
 	{
 		PBInt li_loop = PBInt.DefaultValue, li_columncount = PBInt.DefaultValue; PBString ls_name = PBString.DefaultValue, ls_text = PBString.DefaultValue; PBLong row = PBLong.DefaultValue;
@@ -166,7 +166,7 @@ public partial class c__w_filter : PBWindow
 	public class c__cb_cancel : PBCommandButton
 	{
 		[PBEvent("clicked")]
-		[PBEventToken(PBEventTokens.PB_LBUTTONUP)]
+		[PBEventToken(PBEventTokens.pbm_bnclicked)]
 		public override PBLong clicked()
 		{
 			PBLong return_value = PBLong.DefaultValue;
@@ -186,7 +186,7 @@ public partial class c__w_filter : PBWindow
 			TextSize = -10;
 			Weight = 400;
 			FaceName = "宋体";
-			FontCharSet = PBFontCharSet.ChineseCharSet;
+			FontCharSet = PBFontCharSet.GB2312;
 			FontPitch = PBFontPitch.Variable;
 			ID = "cb_cancel";
 			this.ClickedEvent += new PBM_EventHandler(this.clicked);
@@ -213,7 +213,7 @@ public partial class c__w_filter : PBWindow
 	public class c__cb_ok : PBCommandButton
 	{
 		[PBEvent("clicked")]
-		[PBEventToken(PBEventTokens.PB_LBUTTONUP)]
+		[PBEventToken(PBEventTokens.pbm_bnclicked)]
 		public override PBLong clicked()
 		{
 			PBLong return_value = PBLong.DefaultValue;
@@ -320,7 +320,7 @@ public partial class c__w_filter : PBWindow
 			TextSize = -10;
 			Weight = 400;
 			FaceName = "宋体";
-			FontCharSet = PBFontCharSet.ChineseCharSet;
+			FontCharSet = PBFontCharSet.GB2312;
 			FontPitch = PBFontPitch.Variable;
 			ID = "cb_ok";
 			this.ClickedEvent += new PBM_EventHandler(this.clicked);
@@ -347,7 +347,7 @@ public partial class c__w_filter : PBWindow
 	public class c__cb_delete : PBCommandButton
 	{
 		[PBEvent("clicked")]
-		[PBEventToken(PBEventTokens.PB_LBUTTONUP)]
+		[PBEventToken(PBEventTokens.pbm_bnclicked)]
 		public override PBLong clicked()
 		{
 			PBLong return_value = PBLong.DefaultValue;
@@ -366,7 +366,7 @@ public partial class c__w_filter : PBWindow
 			TextSize = -10;
 			Weight = 400;
 			FaceName = "宋体";
-			FontCharSet = PBFontCharSet.ChineseCharSet;
+			FontCharSet = PBFontCharSet.GB2312;
 			FontPitch = PBFontPitch.Variable;
 			ID = "cb_delete";
 			this.ClickedEvent += new PBM_EventHandler(this.clicked);
@@ -393,7 +393,7 @@ public partial class c__w_filter : PBWindow
 	public class c__cb_insert : PBCommandButton
 	{
 		[PBEvent("clicked")]
-		[PBEventToken(PBEventTokens.PB_LBUTTONUP)]
+		[PBEventToken(PBEventTokens.pbm_bnclicked)]
 		public override PBLong clicked()
 		{
 			PBLong return_value = PBLong.DefaultValue;
@@ -413,7 +413,7 @@ public partial class c__w_filter : PBWindow
 			TextSize = -10;
 			Weight = 400;
 			FaceName = "宋体";
-			FontCharSet = PBFontCharSet.ChineseCharSet;
+			FontCharSet = PBFontCharSet.GB2312;
 			FontPitch = PBFontPitch.Variable;
 			ID = "cb_insert";
 			this.ClickedEvent += new PBM_EventHandler(this.clicked);
@@ -439,7 +439,7 @@ public partial class c__w_filter : PBWindow
 	public class c__dw_seek : PBDataWindow
 	{
 		[PBEvent("ue_enter")]
-		[PBEventToken(PBEventTokens.User1)]
+		[PBEventToken(PBEventTokens.pbm_dwnprocessenter)]
 		public virtual PBLong ue_enter()
 		{
 			PBAny lany_column = ((PBExtObject)Object)["datawindow", PBBoolean.False];
@@ -670,7 +670,7 @@ public partial class c__w_filter : PBWindow
 		}
 
 		[PBEvent("itemchanged")]
-		[PBEventToken(PBEventTokens.Itemchanged)]
+		[PBEventToken(PBEventTokens.pbm_dwnitemchange)]
 		public override PBLong itemchanged(PBLong row, PBDWObject dwo, PBString data)
 		{
 			PBString FS_data = PBString.DefaultValue; PBLong FL_modok = PBLong.DefaultValue;
@@ -712,7 +712,7 @@ public partial class c__w_filter : PBWindow
 		}
 
 		[PBEvent("rowfocuschanged")]
-		[PBEventToken(PBEventTokens.Rowfocuschanged)]
+		[PBEventToken(PBEventTokens.pbm_dwnrowchange)]
 		public override PBLong rowfocuschanged(PBLong currentrow)
 		{
 			PBLong l_Count = PBLong.DefaultValue;
@@ -725,7 +725,7 @@ public partial class c__w_filter : PBWindow
 		}
 
 		[PBEvent("rowfocuschanging")]
-		[PBEventToken(PBEventTokens.Rowfocuschanging)]
+		[PBEventToken(PBEventTokens.pbm_dwnrowchanging)]
 		public override PBLong rowfocuschanging(PBLong currentrow, PBLong newrow)
 		{
 			PBInt li_cnt = PBInt.DefaultValue; PBLong ll_row = PBLong.DefaultValue;
@@ -755,7 +755,7 @@ public partial class c__w_filter : PBWindow
 			Height = 632;
 			TabOrder = 10;
 			DataObject = "d_filter";
-			BorderStyle = PBBorderStyle.StyleLowered;
+			BorderStyle = PBBorderStyle.Lowered;
 			VScrollBar = true;
 			LiveScroll = true;
 			ID = "dw_seek";

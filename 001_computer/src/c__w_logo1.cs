@@ -128,7 +128,7 @@ public partial class c__w_logo1 : PBWindow {
 			TabOrder = new PBInt(40);
 			TextSize = new PBInt(-12);
 			Weight = new PBInt(400);
-			FontCharSet = new PBFontCharSetValue(PBFontCharSet.Ansi);
+			FontCharSet = new PBFontCharSetValue(PBFontCharSet.ANSI);
 			FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			FontFamily = new PBFontFamilyValue(PBFontFamily.Swiss);
 			FaceName = new PBString("Tahoma");
@@ -173,7 +173,7 @@ public partial class c__w_logo1 : PBWindow {
 			TabOrder = new PBInt(30);
 			TextSize = new PBInt(-11);
 			Weight = new PBInt(400);
-			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312CharSet);
+			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
 			FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			FaceName = new PBString("宋体");
 			Text = new PBString("取消");
@@ -244,7 +244,7 @@ public partial class c__w_logo1 : PBWindow {
 			TabOrder = new PBInt(30);
 			TextSize = new PBInt(-11);
 			Weight = new PBInt(400);
-			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312CharSet);
+			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
 			FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			FaceName = new PBString("宋体");
 			Text = new PBString("确定");
@@ -274,7 +274,7 @@ public partial class c__w_logo1 : PBWindow {
 			Height = new PBInt(60);
 			TextSize = new PBInt(-9);
 			Weight = new PBInt(400);
-			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312CharSet);
+			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
 			FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			FaceName = new PBString("宋体");
 			TextColor = new PBLong(33554432);
@@ -306,7 +306,7 @@ public partial class c__w_logo1 : PBWindow {
 			Height = new PBInt(60);
 			TextSize = new PBInt(-9);
 			Weight = new PBInt(400);
-			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312CharSet);
+			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
 			FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			FaceName = new PBString("宋体");
 			TextColor = new PBLong(33554432);
@@ -338,7 +338,7 @@ public partial class c__w_logo1 : PBWindow {
 			Height = new PBInt(96);
 			TextSize = new PBInt(-16);
 			Weight = new PBInt(700);
-			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312CharSet);
+			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
 			FontPitch = new PBFontPitchValue(PBFontPitch.Fixed);
 			FontFamily = new PBFontFamilyValue(PBFontFamily.Modern);
 			FaceName = new PBString("楷体_GB2312");
@@ -396,7 +396,7 @@ public partial class c__w_logo1 : PBWindow {
 			Height = new PBInt(60);
 			TextSize = new PBInt(-9);
 			Weight = new PBInt(400);
-			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312CharSet);
+			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
 			FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			FaceName = new PBString("宋体");
 			TextColor = new PBLong(33554432);
@@ -429,7 +429,7 @@ public partial class c__w_logo1 : PBWindow {
 			Height = new PBInt(60);
 			TextSize = new PBInt(-9);
 			Weight = new PBInt(400);
-			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312CharSet);
+			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
 			FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			FaceName = new PBString("宋体");
 			TextColor = new PBLong(33554432);
@@ -487,15 +487,16 @@ public partial class c__w_logo1 : PBWindow {
 			TabOrder = new PBInt(20);
 			TextSize = new PBInt(-9);
 			Weight = new PBInt(400);
-			FontCharSet = new PBFontCharSetValue(PBFontCharSet.Ansi);
+			FontCharSet = new PBFontCharSetValue(PBFontCharSet.ANSI);
 			FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			FontFamily = new PBFontFamilyValue(PBFontFamily.Swiss);
 			FaceName = new PBString("Arial");
 			TextColor = new PBLong(33554432);
 			Password = new PBBoolean(true);
-			BorderStyle = new PBBorderStyleValue(PBBorderStyle.StyleLowered);
+			BorderStyle = new PBBorderStyleValue(PBBorderStyle.Lowered);
 			ID = "sle_2";
 			GetFocusEvent += new PBM_EventHandler(getfocus);
+			KeyEvent += new PBM_EventHandler_key(key);
 			((PBWindowObject) this).OnInitialUpdate();
 		}
 		
@@ -545,14 +546,15 @@ public partial class c__w_logo1 : PBWindow {
 			TabOrder = new PBInt(10);
 			TextSize = new PBInt(-9);
 			Weight = new PBInt(400);
-			FontCharSet = new PBFontCharSetValue(PBFontCharSet.Ansi);
+			FontCharSet = new PBFontCharSetValue(PBFontCharSet.ANSI);
 			FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			FontFamily = new PBFontFamilyValue(PBFontFamily.Swiss);
 			FaceName = new PBString("Arial");
 			TextColor = new PBLong(33554432);
-			BorderStyle = new PBBorderStyleValue(PBBorderStyle.StyleLowered);
+			BorderStyle = new PBBorderStyleValue(PBBorderStyle.Lowered);
 			ID = "sle_1";
 			GetFocusEvent += new PBM_EventHandler(getfocus);
+			KeyEvent += new PBM_EventHandler_key(key);
 			((PBWindowObject) this).OnInitialUpdate();
 		}
 		
@@ -576,7 +578,7 @@ public partial class c__w_logo1 : PBWindow {
 			Height = new PBInt(8);
 			TextSize = new PBInt(-9);
 			Weight = new PBInt(400);
-			FontCharSet = new PBFontCharSetValue(PBFontCharSet.Ansi);
+			FontCharSet = new PBFontCharSetValue(PBFontCharSet.ANSI);
 			FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			FontFamily = new PBFontFamilyValue(PBFontFamily.Swiss);
 			FaceName = new PBString("Arial");
@@ -606,7 +608,7 @@ public partial class c__w_logo1 : PBWindow {
 			Height = new PBInt(8);
 			TextSize = new PBInt(-9);
 			Weight = new PBInt(400);
-			FontCharSet = new PBFontCharSetValue(PBFontCharSet.Ansi);
+			FontCharSet = new PBFontCharSetValue(PBFontCharSet.ANSI);
 			FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			FontFamily = new PBFontFamilyValue(PBFontFamily.Swiss);
 			FaceName = new PBString("Arial");

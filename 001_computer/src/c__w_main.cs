@@ -1,7 +1,7 @@
 using Sybase.PowerBuilder;
 using Sybase.PowerBuilder.Web;
 using Sybase.PowerBuilder.DB;
-[PBGroup("w_main", PBGroupType.WINDOW, @"c:\311\printview.pbl", null)]
+[PBGroup("w_main", PBGroupType.Window, @"c:\311\printview.pbl", null)]
 [PBFieldInfoCollection(new object[] { "X", 1056, typeof(PBInt), "Y", 484, typeof(PBInt), "Width", 2501, typeof(PBInt), "Height", 1160, typeof(PBInt), "TitleBar", true, typeof(PBBoolean), "Title", @"通用打印预览程序 ----------- 流方辛苦之作。", typeof(PBString), "BackColor", 79741120, typeof(PBLong), "ControlMenu", true, typeof(PBBoolean), "MinBox", true, typeof(PBBoolean) })]
 public partial class c__w_main : PBWindow
 {
@@ -25,7 +25,7 @@ public partial class c__w_main : PBWindow
         PBSession.CurrentSession.DestroyObject(cb_1);
     }
 
-    [PBEventToken(453)]
+    [PBEventToken(PBEventTokens.pbm_open)]
     [PBEvent("open")]
     public override PBLong open()
     {
@@ -41,7 +41,7 @@ public partial class c__w_main : PBWindow
     }
 
     [PBEvent("close")]
-    [PBEventToken(70)]
+    [PBEventToken(PBEventTokens.pbm_close)]
     public override PBLong close()
     {
         PBLong ll_rc = PBLong.DefaultValue;
@@ -65,7 +65,7 @@ public partial class c__w_main : PBWindow
             this.Height = new PBInt(1028);
             this.TabOrder = new PBInt(20);
             this.DataObject = new PBString("d_printview_test");
-            this.BorderStyle = new PBBorderStyleValue(PBBorderStyle.BS_LOWERED);
+            this.BorderStyle = new PBBorderStyleValue(PBBorderStyle.Lowered);
             this.LiveScroll = new PBBoolean(true);
             this.ID = "dw_test";
             this.OnInitialUpdate();
@@ -80,7 +80,7 @@ public partial class c__w_main : PBWindow
     public class c__cb_2 : PBCommandButton
     {
         [PBEvent("clicked")]
-        [PBEventToken(8)]
+        [PBEventToken(PBEventTokens.pbm_bnclicked)]
         public override PBLong clicked()
         {
             PBLong ll_rc = PBLong.DefaultValue;
@@ -103,8 +103,8 @@ public partial class c__w_main : PBWindow
             this.Weight = new PBInt(400);
             this.FaceName = new PBString("MS Sans Serif");
             this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.ANSI);
-            this.FontFamily = new PBFontFamilyValue(PBFontFamily.SWISS);
-            this.FontPitch = new PBFontPitchValue(PBFontPitch.VARIABLE);
+            this.FontFamily = new PBFontFamilyValue(PBFontFamily.Swiss);
+            this.FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
             this.ID = "cb_2";
             this.ClickedEvent += this.clicked;
             this.OnInitialUpdate();
@@ -119,7 +119,7 @@ public partial class c__w_main : PBWindow
     public class c__cb_1 : PBCommandButton
     {
         [PBEvent("clicked")]
-        [PBEventToken(8)]
+        [PBEventToken(PBEventTokens.pbm_bnclicked)]
         public override PBLong clicked()
         {
             PBLong ll_rc = PBLong.DefaultValue;
@@ -158,8 +158,8 @@ public partial class c__w_main : PBWindow
             this.Weight = new PBInt(400);
             this.FaceName = new PBString("MS Sans Serif");
             this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.ANSI);
-            this.FontFamily = new PBFontFamilyValue(PBFontFamily.SWISS);
-            this.FontPitch = new PBFontPitchValue(PBFontPitch.VARIABLE);
+            this.FontFamily = new PBFontFamilyValue(PBFontFamily.Swiss);
+            this.FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
             this.ID = "cb_1";
             this.ClickedEvent += this.clicked;
             this.OnInitialUpdate();

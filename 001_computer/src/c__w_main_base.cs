@@ -1,11 +1,11 @@
 using Sybase.PowerBuilder;
 using Sybase.PowerBuilder.Web;
-[PBGroup("w_main_base", PBGroupType.WINDOW, @"c:\311\311.pbl", null)]
+[PBGroup("w_main_base", PBGroupType.Window, @"c:\311\311.pbl", null)]
 [PBFieldInfoCollection(new object[] { "Width", 2533, typeof(PBInt), "Height", 1484, typeof(PBInt), "TitleBar", true, typeof(PBBoolean), "Title", "电脑部库存管理系统V0.1", typeof(PBString), "MenuName", "m_gift_main", typeof(PBString), "ControlMenu", true, typeof(PBBoolean), "MinBox", true, typeof(PBBoolean), "MaxBox", true, typeof(PBBoolean), "Resizable", true, typeof(PBBoolean), "BackColor", 67108864, typeof(PBLong), "Icon", "AppIcon!", typeof(PBString), "Center", true, typeof(PBBoolean) })]
 public partial class c__w_main_base : PBWindow
 {
     public c__mdi_1 mdi_1 = null;
-    [PBEventToken(453)]
+    [PBEventToken(PBEventTokens.pbm_open)]
     [PBEvent("open")]
     public override PBLong open()
     {

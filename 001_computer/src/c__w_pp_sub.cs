@@ -1,6 +1,6 @@
 using Sybase.PowerBuilder;
 using Sybase.PowerBuilder.Web;
-[PBGroup("w_pp_sub", PBGroupType.WINDOW, @"c:\311\311.pbl", null)]
+[PBGroup("w_pp_sub", PBGroupType.Window, @"c:\311\311.pbl", null)]
 public partial class c__w_pp_sub : c__w_basewin_base2
 {
     #region CONTROLS
@@ -41,7 +41,7 @@ public partial class c__w_pp_sub : c__w_basewin_base2
     }
 
     [PBEvent("open")]
-    [PBEventToken(453)]
+    [PBEventToken(PBEventTokens.pbm_open)]
     public override PBLong open()
     {
         PBLong ll_rc = PBLong.DefaultValue;

@@ -23,7 +23,7 @@
     "ControlMenu",
     true,
     typeof(Sybase.PowerBuilder.PBBoolean)})]
-[Sybase.PowerBuilder.PBGroupAttribute("w_print_setup", Sybase.PowerBuilder.PBGroupType.WINDOW, @"c:\311\printview.pbl", (string)null)]
+[Sybase.PowerBuilder.PBGroupAttribute("w_print_setup", Sybase.PowerBuilder.PBGroupType.Window, @"c:\311\printview.pbl", (string)null)]
 public partial class c__w_print_setup : Sybase.PowerBuilder.Web.PBWindow
 {
     public c__gb_2 gb_2 = null;
@@ -39,11 +39,11 @@ public partial class c__w_print_setup : Sybase.PowerBuilder.Web.PBWindow
     public c__cb_1 cb_1 = null;
     public c__cb_2 cb_2 = null;
 
-    [Sybase.PowerBuilder.PBVariableAttribute(Sybase.PowerBuilder.VariableTypeKind.INSTANCE, "ii_print_mode", (string)null, "w_print_setup", (object)null, (System.Type)null, Sybase.PowerBuilder.PBModifier.PUBLIC, "")]
+    [Sybase.PowerBuilder.PBVariableAttribute(Sybase.PowerBuilder.VariableTypeKind.Instance, "ii_print_mode", (string)null, "w_print_setup", (object)null, (System.Type)null, Sybase.PowerBuilder.PBModifier.PUBLIC, "")]
     public Sybase.PowerBuilder.PBInt ii_print_mode = Sybase.PowerBuilder.PBInt.DefaultValue;
-    [Sybase.PowerBuilder.PBVariableAttribute(Sybase.PowerBuilder.VariableTypeKind.INSTANCE, "is_print_range", (string)null, "w_print_setup", (object)null, (System.Type)null, Sybase.PowerBuilder.PBModifier.PUBLIC, "")]
+    [Sybase.PowerBuilder.PBVariableAttribute(Sybase.PowerBuilder.VariableTypeKind.Instance, "is_print_range", (string)null, "w_print_setup", (object)null, (System.Type)null, Sybase.PowerBuilder.PBModifier.PUBLIC, "")]
     public Sybase.PowerBuilder.PBString is_print_range = Sybase.PowerBuilder.PBString.DefaultValue;
-    [Sybase.PowerBuilder.PBVariableAttribute(Sybase.PowerBuilder.VariableTypeKind.INSTANCE, "ii_print_copies", (string)null, "w_print_setup", (object)null, (System.Type)null, Sybase.PowerBuilder.PBModifier.PUBLIC, "")]
+    [Sybase.PowerBuilder.PBVariableAttribute(Sybase.PowerBuilder.VariableTypeKind.Instance, "ii_print_copies", (string)null, "w_print_setup", (object)null, (System.Type)null, Sybase.PowerBuilder.PBModifier.PUBLIC, "")]
     public Sybase.PowerBuilder.PBInt ii_print_copies = Sybase.PowerBuilder.PBInt.DefaultValue;
 
     public c__w_print_setup()
@@ -87,7 +87,7 @@ public partial class c__w_print_setup : Sybase.PowerBuilder.Web.PBWindow
     }
 
     [Sybase.PowerBuilder.PBEventAttribute("open")]
-    [Sybase.PowerBuilder.PBEventTokenAttribute(Sybase.PowerBuilder.PBEventTokens.WINDOW | Sybase.PowerBuilder.PBEventTokens.CREATE | Sybase.PowerBuilder.PBEventTokens.OPEN | Sybase.PowerBuilder.PBEventTokens.RETURN)]
+    [Sybase.PowerBuilder.PBEventTokenAttribute(Sybase.PowerBuilder.PBEventTokens.WINDOW | Sybase.PowerBuilder.PBEventTokens.CREATE | Sybase.PowerBuilder.PBEventTokens.pbm_open | Sybase.PowerBuilder.PBEventTokens.RETURN)]
     public override Sybase.PowerBuilder.PBLong open()
     {
         Sybase.PowerBuilder.PBLong ll_not_print = Sybase.PowerBuilder.PBLong.DefaultValue;
@@ -139,13 +139,13 @@ public partial class c__w_print_setup : Sybase.PowerBuilder.Web.PBWindow
             this.Height = new Sybase.PowerBuilder.PBInt(184);
             this.TabOrder = new Sybase.PowerBuilder.PBInt(20);
             this.Text = new Sybase.PowerBuilder.PBString("副本");
-            this.BorderStyle = new Sybase.PowerBuilder.PBBorderStyleValue(Sybase.PowerBuilder.PBBorderStyle.LOWERED);
+            this.BorderStyle = new Sybase.PowerBuilder.PBBorderStyleValue(Sybase.PowerBuilder.PBBorderStyle.Lowered);
             this.BackColor = new Sybase.PowerBuilder.PBLong(67108864);
             base.TextSize = new Sybase.PowerBuilder.PBInt(-9);
             base.Weight = new Sybase.PowerBuilder.PBInt(400);
             base.FaceName = new Sybase.PowerBuilder.PBString("宋体");
             base.FontCharSet = new Sybase.PowerBuilder.PBFontCharSetValue(Sybase.PowerBuilder.PBFontCharSet.GB2312);
-            base.FontPitch = new Sybase.PowerBuilder.PBFontPitchValue(Sybase.PowerBuilder.PBFontPitch.VARIABLE);
+            base.FontPitch = new Sybase.PowerBuilder.PBFontPitchValue(Sybase.PowerBuilder.PBFontPitch.Variable);
             base.ID = "gb_2";
             base.OnInitialUpdate();
         }
@@ -197,13 +197,13 @@ public partial class c__w_print_setup : Sybase.PowerBuilder.Web.PBWindow
             this.Height = new Sybase.PowerBuilder.PBInt(560);
             this.TabOrder = new Sybase.PowerBuilder.PBInt(10);
             this.Text = new Sybase.PowerBuilder.PBString("页面范围");
-            this.BorderStyle = new Sybase.PowerBuilder.PBBorderStyleValue(Sybase.PowerBuilder.PBBorderStyle.LOWERED);
+            this.BorderStyle = new Sybase.PowerBuilder.PBBorderStyleValue(Sybase.PowerBuilder.PBBorderStyle.Lowered);
             this.BackColor = new Sybase.PowerBuilder.PBLong(67108864);
             base.TextSize = new Sybase.PowerBuilder.PBInt(-9);
             base.Weight = new Sybase.PowerBuilder.PBInt(400);
             base.FaceName = new Sybase.PowerBuilder.PBString("宋体");
             base.FontCharSet = new Sybase.PowerBuilder.PBFontCharSetValue(Sybase.PowerBuilder.PBFontCharSet.GB2312);
-            base.FontPitch = new Sybase.PowerBuilder.PBFontPitchValue(Sybase.PowerBuilder.PBFontPitch.VARIABLE);
+            base.FontPitch = new Sybase.PowerBuilder.PBFontPitchValue(Sybase.PowerBuilder.PBFontPitch.Variable);
             base.ID = "gb_1";
             base.OnInitialUpdate();
         }
@@ -251,7 +251,7 @@ public partial class c__w_print_setup : Sybase.PowerBuilder.Web.PBWindow
     public class c__rb_all : Sybase.PowerBuilder.Web.PBRadioButton
     {
         [Sybase.PowerBuilder.PBEventAttribute("clicked")]
-        [Sybase.PowerBuilder.PBEventTokenAttribute(Sybase.PowerBuilder.PBEventTokens.CLICKED)]
+        [Sybase.PowerBuilder.PBEventTokenAttribute(Sybase.PowerBuilder.PBEventTokens.pbm_bnclicked)]
         public override Sybase.PowerBuilder.PBLong clicked()
         {
             Sybase.PowerBuilder.PBLong rc = Sybase.PowerBuilder.PBLong.DefaultValue;
@@ -269,14 +269,14 @@ public partial class c__w_print_setup : Sybase.PowerBuilder.Web.PBWindow
             this.Height = new Sybase.PowerBuilder.PBInt(76);
             this.BringToTop = new Sybase.PowerBuilder.PBBoolean(true);
             this.Text = new Sybase.PowerBuilder.PBString("全部(&A)");
-            this.BorderStyle = new Sybase.PowerBuilder.PBBorderStyleValue(Sybase.PowerBuilder.PBBorderStyle.LOWERED);
+            this.BorderStyle = new Sybase.PowerBuilder.PBBorderStyleValue(Sybase.PowerBuilder.PBBorderStyle.Lowered);
             this.Checked = new Sybase.PowerBuilder.PBBoolean(true);
             this.BackColor = new Sybase.PowerBuilder.PBLong(67108864);
             base.TextSize = new Sybase.PowerBuilder.PBInt(-9);
             base.Weight = new Sybase.PowerBuilder.PBInt(400);
             base.FaceName = new Sybase.PowerBuilder.PBString("宋体");
             base.FontCharSet = new Sybase.PowerBuilder.PBFontCharSetValue(Sybase.PowerBuilder.PBFontCharSet.GB2312);
-            base.FontPitch = new Sybase.PowerBuilder.PBFontPitchValue(Sybase.PowerBuilder.PBFontPitch.VARIABLE);
+            base.FontPitch = new Sybase.PowerBuilder.PBFontPitchValue(Sybase.PowerBuilder.PBFontPitch.Variable);
             base.ID = "rb_all";
             this.ClickedEvent += new Sybase.PowerBuilder.PBM_EventHandler(clicked);
             base.OnInitialUpdate();
@@ -322,7 +322,7 @@ public partial class c__w_print_setup : Sybase.PowerBuilder.Web.PBWindow
     public class c__rb_range : Sybase.PowerBuilder.Web.PBRadioButton
     {
         [Sybase.PowerBuilder.PBEventAttribute("clicked")]
-        [Sybase.PowerBuilder.PBEventTokenAttribute(Sybase.PowerBuilder.PBEventTokens.CLICKED)]
+        [Sybase.PowerBuilder.PBEventTokenAttribute(Sybase.PowerBuilder.PBEventTokens.pbm_bnclicked)]
         public override Sybase.PowerBuilder.PBLong clicked()
         {
             Sybase.PowerBuilder.PBLong rc = Sybase.PowerBuilder.PBLong.DefaultValue;
@@ -341,13 +341,13 @@ public partial class c__w_print_setup : Sybase.PowerBuilder.Web.PBWindow
             this.Height = new Sybase.PowerBuilder.PBInt(76);
             this.BringToTop = new Sybase.PowerBuilder.PBBoolean(true);
             this.Text = new Sybase.PowerBuilder.PBString("页码范围(&G)");
-            this.BorderStyle = new Sybase.PowerBuilder.PBBorderStyleValue(Sybase.PowerBuilder.PBBorderStyle.LOWERED);
+            this.BorderStyle = new Sybase.PowerBuilder.PBBorderStyleValue(Sybase.PowerBuilder.PBBorderStyle.Lowered);
             this.BackColor = new Sybase.PowerBuilder.PBLong(67108864);
             base.TextSize = new Sybase.PowerBuilder.PBInt(-9);
             base.Weight = new Sybase.PowerBuilder.PBInt(400);
             base.FaceName = new Sybase.PowerBuilder.PBString("宋体");
             base.FontCharSet = new Sybase.PowerBuilder.PBFontCharSetValue(Sybase.PowerBuilder.PBFontCharSet.GB2312);
-            base.FontPitch = new Sybase.PowerBuilder.PBFontPitchValue(Sybase.PowerBuilder.PBFontPitch.VARIABLE);
+            base.FontPitch = new Sybase.PowerBuilder.PBFontPitchValue(Sybase.PowerBuilder.PBFontPitch.Variable);
             base.ID = "rb_range";
             this.ClickedEvent += new Sybase.PowerBuilder.PBM_EventHandler(clicked);
             base.OnInitialUpdate();
@@ -396,7 +396,7 @@ public partial class c__w_print_setup : Sybase.PowerBuilder.Web.PBWindow
     public class c__sle_page_range : Sybase.PowerBuilder.Web.PBSingleLineEdit
     {
         [Sybase.PowerBuilder.PBEventAttribute("modified")]
-        [Sybase.PowerBuilder.PBEventTokenAttribute(Sybase.PowerBuilder.PBEventTokens.MODIFIED)]
+        [Sybase.PowerBuilder.PBEventTokenAttribute(Sybase.PowerBuilder.PBEventTokens.pbm_enmodified)]
         public override Sybase.PowerBuilder.PBLong modified()
         {
             Sybase.PowerBuilder.PBInt i = Sybase.PowerBuilder.PBInt.DefaultValue;
@@ -428,13 +428,13 @@ public partial class c__w_print_setup : Sybase.PowerBuilder.Web.PBWindow
             this.TabOrder = new Sybase.PowerBuilder.PBInt(30);
             this.Enabled = new Sybase.PowerBuilder.PBBoolean(false);
             this.BringToTop = new Sybase.PowerBuilder.PBBoolean(true);
-            this.BorderStyle = new Sybase.PowerBuilder.PBBorderStyleValue(Sybase.PowerBuilder.PBBorderStyle.LOWERED);
+            this.BorderStyle = new Sybase.PowerBuilder.PBBorderStyleValue(Sybase.PowerBuilder.PBBorderStyle.Lowered);
             this.BackColor = new Sybase.PowerBuilder.PBLong(67108864);
             base.TextSize = new Sybase.PowerBuilder.PBInt(-9);
             base.Weight = new Sybase.PowerBuilder.PBInt(400);
             base.FaceName = new Sybase.PowerBuilder.PBString("宋体");
             base.FontCharSet = new Sybase.PowerBuilder.PBFontCharSetValue(Sybase.PowerBuilder.PBFontCharSet.GB2312);
-            base.FontPitch = new Sybase.PowerBuilder.PBFontPitchValue(Sybase.PowerBuilder.PBFontPitch.VARIABLE);
+            base.FontPitch = new Sybase.PowerBuilder.PBFontPitchValue(Sybase.PowerBuilder.PBFontPitch.Variable);
             base.ID = "sle_page_range";
             this.ModifiedEvent += new Sybase.PowerBuilder.PBM_EventHandler(modified);
             base.OnInitialUpdate();
@@ -500,7 +500,7 @@ public partial class c__w_print_setup : Sybase.PowerBuilder.Web.PBWindow
             base.Weight = new Sybase.PowerBuilder.PBInt(400);
             base.FaceName = new Sybase.PowerBuilder.PBString("宋体");
             base.FontCharSet = new Sybase.PowerBuilder.PBFontCharSetValue(Sybase.PowerBuilder.PBFontCharSet.GB2312);
-            base.FontPitch = new Sybase.PowerBuilder.PBFontPitchValue(Sybase.PowerBuilder.PBFontPitch.VARIABLE);
+            base.FontPitch = new Sybase.PowerBuilder.PBFontPitchValue(Sybase.PowerBuilder.PBFontPitch.Variable);
             base.ID = "st_1";
             base.OnInitialUpdate();
         }
@@ -565,7 +565,7 @@ public partial class c__w_print_setup : Sybase.PowerBuilder.Web.PBWindow
             base.Weight = new Sybase.PowerBuilder.PBInt(400);
             base.FaceName = new Sybase.PowerBuilder.PBString("宋体");
             base.FontCharSet = new Sybase.PowerBuilder.PBFontCharSetValue(Sybase.PowerBuilder.PBFontCharSet.GB2312);
-            base.FontPitch = new Sybase.PowerBuilder.PBFontPitchValue(Sybase.PowerBuilder.PBFontPitch.VARIABLE);
+            base.FontPitch = new Sybase.PowerBuilder.PBFontPitchValue(Sybase.PowerBuilder.PBFontPitch.Variable);
             base.ID = "st_2";
             base.OnInitialUpdate();
         }
@@ -630,7 +630,7 @@ public partial class c__w_print_setup : Sybase.PowerBuilder.Web.PBWindow
             base.Weight = new Sybase.PowerBuilder.PBInt(400);
             base.FaceName = new Sybase.PowerBuilder.PBString("宋体");
             base.FontCharSet = new Sybase.PowerBuilder.PBFontCharSetValue(Sybase.PowerBuilder.PBFontCharSet.GB2312);
-            base.FontPitch = new Sybase.PowerBuilder.PBFontPitchValue(Sybase.PowerBuilder.PBFontPitch.VARIABLE);
+            base.FontPitch = new Sybase.PowerBuilder.PBFontPitchValue(Sybase.PowerBuilder.PBFontPitch.Variable);
             base.ID = "st_3";
             base.OnInitialUpdate();
         }
@@ -690,7 +690,7 @@ public partial class c__w_print_setup : Sybase.PowerBuilder.Web.PBWindow
     public partial class c__em_copy : Sybase.PowerBuilder.Web.PBEditMask
     {
         [Sybase.PowerBuilder.PBEventAttribute("losefocus")]
-        [Sybase.PowerBuilder.PBEventTokenAttribute(Sybase.PowerBuilder.PBEventTokens.LOSEFOCUS)]
+        [Sybase.PowerBuilder.PBEventTokenAttribute(Sybase.PowerBuilder.PBEventTokens.losefocus)]
         public override Sybase.PowerBuilder.PBLong losefocus()
         {
             Sybase.PowerBuilder.PBLong rc = Sybase.PowerBuilder.PBLong.DefaultValue;
@@ -743,7 +743,7 @@ public partial class c__w_print_setup : Sybase.PowerBuilder.Web.PBWindow
     public class c__rb_curr : Sybase.PowerBuilder.Web.PBRadioButton
     {
         [Sybase.PowerBuilder.PBEventAttribute("clicked")]
-        [Sybase.PowerBuilder.PBEventTokenAttribute(Sybase.PowerBuilder.PBEventTokens.CLICKED)]
+        [Sybase.PowerBuilder.PBEventTokenAttribute(Sybase.PowerBuilder.PBEventTokens.pbm_bnclicked)]
         public override Sybase.PowerBuilder.PBLong clicked()
         {
             Sybase.PowerBuilder.PBLong rc = Sybase.PowerBuilder.PBLong.DefaultValue;
@@ -761,13 +761,13 @@ public partial class c__w_print_setup : Sybase.PowerBuilder.Web.PBWindow
             this.Height = new Sybase.PowerBuilder.PBInt(76);
             this.BringToTop = new Sybase.PowerBuilder.PBBoolean(true);
             this.Text = new Sybase.PowerBuilder.PBString("当前页(&e)");
-            this.BorderStyle = new Sybase.PowerBuilder.PBBorderStyleValue(Sybase.PowerBuilder.PBBorderStyle.LOWERED);
+            this.BorderStyle = new Sybase.PowerBuilder.PBBorderStyleValue(Sybase.PowerBuilder.PBBorderStyle.Lowered);
             this.BackColor = new Sybase.PowerBuilder.PBLong(67108864);
             base.TextSize = new Sybase.PowerBuilder.PBInt(-9);
             base.Weight = new Sybase.PowerBuilder.PBInt(400);
             base.FaceName = new Sybase.PowerBuilder.PBString("宋体");
             base.FontCharSet = new Sybase.PowerBuilder.PBFontCharSetValue(Sybase.PowerBuilder.PBFontCharSet.GB2312);
-            base.FontPitch = new Sybase.PowerBuilder.PBFontPitchValue(Sybase.PowerBuilder.PBFontPitch.VARIABLE);
+            base.FontPitch = new Sybase.PowerBuilder.PBFontPitchValue(Sybase.PowerBuilder.PBFontPitch.Variable);
             base.ID = "rb_curr";
             this.ClickedEvent += new Sybase.PowerBuilder.PBM_EventHandler(clicked);
             base.OnInitialUpdate();
@@ -816,7 +816,7 @@ public partial class c__w_print_setup : Sybase.PowerBuilder.Web.PBWindow
     public class c__cb_1 : Sybase.PowerBuilder.Web.PBCommandButton
     {
         [Sybase.PowerBuilder.PBEventAttribute("clicked")]
-        [Sybase.PowerBuilder.PBEventTokenAttribute(Sybase.PowerBuilder.PBEventTokens.CLICKED)]
+        [Sybase.PowerBuilder.PBEventTokenAttribute(Sybase.PowerBuilder.PBEventTokens.pbm_bnclicked)]
         public override Sybase.PowerBuilder.PBLong clicked()
         {
             Sybase.PowerBuilder.PBString ls_return = Sybase.PowerBuilder.PBString.DefaultValue;
@@ -835,7 +835,7 @@ public partial class c__w_print_setup : Sybase.PowerBuilder.Web.PBWindow
                     ((c__w_print_setup)this.Parent).is_print_range = new Sybase.PowerBuilder.PBString("0");
                 }
             }
-            ((c__w_print_setup)this.Parent).ii_print_copies = Sybase.PowerBuilder.PBSystemFunctions.Integer(((Sybase.PowerBuilder.Web.PBMultiLineEdit)((c__w_print_setup)this.Parent).em_copy).Text);
+            ((c__w_print_setup)this.Parent).ii_print_copies = Sybase.PowerBuilder.PBSystemFunctions.Integer(((Sybase.PowerBuilder.Web.PBEditMask)((c__w_print_setup)this.Parent).em_copy).Text);
             ls_return = Sybase.PowerBuilder.PBSystemFunctions.String(((c__w_print_setup)this.Parent).ii_print_mode) + new Sybase.PowerBuilder.PBString("&") + ((c__w_print_setup)this.Parent).is_print_range + new Sybase.PowerBuilder.PBString("&") + Sybase.PowerBuilder.PBSystemFunctions.String(((c__w_print_setup)this.Parent).ii_print_copies);
             Sybase.PowerBuilder.Web.PBSystemFunctions.CloseWithReturn(((c__w_print_setup)this.Parent), ls_return);
             return new Sybase.PowerBuilder.PBLong(0);
@@ -855,7 +855,7 @@ public partial class c__w_print_setup : Sybase.PowerBuilder.Web.PBWindow
             base.Weight = new Sybase.PowerBuilder.PBInt(400);
             base.FaceName = new Sybase.PowerBuilder.PBString("宋体");
             base.FontCharSet = new Sybase.PowerBuilder.PBFontCharSetValue(Sybase.PowerBuilder.PBFontCharSet.GB2312);
-            base.FontPitch = new Sybase.PowerBuilder.PBFontPitchValue(Sybase.PowerBuilder.PBFontPitch.VARIABLE);
+            base.FontPitch = new Sybase.PowerBuilder.PBFontPitchValue(Sybase.PowerBuilder.PBFontPitch.Variable);
             base.ID = "cb_1";
             this.ClickedEvent += new Sybase.PowerBuilder.PBM_EventHandler(clicked);
             base.OnInitialUpdate();
@@ -904,7 +904,7 @@ public partial class c__w_print_setup : Sybase.PowerBuilder.Web.PBWindow
     public class c__cb_2 : Sybase.PowerBuilder.Web.PBCommandButton
     {
         [Sybase.PowerBuilder.PBEventAttribute("clicked")]
-        [Sybase.PowerBuilder.PBEventTokenAttribute(Sybase.PowerBuilder.PBEventTokens.CLICKED)]
+        [Sybase.PowerBuilder.PBEventTokenAttribute(Sybase.PowerBuilder.PBEventTokens.pbm_bnclicked)]
         public override Sybase.PowerBuilder.PBLong clicked()
         {
             Sybase.PowerBuilder.PBLong rc = Sybase.PowerBuilder.PBLong.DefaultValue;
@@ -927,7 +927,7 @@ public partial class c__w_print_setup : Sybase.PowerBuilder.Web.PBWindow
             base.Weight = new Sybase.PowerBuilder.PBInt(400);
             base.FaceName = new Sybase.PowerBuilder.PBString("宋体");
             base.FontCharSet = new Sybase.PowerBuilder.PBFontCharSetValue(Sybase.PowerBuilder.PBFontCharSet.GB2312);
-            base.FontPitch = new Sybase.PowerBuilder.PBFontPitchValue(Sybase.PowerBuilder.PBFontPitch.VARIABLE);
+            base.FontPitch = new Sybase.PowerBuilder.PBFontPitchValue(Sybase.PowerBuilder.PBFontPitch.Variable);
             base.ID = "cb_2";
             this.ClickedEvent += new Sybase.PowerBuilder.PBM_EventHandler(clicked);
             base.OnInitialUpdate();

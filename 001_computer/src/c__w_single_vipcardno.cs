@@ -2,7 +2,7 @@ using Sybase.PowerBuilder;
 using Sybase.PowerBuilder.Web;
 using PBSystemFunctions = Sybase.PowerBuilder.PBSystemFunctions;
 
-[PBGroup("w_single_vipcardno", PBGroupType.w, @"c:\311\vipanalyse.pbl", null)]
+[PBGroup("w_single_vipcardno", PBGroupType.Window, @"c:\311\vipanalyse.pbl", null)]
 public partial class c__w_single_vipcardno : c__w_basewin_base
 {
 	public c__w_single_vipcardno.c__dw_main dw_main
@@ -53,7 +53,7 @@ public partial class c__w_single_vipcardno : c__w_basewin_base
 
 	public c__cbx_2 cbx_2 = null;
 
-	[PBEventToken(PBEventTokens.open)]
+	[PBEventToken(PBEventTokens.pbm_open)]
 	[PBEvent("open")]
 	public override PBLong open()
 	{
@@ -120,7 +120,7 @@ public partial class c__w_single_vipcardno : c__w_basewin_base
 		((IPBSession) PBSession.CurrentSession).DestroyObject(this.cbx_2);
 	}
 
-	[PBEventToken(PBEventTokens.resize)]
+	[PBEventToken(PBEventTokens.pbm_size)]
 	[PBEvent("resize")]
 	public override PBLong resize(PBULong sizetype, PBInt newwidth, PBInt newheight)
 	{
@@ -218,7 +218,7 @@ public partial class c__w_single_vipcardno : c__w_basewin_base
 
 	public class c__cbx_1 : PBCheckBox
 	{
-		[PBEventToken(PBEventTokens.win32_command)]
+		[PBEventToken(PBEventTokens.pbm_bnclicked)]
 		[PBEvent("clicked")]
 		public override PBLong clicked()
 		{
@@ -286,7 +286,7 @@ public partial class c__w_single_vipcardno : c__w_basewin_base
 			FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			FaceName = new PBString("宋体");
 			TextColor = new PBLong(33554432);
-			BorderStyle = new PBBorderStyleValue(PBBorderStyle.StyleLowered);
+			BorderStyle = new PBBorderStyleValue(PBBorderStyle.Lowered);
 			ID = "sle_1";
 			OnInitialUpdate();
 		}
@@ -342,7 +342,7 @@ public partial class c__w_single_vipcardno : c__w_basewin_base
 			FaceName = new PBString("宋体");
 			TextColor = new PBLong(33554432);
 			Text = new PBString("0");
-			BorderStyle = new PBBorderStyleValue(PBBorderStyle.StyleLowered);
+			BorderStyle = new PBBorderStyleValue(PBBorderStyle.Lowered);
 			ID = "sle_2";
 			OnInitialUpdate();
 		}
@@ -398,7 +398,7 @@ public partial class c__w_single_vipcardno : c__w_basewin_base
 			FaceName = new PBString("宋体");
 			TextColor = new PBLong(33554432);
 			Text = new PBString("0");
-			BorderStyle = new PBBorderStyleValue(PBBorderStyle.StyleLowered);
+			BorderStyle = new PBBorderStyleValue(PBBorderStyle.Lowered);
 			ID = "sle_3";
 			OnInitialUpdate();
 		}
@@ -476,7 +476,7 @@ public partial class c__w_single_vipcardno : c__w_basewin_base
 			this.TabOrder = new PBInt(30);
 			BringToTop = new PBBoolean(true);
 			Border = new PBBoolean(true);
-			BorderStyle = new PBBorderStyleValue(PBBorderStyle.StyleLowered);
+			BorderStyle = new PBBorderStyleValue(PBBorderStyle.Lowered);
 			MaxDate = PBSystemFunctions.Date(new PBString("2999-12-31"));
 			MinDate = PBSystemFunctions.Date(new PBString("1800-01-01"));
 			Value = PBSystemFunctions.DateTime(PBSystemFunctions.Date(new PBString("2009-06-13")), PBSystemFunctions.Time(new PBString("10:25:17.000000")));
@@ -508,7 +508,7 @@ public partial class c__w_single_vipcardno : c__w_basewin_base
 			this.TabOrder = new PBInt(40);
 			BringToTop = new PBBoolean(true);
 			Border = new PBBoolean(true);
-			BorderStyle = new PBBorderStyleValue(PBBorderStyle.StyleLowered);
+			BorderStyle = new PBBorderStyleValue(PBBorderStyle.Lowered);
 			MaxDate = PBSystemFunctions.Date(new PBString("2999-12-31"));
 			MinDate = PBSystemFunctions.Date(new PBString("1800-01-01"));
 			Value = PBSystemFunctions.DateTime(PBSystemFunctions.Date(new PBString("2009-06-13")), PBSystemFunctions.Time(new PBString("10:25:17.000000")));
@@ -559,7 +559,7 @@ public partial class c__w_single_vipcardno : c__w_basewin_base
 
 	public class c__cbx_2 : PBCheckBox
 	{
-		[PBEventToken(PBEventTokens.win32_command)]
+		[PBEventToken(PBEventTokens.pbm_bnclicked)]
 		[PBEvent("clicked")]
 		public override PBLong clicked()
 		{

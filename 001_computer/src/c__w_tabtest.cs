@@ -12,7 +12,7 @@ public partial class c__w_tabtest : PBWindow {
 	[System.Runtime.InteropServices.DllImport("user32.dll", EntryPoint="GetWindowLongA", CharSet=System.Runtime.InteropServices.CharSet.Unicode)]
 	public static extern int __PBExternal_getwindowlong(int hwnd, int offset);
 	
-	[PBFunctionAttribute("getwindowlong",new string[] {"long","long"},PBModifier.Public,PBFunctionType.External,"user32.dll")]
+	[PBFunctionAttribute("getwindowlong",new string[] {"long","long"},PBModifier.PUBLIC,PBFunctionType.External,"user32.dll")]
 	public virtual Sybase.PowerBuilder.PBLong getwindowlong(Sybase.PowerBuilder.PBLong hwnd, Sybase.PowerBuilder.PBLong offset) {
 		unsafe { 
 			try {
@@ -23,10 +23,10 @@ public partial class c__w_tabtest : PBWindow {
 				return returnValue;
 			}
 			catch(System.DllNotFoundException e){
-				Sybase.PowerBuilder.PBRuntimeError.Throw( Sybase.PowerBuilder.RuntimeErrorCode.DLLNotFound, "user32.dll");
+				Sybase.PowerBuilder.PBRuntimeError.Throw( Sybase.PowerBuilder.RuntimeErrorCode.FunctionLoadFailed, "user32.dll");
 			}
 			catch(System.EntryPointNotFoundException e){
-				Sybase.PowerBuilder.PBRuntimeError.Throw( Sybase.PowerBuilder.RuntimeErrorCode.EntryPointNotFound, "GetWindowLongA");
+				Sybase.PowerBuilder.PBRuntimeError.Throw( Sybase.PowerBuilder.RuntimeErrorCode.BadFunctionSpecified, "GetWindowLongA");
 			}
 		}
 		return default(Sybase.PowerBuilder.PBLong);
@@ -191,7 +191,7 @@ public partial class c__w_tabtest : PBWindow {
 		_init();
 	}
 
-	[ PBEventToken((PBEventTokens)453) ]
+	[ PBEventToken(PBEventTokens.pbm_open) ]
 	[PBEvent("open")]
 	public override PBLong open() {
 		PBLong result = PBLong.DefaultValue;
@@ -203,7 +203,7 @@ public partial class c__w_tabtest : PBWindow {
 	}
 	
 	[PBEvent("resize")]
-	[PBEventToken((PBEventTokens)519)]
+	[PBEventToken(PBEventTokens.pbm_size)]
 	public override PBLong resize(Sybase.PowerBuilder.PBULong sizetype, Sybase.PowerBuilder.PBInt newwidth, Sybase.PowerBuilder.PBInt newheight) {
 		PBLong result = PBLong.DefaultValue;
 		this.st_8.X=new PBInt(8);
@@ -344,7 +344,7 @@ public partial class c__w_tabtest : PBWindow {
 	[PBFieldInfoCollection( new object[] {"Visible", false, typeof(Sybase.PowerBuilder.PBBoolean), "X", 933, typeof(Sybase.PowerBuilder.PBInt), "Y", 1728, typeof(Sybase.PowerBuilder.PBInt), "Width", 402, typeof(Sybase.PowerBuilder.PBInt), "Height", 112, typeof(Sybase.PowerBuilder.PBInt), "TabOrder", 60, typeof(Sybase.PowerBuilder.PBInt), "TextSize", -10, typeof(Sybase.PowerBuilder.PBInt), "Weight", 400, typeof(Sybase.PowerBuilder.PBInt), "FaceName", "Arial", typeof(Sybase.PowerBuilder.PBString), "Text", "导入...", typeof(Sybase.PowerBuilder.PBString), "FlatStyle", true, typeof(Sybase.PowerBuilder.PBBoolean)} )]
 	public class c__cb_3 : PBCommandButton {
 		
-		[ PBEventToken((PBEventTokens)8) ]
+		[ PBEventToken(PBEventTokens.pbm_bnclicked) ]
 		[PBEvent("clicked")]
 		public override PBLong clicked() {
 			PBLong result = PBLong.DefaultValue;	
@@ -430,7 +430,7 @@ public partial class c__w_tabtest : PBWindow {
 	[PBFieldInfoCollection( new object[] {"X", 69, typeof(Sybase.PowerBuilder.PBInt), "Y", 364, typeof(Sybase.PowerBuilder.PBInt), "Width", 402, typeof(Sybase.PowerBuilder.PBInt), "Height", 80, typeof(Sybase.PowerBuilder.PBInt), "TextSize", -10, typeof(Sybase.PowerBuilder.PBInt), "Weight", 400, typeof(Sybase.PowerBuilder.PBInt), "FaceName", "Arial", typeof(Sybase.PowerBuilder.PBString), "TextColor", 255, typeof(Sybase.PowerBuilder.PBInt), "BackColor", 67108864, typeof(Sybase.PowerBuilder.PBLong), "Text", "所有部门", typeof(Sybase.PowerBuilder.PBString)} )]
 	public class c__cbx_2 : PBCheckBox {
 		
-		[ PBEventToken((PBEventTokens)8) ]
+		[ PBEventToken(PBEventTokens.pbm_bnclicked) ]
 		[PBEvent("clicked")]
 		public override PBLong clicked() {
 			PBInt i = PBInt.DefaultValue;
@@ -528,7 +528,7 @@ public partial class c__w_tabtest : PBWindow {
 	[PBFieldInfoCollection( new object[] {"X", 489, typeof(Sybase.PowerBuilder.PBInt), "Y", 1984, typeof(Sybase.PowerBuilder.PBInt), "Width", 402, typeof(Sybase.PowerBuilder.PBInt), "Height", 112, typeof(Sybase.PowerBuilder.PBInt), "TabOrder", 50, typeof(Sybase.PowerBuilder.PBInt), "TextSize", -10, typeof(Sybase.PowerBuilder.PBInt), "Weight", 400, typeof(Sybase.PowerBuilder.PBInt), "FaceName", "Arial", typeof(Sybase.PowerBuilder.PBString), "Enabled", false, typeof(Sybase.PowerBuilder.PBBoolean), "Text", "导出...", typeof(Sybase.PowerBuilder.PBString), "FlatStyle", true, typeof(Sybase.PowerBuilder.PBBoolean)} )]
 	public class c__cb_2 : PBCommandButton {
 		
-		[ PBEventToken((PBEventTokens)8) ]
+		[ PBEventToken(PBEventTokens.pbm_bnclicked) ]
 		[PBEvent("clicked")]
 		public override PBLong clicked() {
 			PBLong ll_get = PBLong.DefaultValue;
@@ -1125,7 +1125,7 @@ public partial class c__w_tabtest : PBWindow {
 	public class c__cb_1 : PBCommandButton {
 		
 		[PBEvent("clicked")]
-		[ PBEventToken((PBEventTokens)8) ]
+		[ PBEventToken(PBEventTokens.pbm_bnclicked) ]
 		public override PBLong clicked() {
 			PBUnboundedStringArray lstr_line = new Sybase.PowerBuilder.PBUnboundedStringArray(PBString.DefaultValue);
 			PBString ls_hm = PBString.DefaultValue;

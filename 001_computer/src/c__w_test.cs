@@ -1,9 +1,10 @@
 using System;
 using Sybase.PowerBuilder;
 using Sybase.PowerBuilder.Web;
+using PBSystemFunctions = Sybase.PowerBuilder.Web.PBSystemFunctions;
 using Sybase.PowerBuilder.DB;
 
-[PBGroup("w_test", PBGroupType.Forms, "c:\\311\\vipanalyse.pbl", null)]
+[PBGroup("w_test", PBGroupType.Window, "c:\\311\\vipanalyse.pbl", null)]
 [PBFieldInfoCollection(new object[] {"Width", 2533, typeof(PBInt), "Height", 1732, typeof(PBInt), "TitleBar", true, typeof(PBBoolean), "Title", "Untitled", typeof(PBString), "ControlMenu", true, typeof(PBBoolean), "MinBox", true, typeof(PBBoolean), "MaxBox", true, typeof(PBBoolean), "Resizable", true, typeof(PBBoolean), "BackColor", 0x4000000, typeof(PBLong), "Icon", "AppIcon!", typeof(PBString), "Center", true, typeof(PBBoolean)})]
 public partial class c__w_test: PBWindow {
 	public c__cb_2 cb_2 = null;
@@ -56,7 +57,7 @@ public partial class c__w_test: PBWindow {
 			this.TabOrder = new PBInt(30);
 			this.TextSize = new PBInt(-12);
 			this.Weight = new PBInt(400);
-			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.Ansi);
+			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.ANSI);
 			this.FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			this.FontFamily = new PBFontFamilyValue(PBFontFamily.Swiss);
 			this.FaceName = new PBString("Tahoma");
@@ -96,7 +97,7 @@ public partial class c__w_test: PBWindow {
 			this.TabOrder = new PBInt(20);
 			this.TextSize = new PBInt(-12);
 			this.Weight = new PBInt(400);
-			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.Ansi);
+			this.FontCharSet = new PBFontCharSetValue(PBFontCharSet.ANSI);
 			this.FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			this.FontFamily = new PBFontFamilyValue(PBFontFamily.Swiss);
 			this.FaceName = new PBString("Tahoma");
@@ -120,7 +121,7 @@ public partial class c__w_test: PBWindow {
 			this.HScrollBar = new PBBoolean(true);
 			this.VScrollBar = new PBBoolean(true);
 			this.LiveScroll = new PBBoolean(true);
-			this.BorderStyle = new PBBorderStyleValue(PBBorderStyle.StyleLowered);
+			this.BorderStyle = new PBBorderStyleValue(PBBorderStyle.Lowered);
 			this.ID = "dw_1";
 			OnInitialUpdate();
 		}

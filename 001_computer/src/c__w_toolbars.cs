@@ -2,7 +2,7 @@ using Sybase.PowerBuilder;
 using Sybase.PowerBuilder.Web;
 
 [PBFieldInfoCollectionAttribute("X",850,typeof(Sybase.PowerBuilder.PBInt),"Y",468,typeof(Sybase.PowerBuilder.PBInt),"Width",933,typeof(Sybase.PowerBuilder.PBInt),"Height",724,typeof(Sybase.PowerBuilder.PBInt),"TitleBar",true,typeof(Sybase.PowerBuilder.PBBoolean),"Title","工具条",typeof(Sybase.PowerBuilder.PBString),"ControlMenu",true,typeof(Sybase.PowerBuilder.PBBoolean),"BackColor",12632256,typeof(Sybase.PowerBuilder.PBLong))]
-[PBGroupAttribute("w_toolbars",PBGroupType.window,@"c:\311\311.pbl",null)]
+[PBGroupAttribute("w_toolbars",PBGroupType.Window,@"c:\311\311.pbl",null)]
 public partial class c__w_toolbars : PBWindow
 {
 	public c__w_toolbars.c__rb_floating rb_floating=null;
@@ -26,7 +26,7 @@ public partial class c__w_toolbars : PBWindow
    }
 
 
-	[PBEventTokenAttribute(PBEventTokens.open)]
+	[PBEventTokenAttribute(PBEventTokens.pbm_open)]
 	[PBEventAttribute("open")]
 	public override Sybase.PowerBuilder.PBLong open(){
 		PBLong lTMO=PBLong.DefaultValue;
@@ -94,7 +94,7 @@ public partial class c__w_toolbars : PBWindow
 
 
 	[PBEventAttribute("key")]
-	[PBEventTokenAttribute(PBEventTokens.key)]
+	[PBEventTokenAttribute(PBEventTokens.pbm_keydown)]
 	public override Sybase.PowerBuilder.PBLong key(Sybase.PowerBuilder.PBKeyCodeValue key,Sybase.PowerBuilder.PBULong keyflags){
 		PBLong lTMO=PBLong.DefaultValue;
 		{
@@ -109,7 +109,7 @@ public partial class c__w_toolbars : PBWindow
 	[PBFieldInfoCollectionAttribute("X",160,typeof(Sybase.PowerBuilder.PBInt),"Y",492,typeof(Sybase.PowerBuilder.PBInt),"Width",265,typeof(Sybase.PowerBuilder.PBInt),"Height",72,typeof(Sybase.PowerBuilder.PBInt),"TextSize",-9,typeof(Sybase.PowerBuilder.PBInt),"Weight",400,typeof(Sybase.PowerBuilder.PBInt),"FaceName","宋体",typeof(Sybase.PowerBuilder.PBString),"TextColor",33554432,typeof(Sybase.PowerBuilder.PBLong),"BackColor",12632256,typeof(Sybase.PowerBuilder.PBLong),"Text","浮动",typeof(Sybase.PowerBuilder.PBString))]
 	public class c__rb_floating : PBRadioButton
 	{
-		[PBEventTokenAttribute(PBEventTokens.clicked)]
+		[PBEventTokenAttribute(PBEventTokens.pbm_bnclicked)]
 		[PBEventAttribute("clicked")]
 		public override Sybase.PowerBuilder.PBLong clicked(){
 			PBLong lTMO=PBLong.DefaultValue;
@@ -147,7 +147,7 @@ public partial class c__w_toolbars : PBWindow
 	public class c__rb_bottom : PBRadioButton
 	{
 		[PBEventAttribute("clicked")]
-		[PBEventTokenAttribute(PBEventTokens.clicked)]
+		[PBEventTokenAttribute(PBEventTokens.pbm_bnclicked)]
 		public override Sybase.PowerBuilder.PBLong clicked(){
 			PBLong lTMO=PBLong.DefaultValue;
 			((c__w_toolbars)(object)(this.Parent)).iw_window.ToolbarAlignment=new PBToolbarAlignmentValue(PBToolbarAlignment.AlignAtBottom);
@@ -184,7 +184,7 @@ public partial class c__w_toolbars : PBWindow
 	public class c__rb_right : PBRadioButton
 	{
 		[PBEventAttribute("clicked")]
-		[PBEventTokenAttribute(PBEventTokens.clicked)]
+		[PBEventTokenAttribute(PBEventTokens.pbm_bnclicked)]
 		public override Sybase.PowerBuilder.PBLong clicked(){
 			PBLong lTMO=PBLong.DefaultValue;
 			((c__w_toolbars)(object)(this.Parent)).iw_window.ToolbarAlignment=new PBToolbarAlignmentValue(PBToolbarAlignment.AlignAtRight);
@@ -221,7 +221,7 @@ public partial class c__w_toolbars : PBWindow
 	public class c__rb_top : PBRadioButton
 	{
 		[PBEventAttribute("clicked")]
-		[PBEventTokenAttribute(PBEventTokens.clicked)]
+		[PBEventTokenAttribute(PBEventTokens.pbm_bnclicked)]
 		public override Sybase.PowerBuilder.PBLong clicked(){
 			PBLong lTMO=PBLong.DefaultValue;
 			((c__w_toolbars)(object)(this.Parent)).iw_window.ToolbarAlignment=new PBToolbarAlignmentValue(PBToolbarAlignment.AlignAtTop);
@@ -258,7 +258,7 @@ public partial class c__w_toolbars : PBWindow
 	public class c__rb_left : PBRadioButton
 	{
 		[PBEventAttribute("clicked")]
-		[PBEventTokenAttribute(PBEventTokens.clicked)]
+		[PBEventTokenAttribute(PBEventTokens.pbm_bnclicked)]
 		public override Sybase.PowerBuilder.PBLong clicked(){
 			PBLong lTMO=PBLong.DefaultValue;
 			((c__w_toolbars)(object)(this.Parent)).iw_window.ToolbarAlignment=new PBToolbarAlignmentValue(PBToolbarAlignment.AlignAtLeft);
@@ -295,7 +295,7 @@ public partial class c__w_toolbars : PBWindow
 	public class c__cb_2 : PBCommandButton
 	{
 		[PBEventAttribute("clicked")]
-		[PBEventTokenAttribute(PBEventTokens.clicked)]
+		[PBEventTokenAttribute(PBEventTokens.pbm_bnclicked)]
 		public override Sybase.PowerBuilder.PBLong clicked(){
 			PBLong lTMO=PBLong.DefaultValue;
 			{
@@ -333,7 +333,7 @@ public partial class c__w_toolbars : PBWindow
 	[PBFieldInfoCollectionAttribute("X",617,typeof(Sybase.PowerBuilder.PBInt),"Y",76,typeof(Sybase.PowerBuilder.PBInt),"Width",247,typeof(Sybase.PowerBuilder.PBInt),"Height",100,typeof(Sybase.PowerBuilder.PBInt),"TabOrder",20,typeof(Sybase.PowerBuilder.PBInt),"TextSize",-9,typeof(Sybase.PowerBuilder.PBInt),"Weight",400,typeof(Sybase.PowerBuilder.PBInt),"FaceName","宋体",typeof(Sybase.PowerBuilder.PBString),"Text","隐藏",typeof(Sybase.PowerBuilder.PBString))]
 	public class c__cb_visible : PBCommandButton
 	{
-		[PBEventTokenAttribute(PBEventTokens.clicked)]
+		[PBEventTokenAttribute(PBEventTokens.pbm_bnclicked)]
 		[PBEventAttribute("clicked")]
 		public override Sybase.PowerBuilder.PBLong clicked(){
 			PBLong lTMO=PBLong.DefaultValue;
@@ -376,7 +376,7 @@ public partial class c__w_toolbars : PBWindow
 	public class c__cbx_showtips : PBCheckBox
 	{
 		[PBEventAttribute("clicked")]
-		[PBEventTokenAttribute(PBEventTokens.clicked)]
+		[PBEventTokenAttribute(PBEventTokens.pbm_bnclicked)]
 		public override Sybase.PowerBuilder.PBLong clicked(){
 			PBLong lTMO=PBLong.DefaultValue;
 			((c__w_toolbars)(object)(this.Parent)).iapp_application.ToolbarTips=base.Checked;
@@ -412,7 +412,7 @@ public partial class c__w_toolbars : PBWindow
 	[PBFieldInfoCollectionAttribute("X",539,typeof(Sybase.PowerBuilder.PBInt),"Y",432,typeof(Sybase.PowerBuilder.PBInt),"Width",334,typeof(Sybase.PowerBuilder.PBInt),"Height",72,typeof(Sybase.PowerBuilder.PBInt),"TextSize",-9,typeof(Sybase.PowerBuilder.PBInt),"Weight",400,typeof(Sybase.PowerBuilder.PBInt),"FaceName","宋体",typeof(Sybase.PowerBuilder.PBString),"TextColor",33554432,typeof(Sybase.PowerBuilder.PBLong),"BackColor",12632256,typeof(Sybase.PowerBuilder.PBLong),"Text","显示文本",typeof(Sybase.PowerBuilder.PBString))]
 	public class c__cbx_showtext : PBCheckBox
 	{
-		[PBEventTokenAttribute(PBEventTokens.clicked)]
+		[PBEventTokenAttribute(PBEventTokens.pbm_bnclicked)]
 		[PBEventAttribute("clicked")]
 		public override Sybase.PowerBuilder.PBLong clicked(){
 			PBLong lTMO=PBLong.DefaultValue;

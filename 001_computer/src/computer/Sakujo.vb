@@ -17,7 +17,7 @@ Public Class Sakujo
                 If a1 = System.Windows.Forms.DialogResult.Yes Then
                     cmd = New SqlCommand
                     cmd.Connection = cn
-                    cmd.CommandText = "delete from 機械区分 where 機械区分=" & Left(CmbSakujo.Text, InStr(1, CmbSakujo.Text, ".", CompareMethod.Text))
+                    cmd.CommandText = "delete from 機械区分 where 機械区分=" & Microsoft.VisualBasic.Left(CmbSakujo.Text, InStr(1, CmbSakujo.Text, ".", CompareMethod.Text))
                     cn.Open()
                     Try
                         cmd.ExecuteNonQuery()
@@ -43,7 +43,7 @@ Public Class Sakujo
                 If a1 = System.Windows.Forms.DialogResult.Yes Then
                     cmd = New SqlCommand
                     cmd.Connection = cn
-                    cmd.CommandText = "delete from 事象区分 where 事象区分=" & Left(CmbSakujo.Text, InStr(1, CmbSakujo.Text, ".", CompareMethod.Text))
+                    cmd.CommandText = "delete from 事象区分 where 事象区分=" & Microsoft.VisualBasic.Left(CmbSakujo.Text, InStr(1, CmbSakujo.Text, ".", CompareMethod.Text))
                     cn.Open()
                     Try
                         cmd.ExecuteNonQuery()
@@ -69,7 +69,7 @@ Public Class Sakujo
                 If a1 = System.Windows.Forms.DialogResult.Yes Then
                     cmd = New SqlCommand
                     cmd.Connection = cn
-                    cmd.CommandText = "delete from メーカー where メーカーコード=" & Left(CmbSakujo.Text, InStr(1, CmbSakujo.Text, ".", CompareMethod.Text))
+                    cmd.CommandText = "delete from メーカー where メーカーコード=" & Microsoft.VisualBasic.Left(CmbSakujo.Text, InStr(1, CmbSakujo.Text, ".", CompareMethod.Text))
                     cn.Open()
                     Try
                         cmd.ExecuteNonQuery()

@@ -1,6 +1,8 @@
 using System;
 using Sybase.PowerBuilder;
 using Sybase.PowerBuilder.Web;
+using PBSystemFunctions = Sybase.PowerBuilder.PBSystemFunctions;
+using PBDataStore = Sybase.PowerBuilder.Web.PBDataStore;
 
 namespace computer {
 ///<summary>
@@ -23,10 +25,10 @@ mle_1.Text = dw_2.of_getfilstr();
 	}	
 
 	///<summary>
-	///<para> [PBFunctionAttribute("wf_khpb", new string[] { }, PBModifier.Private, PBFunctionType.UserFunction)]</para>
+	///<para> [PBFunctionAttribute("wf_khpb", new string[] { }, PBModifier.Private, PBFunctionType.Function)]</para>
 	///<para>Invoke the wf_khpb function.</para>	
 	///</summary>
-	[PBFunction("wf_khpb", new string[] { }, PBModifier.Private, PBFunctionType.UserFunction)]
+	[PBFunction("wf_khpb", new string[] { }, PBModifier.Private, PBFunctionType.Function)]
 	public virtual PBInt wf_khpb() 
 	{
 		PBInt intReturn = PBInt.DefaultValue;
@@ -56,10 +58,10 @@ mle_1.Text = dw_2.of_getfilstr();
 	}	
 
 	///<summary>
-	///<para> [PBFunctionAttribute("wf_select", new string[] { }, PBModifier.Private, PBFunctionType.UserFunction)]</para>
+	///<para> [PBFunctionAttribute("wf_select", new string[] { }, PBModifier.Private, PBFunctionType.Function)]</para>
 	///<para>Invoke the wf_select function.</para>	
 	///</summary>
-	[PBFunction("wf_select", new string[] { }, PBModifier.Private, PBFunctionType.UserFunction)]
+	[PBFunction("wf_select", new string[] { }, PBModifier.Private, PBFunctionType.Function)]
 	public virtual void wf_select() 
 	{
 		PBInt l_pos2 = PBInt.DefaultValue;
@@ -100,12 +102,12 @@ mle_1.Text = dw_2.of_getfilstr();
 	}	
 
 	///<summary>
-	///<para> [PBFunctionAttribute("wf_getdwpropreties", new string[] { "datawindow", "ref datastore" }, PBModifier.Private, PBFunctionType.UserFunction)]</para>
+	///<para> [PBFunctionAttribute("wf_getdwpropreties", new string[] { "datawindow", "ref datastore" }, PBModifier.Private, PBFunctionType.Function)]</para>
 	///<para>Invoke the wf_getdwpropreties function.</para>	
 	///<para><paramref name="adw_dw"><para><attribute name="datatype">datawindow</attribute></para></paramref></para>
 	///<para><paramref name="ads_colpro"><para><attribute name="datatype">ref datastore</attribute></para></paramref></para>
 	///</summary>
-	[PBFunction("wf_getdwpropreties", new string[] { "datawindow", "ref datastore" }, PBModifier.Private, PBFunctionType.UserFunction)]
+	[PBFunction("wf_getdwpropreties", new string[] { "datawindow", "ref datastore" }, PBModifier.Private, PBFunctionType.Function)]
 	public virtual void wf_getdwpropreties_Sybase_PowerBuilder_Web_PBDataStore<T1>(PBDataWindow adw_dw, ref T1 ads_colpro) where T1 : PBDataStore 
 	{
 		PBLong l_pos = PBLong.DefaultValue;
@@ -146,7 +148,7 @@ mle_1.Text = dw_2.of_getfilstr();
 			}
 			s_objnames = PBSystemFunctions.Right(s_objnames, PBSystemFunctions.Len(s_objnames) - l_pos);
 		}
-		ads_colpro.SetSort(new PBString("ls_colcname A"));
+		ads_colpro.SetSort(new PBString("colcname A"));
 		ads_colpro.Sort();
 	}	
 
@@ -180,7 +182,7 @@ mle_1.Text = dw_2.of_getfilstr();
 	///<summary>
 	///<para>Handle the open event.</para>	
 	///</summary>
-	[PBEvent("open"), PBEventToken(PBEventTokens.OpenWithParm)]
+	[PBEvent("open"), PBEventToken(PBEventTokens.pbm_open)]
 	public override PBLong open() {
 		PBDataStore l_dds = null;
 		PBLong l_i = PBLong.DefaultValue;
@@ -244,11 +246,11 @@ OnInitialUpdate();}
 	///<summary>
 	///<para>Handle the clicked event.</para>	
 	///</summary>
-	[PBEvent("clicked"), PBEventToken(PBEventTokens.Clicked)]
+	[PBEvent("clicked"), PBEventToken(PBEventTokens.pbm_bnclicked)]
 	public override PBLong clicked() {
 		PBLong ll_ret = PBLong.DefaultValue;
 		ll_ret = base.clicked();
-		PBSystemFunctions.Close((PBWindow)Parent);
+		Sybase.PowerBuilder.Web.PBSystemFunctions.Close((PBWindow)Parent);
 		return new PBLong(0);	
 }
 
@@ -278,7 +280,7 @@ OnInitialUpdate();}
 	///<summary>
 	///<para>Handle the clicked event.</para>	
 	///</summary>
-	[PBEvent("clicked"), PBEventToken(PBEventTokens.Clicked)]
+	[PBEvent("clicked"), PBEventToken(PBEventTokens.pbm_bnclicked)]
 	public override PBLong clicked() {
 		PBLong ll_row = PBLong.DefaultValue;
 		PBLong ll_ret = PBLong.DefaultValue;
@@ -318,7 +320,7 @@ OnInitialUpdate();}
 	///<summary>
 	///<para>Handle the clicked event.</para>	
 	///</summary>
-	[PBEvent("clicked"), PBEventToken(PBEventTokens.Clicked)]
+	[PBEvent("clicked"), PBEventToken(PBEventTokens.pbm_bnclicked)]
 	public override PBLong clicked() {
 		PBLong ll_ret = PBLong.DefaultValue;
 		ll_ret = base.clicked();
@@ -328,11 +330,11 @@ OnInitialUpdate();}
 			{
 				((c__w_dwfilter)this.Parent).idw_dw.Filter();
 			}
-			PBSystemFunctions.Close((PBWindow)Parent);
+			Sybase.PowerBuilder.Web.PBSystemFunctions.Close((PBWindow)Parent);
 		}
 		else 
 		{
-			PBSystemFunctions.MessageBox(new PBString("提示"), new PBString("括号不正确，请注意检查过滤语句"));
+			Sybase.PowerBuilder.Web.PBSystemFunctions.MessageBox(new PBString("提示"), new PBString("括号不正确，请注意检查过滤语句"));
 		}
 		return new PBLong(0);	
 }
@@ -392,10 +394,10 @@ this.GetFocusEvent += new PBM_EventHandler(this.getfocus);
 OnInitialUpdate();}	
 
 	///<summary>
-	///<para> [PBEventAttribute("clicked"), PBEventToken(PBEventTokens.Clicked)]</para>
+	///<para> [PBEventAttribute("clicked"), PBEventToken(PBEventTokens.pbm_bnclicked)]</para>
 	///<para>Handle the clicked event.</para>	
 	///</summary>
-	[PBNoImplement, PBEvent("clicked"), PBEventToken(PBEventTokens.Clicked)]
+	[PBNoImplement, PBEvent("clicked"), PBEventToken(PBEventTokens.pbm_bnclicked)]
 	public virtual PBLong clicked() {
 		return PBLong.NullValue;
 }
@@ -406,7 +408,7 @@ OnInitialUpdate();}
 	///<para><paramref name="xpos"></paramref></para>
 	///<para><paramref name="ypos"></paramref></para>
 	///</summary>
-	[PBEvent("ue_mouseup"), PBEventToken(PBEventTokens.MouseMove)]
+	[PBEvent("ue_mouseup"), PBEventToken(PBEventTokens.mousemove)]
 	public virtual PBLong ue_mouseup(PBULong flags, PBInt xpos, PBInt ypos) 
 	{
 		((c__w_dwfilter)this.Parent).wf_select();
@@ -416,7 +418,7 @@ OnInitialUpdate();}
 	///<summary>
 	///<para>Handle the getfocus event.</para>	
 	///</summary>
-	[PBEvent("getfocus"), PBEventToken(PBEventTokens.FocusReceived)]
+	[PBEvent("getfocus"), PBEventToken(PBEventTokens.pbm_setfocus)]
 	public override PBLong getfocus() {
 		Text = ((c__w_dwfilter)this.Parent).dw_2.of_getfilstr();
 		return new PBLong(0);	
@@ -458,7 +460,7 @@ OnInitialUpdate();}
 	///<para><paramref name="row">Specifies the row number in which the pointer was when the mouse button was released. Row is 0 if the pointer was not over a row when the mouse button was released.</paramref></para>
 	///<para><paramref name="dwo">Contains information about the DataWindow object on which the event occurred.</paramref></para>
 	///</summary>
-	[PBEvent("clicked"), PBEventToken(PBEventTokens.DwnItemLeftButtonUp)]
+	[PBEvent("clicked"), PBEventToken(PBEventTokens.pbm_dwnlbuttonclk)]
 	public override PBLong clicked(PBInt xpos, PBInt ypos, PBLong row, PBDWObject dwo) 
 	{
 		PBString ls_tag = PBString.DefaultValue;

@@ -8,7 +8,7 @@ namespace computer {
 		[Sybase.PowerBuilder.PBFieldInfoCollection("X", 2386, typeof(Sybase.PowerBuilder.PBInt), "Y", 64, typeof(Sybase.PowerBuilder.PBInt), "TabOrder", 40, typeof(Sybase.PowerBuilder.PBInt), "TextSize", -10, typeof(Sybase.PowerBuilder.PBInt), "Text", "退出(&E)", typeof(Sybase.PowerBuilder.PBString))]
 		public class c__cb_3 : c__vu_cb_enter {
 			[Sybase.PowerBuilder.PBEvent("clicked")]
-			[Sybase.PowerBuilder.PBEventToken(Sybase.PowerBuilder.PBEventTokens.clicked)]
+			[Sybase.PowerBuilder.PBEventToken(Sybase.PowerBuilder.PBEventTokens.pbm_bnclicked)]
 			public override Sybase.PowerBuilder.PBLong clicked() {
 				Sybase.PowerBuilder.PBLong li_qd = Sybase.PowerBuilder.PBLong.DefaultValue;
 				li_qd = base.clicked();

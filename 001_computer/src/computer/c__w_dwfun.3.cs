@@ -8,7 +8,7 @@ namespace computer {
 		[Sybase.PowerBuilder.PBFieldInfoCollection("X", 1970, typeof(Sybase.PowerBuilder.PBInt), "Y", 64, typeof(Sybase.PowerBuilder.PBInt), "TabOrder", 30, typeof(Sybase.PowerBuilder.PBInt), "TextSize", -10, typeof(Sybase.PowerBuilder.PBInt), "Text", "删除(&D)", typeof(Sybase.PowerBuilder.PBString))]
 		public class c__cb_2 : c__vu_cb_enter {
 			[Sybase.PowerBuilder.PBEvent("clicked")]
-			[Sybase.PowerBuilder.PBEventToken(Sybase.PowerBuilder.PBEventTokens.clicked)]
+			[Sybase.PowerBuilder.PBEventToken(Sybase.PowerBuilder.PBEventTokens.pbm_bnclicked)]
 			public override Sybase.PowerBuilder.PBLong clicked() {
 				Sybase.PowerBuilder.PBLong ll_row = Sybase.PowerBuilder.PBLong.DefaultValue;
 				Sybase.PowerBuilder.PBLong li_qd = Sybase.PowerBuilder.PBLong.DefaultValue;

@@ -8,7 +8,7 @@ namespace computer {
 		[Sybase.PowerBuilder.PBFieldInfoCollection("X", 1554, typeof(Sybase.PowerBuilder.PBInt), "Y", 64, typeof(Sybase.PowerBuilder.PBInt), "TabOrder", 20, typeof(Sybase.PowerBuilder.PBInt), "TextSize", -10, typeof(Sybase.PowerBuilder.PBInt), "Text", "确定(&O)", typeof(Sybase.PowerBuilder.PBString))]
 		public class c__cb_1 : c__vu_cb_enter {
 			[Sybase.PowerBuilder.PBEvent("clicked")]
-			[Sybase.PowerBuilder.PBEventToken(Sybase.PowerBuilder.PBEventTokens.clicked)]
+			[Sybase.PowerBuilder.PBEventToken(Sybase.PowerBuilder.PBEventTokens.pbm_bnclicked)]
 			public override Sybase.PowerBuilder.PBLong clicked() {
 				Sybase.PowerBuilder.PBLong ll_count = Sybase.PowerBuilder.PBLong.DefaultValue;
 				Sybase.PowerBuilder.PBString ls_sortstr = Sybase.PowerBuilder.PBString.DefaultValue;

@@ -102,7 +102,7 @@ namespace computer {
 				[Sybase.PowerBuilder.PBFieldInfoCollection("Y", 36, typeof(Sybase.PowerBuilder.PBInt), "Width", 832, typeof(Sybase.PowerBuilder.PBInt), "Height", 616, typeof(Sybase.PowerBuilder.PBInt), "TabOrder", 20, typeof(Sybase.PowerBuilder.PBInt), "Title", "none", typeof(Sybase.PowerBuilder.PBString), "DataObject", "d_dwsort", typeof(Sybase.PowerBuilder.PBString), "VScrollBar", true, typeof(Sybase.PowerBuilder.PBBoolean), "LiveScroll", true, typeof(Sybase.PowerBuilder.PBBoolean))]
 				public class c__dw_sort1 : Sybase.PowerBuilder.Web.PBDataWindow {
 					[Sybase.PowerBuilder.PBEvent("clicked")]
-					[Sybase.PowerBuilder.PBEventToken(Sybase.PowerBuilder.PBEventTokens.clicked_dwn_iildw)]
+					[Sybase.PowerBuilder.PBEventToken(Sybase.PowerBuilder.PBEventTokens.pbm_dwnlbuttonclk)]
 					public override Sybase.PowerBuilder.PBLong clicked(Sybase.PowerBuilder.PBInt xpos, Sybase.PowerBuilder.PBInt ypos, Sybase.PowerBuilder.PBLong row, Sybase.PowerBuilder.PBDWObject dwo) {
 						Sybase.PowerBuilder.PBLong ll_count = Sybase.PowerBuilder.PBLong.DefaultValue;
 						// Place user code
@@ -167,7 +167,7 @@ namespace computer {
 				[Sybase.PowerBuilder.PBFieldInfoCollection("Y", 28, typeof(Sybase.PowerBuilder.PBInt), "Width", 827, typeof(Sybase.PowerBuilder.PBInt), "Height", 624, typeof(Sybase.PowerBuilder.PBInt), "TabOrder", 20, typeof(Sybase.PowerBuilder.PBInt), "Title", "none", typeof(Sybase.PowerBuilder.PBString), "DataObject", "d_dwsort", typeof(Sybase.PowerBuilder.PBString), "VScrollBar", true, typeof(Sybase.PowerBuilder.PBBoolean), "LiveScroll", true, typeof(Sybase.PowerBuilder.PBBoolean))]
 				public class c__dw_filter1 : Sybase.PowerBuilder.Web.PBDataWindow {
 					[Sybase.PowerBuilder.PBEvent("clicked")]
-					[Sybase.PowerBuilder.PBEventToken(Sybase.PowerBuilder.PBEventTokens.clicked_dwn_iildw)]
+					[Sybase.PowerBuilder.PBEventToken(Sybase.PowerBuilder.PBEventTokens.pbm_dwnlbuttonclk)]
 					public override Sybase.PowerBuilder.PBLong clicked(Sybase.PowerBuilder.PBInt xpos, Sybase.PowerBuilder.PBInt ypos, Sybase.PowerBuilder.PBLong row, Sybase.PowerBuilder.PBDWObject dwo) {
 						Sybase.PowerBuilder.PBString ls_field = Sybase.PowerBuilder.PBString.DefaultValue;
 						// Place user code
@@ -269,7 +269,7 @@ namespace computer {
 				[Sybase.PowerBuilder.PBFieldInfoCollection("Y", 32, typeof(Sybase.PowerBuilder.PBInt), "Width", 827, typeof(Sybase.PowerBuilder.PBInt), "Height", 624, typeof(Sybase.PowerBuilder.PBInt), "TabOrder", 40, typeof(Sybase.PowerBuilder.PBInt), "Title", "none", typeof(Sybase.PowerBuilder.PBString), "DataObject", "d_dwsort", typeof(Sybase.PowerBuilder.PBString), "LiveScroll", true, typeof(Sybase.PowerBuilder.PBBoolean))]
 				public class c__dw_find1 : Sybase.PowerBuilder.Web.PBDataWindow {
 					[Sybase.PowerBuilder.PBEvent("clicked")]
-					[Sybase.PowerBuilder.PBEventToken(Sybase.PowerBuilder.PBEventTokens.clicked_dwn_iildw)]
+					[Sybase.PowerBuilder.PBEventToken(Sybase.PowerBuilder.PBEventTokens.pbm_dwnlbuttonclk)]
 					public override Sybase.PowerBuilder.PBLong clicked(Sybase.PowerBuilder.PBInt xpos, Sybase.PowerBuilder.PBInt ypos, Sybase.PowerBuilder.PBLong row, Sybase.PowerBuilder.PBDWObject dwo) {
 						Sybase.PowerBuilder.PBString ls_field = Sybase.PowerBuilder.PBString.DefaultValue;
 						// Place user code

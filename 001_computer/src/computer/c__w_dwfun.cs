@@ -7,17 +7,17 @@ namespace computer {
 	[Sybase.PowerBuilder.PBGroup("w_dwfun", Sybase.PowerBuilder.PBGroupType.Window, @"c:\311\filter.pbl", null)]
 	[Sybase.PowerBuilder.PBFieldInfoCollection("Width", 2793, typeof(Sybase.PowerBuilder.PBInt), "Height", 840, typeof(Sybase.PowerBuilder.PBInt), "Border", false, typeof(Sybase.PowerBuilder.PBBoolean), "BackColor", 255, typeof(Sybase.PowerBuilder.PBInt), "Icon", "AppIcon!", typeof(Sybase.PowerBuilder.PBString), "Center", true, typeof(Sybase.PowerBuilder.PBBoolean))]
 	public partial class c__w_dwfun : Sybase.PowerBuilder.Web.PBWindow {
-		[Sybase.PowerBuilder.PBEventToken(Sybase.PowerBuilder.PBEventTokens.GetFocus)]
+		[Sybase.PowerBuilder.PBEventToken(Sybase.PowerBuilder.PBEventTokens.pbm_setfocus)]
 		[Sybase.PowerBuilder.PBEvent("getfocus")]
 		[Sybase.PowerBuilder.PBNoImplement]
 		public virtual Sybase.PowerBuilder.PBLong getfocus() {
 			return Sybase.PowerBuilder.PBLong.NullValue;
 		}
 		
-		[Sybase.PowerBuilder.PBEvent("lostfocus")]
-		[Sybase.PowerBuilder.PBEventToken(Sybase.PowerBuilder.PBEventTokens.Lost_Focus)]
+		[Sybase.PowerBuilder.PBEvent("losefocus")]
+		[Sybase.PowerBuilder.PBEventToken(Sybase.PowerBuilder.PBEventTokens.losefocus)]
 		[Sybase.PowerBuilder.PBNoImplement]
-		public virtual Sybase.PowerBuilder.PBLong lostfocus() {
+		public virtual Sybase.PowerBuilder.PBLong losefocus() {
 			return Sybase.PowerBuilder.PBLong.NullValue;
 		}
 		
@@ -31,11 +31,11 @@ namespace computer {
 			}
 		}
 		
-		[Sybase.PowerBuilder.PBFunction("wf_select", new string[] {}, Sybase.PowerBuilder.PBModifier.None, Sybase.PowerBuilder.PBFunctionType.User)]
+		[Sybase.PowerBuilder.PBFunction("wf_select", new string[] {}, Sybase.PowerBuilder.PBModifier.None, Sybase.PowerBuilder.PBFunctionType.Function)]
 		public virtual void wf_select() {
 		}
 		
-		[Sybase.PowerBuilder.PBFunction("wf_getdwpropreties", new string[] { "datawindow", "ref datastore" }, Sybase.PowerBuilder.PBModifier.None, Sybase.PowerBuilder.PBFunctionType.User)]
+		[Sybase.PowerBuilder.PBFunction("wf_getdwpropreties", new string[] { "datawindow", "ref datastore" }, Sybase.PowerBuilder.PBModifier.None, Sybase.PowerBuilder.PBFunctionType.Function)]
 		public virtual void wf_getdwpropreties_Sybase_PowerBuilder_Web_PBDataStore<T1>(Sybase.PowerBuilder.Web.PBDataWindow adw_dw, ref T1 ads_colpro) where T1 : Sybase.PowerBuilder.Web.PBDataStore {
 			Sybase.PowerBuilder.PBLong ll_find = Sybase.PowerBuilder.PBLong.DefaultValue;
 			Sybase.PowerBuilder.PBLong ll_newrow = Sybase.PowerBuilder.PBLong.DefaultValue;
@@ -76,7 +76,7 @@ namespace computer {
 			ads_colpro.Sort();
 		}
 		
-		[Sybase.PowerBuilder.PBFunction("wf_khpb", new string[] { "string" }, Sybase.PowerBuilder.PBModifier.None, Sybase.PowerBuilder.PBFunctionType.User)]
+		[Sybase.PowerBuilder.PBFunction("wf_khpb", new string[] { "string" }, Sybase.PowerBuilder.PBModifier.None, Sybase.PowerBuilder.PBFunctionType.Function)]
 		public virtual Sybase.PowerBuilder.PBInt wf_khpb(Sybase.PowerBuilder.PBString as_filstr) {
 			Sybase.PowerBuilder.PBInt i1 = Sybase.PowerBuilder.PBInt.DefaultValue;
 			Sybase.PowerBuilder.PBInt ls_count = Sybase.PowerBuilder.PBInt.DefaultValue;
@@ -175,7 +175,7 @@ namespace computer {
 		}
 		
 		[Sybase.PowerBuilder.PBEvent("open")]
-		[Sybase.PowerBuilder.PBEventToken(Sybase.PowerBuilder.PBEventTokens.Open)]
+		[Sybase.PowerBuilder.PBEventToken(Sybase.PowerBuilder.PBEventTokens.pbm_open)]
 		public override Sybase.PowerBuilder.PBLong open() {
 			Sybase.PowerBuilder.PBLong ll_find = Sybase.PowerBuilder.PBLong.DefaultValue;
 			Sybase.PowerBuilder.PBLong ll_count = Sybase.PowerBuilder.PBLong.DefaultValue;

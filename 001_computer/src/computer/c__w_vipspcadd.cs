@@ -277,7 +277,7 @@ namespace computer
                 this.FaceName=(PBString)"Tahoma";
                 this.TextColor=(PBLong)33554432;
                 this.Text=(PBString)"张三";
-                this.BorderStyle=new PBBorderStyleValue(PBBorderStyle.StyleLowered);
+                this.BorderStyle=new PBBorderStyleValue(PBBorderStyle.Lowered);
                 this.ID="sle_2";
                 OnInitialUpdate();
             }
@@ -342,7 +342,7 @@ namespace computer
                 this.TextColor=(PBLong)33554432;
                 this.Text=(PBString)"促销加赠积分";
                 this.DisplayOnly=(PBBoolean)true;
-                this.BorderStyle=new PBBorderStyleValue(PBBorderStyle.StyleLowered);
+                this.BorderStyle=new PBBorderStyleValue(PBBorderStyle.Lowered);
                 this.ID="sle_1";
                 OnInitialUpdate();
             }

@@ -164,16 +164,16 @@ namespace works {
     
     public c__dw_seek dw_seek = null;
     
-    [PBVariable(VariableTypeKind.InstanceVariable, "idw_data", null, "uw_query", null, null, PBModifier.DefaultAccess, "")]
+    [PBVariable(VariableTypeKind.Instance, "idw_data", null, "uw_query", null, null, PBModifier.DefaultAccess, "")]
     public PBDataWindow idw_data = null;
     
-    [PBVariable(VariableTypeKind.InstanceVariable, "ib_inprocess", null, "uw_query", null, null, PBModifier.DefaultAccess, "")]
+    [PBVariable(VariableTypeKind.Instance, "ib_inprocess", null, "uw_query", null, null, PBModifier.DefaultAccess, "")]
     public PBBoolean ib_inprocess = PBBoolean.DefaultValue;
     
-    [PBVariable(VariableTypeKind.InstanceVariable, "is_where", null, "uw_query", null, null, PBModifier.DefaultAccess, "")]
+    [PBVariable(VariableTypeKind.Instance, "is_where", null, "uw_query", null, null, PBModifier.DefaultAccess, "")]
     public PBString is_where = PBString.DefaultValue;
     
-    [PBVariable(VariableTypeKind.InstanceVariable, "is_oldsql", null, "uw_query", null, null, PBModifier.DefaultAccess, "")]
+    [PBVariable(VariableTypeKind.Instance, "is_oldsql", null, "uw_query", null, null, PBModifier.DefaultAccess, "")]
     public PBString is_oldsql = PBString.DefaultValue;
     
     [PBFieldInfoCollection("X", 2363, typeof(PBInt), "Y", 660, typeof(PBInt), "Width", 325, typeof(PBInt), "Height", 92, typeof(PBInt), "TabOrder", 50, typeof(PBInt), "Text", "退出", typeof(PBString), "Cancel", true, typeof(PBBoolean), "TextSize", -10, typeof(PBInt), "Weight", 400, typeof(PBInt), "FaceName", "宋体", typeof(PBString))]
@@ -196,7 +196,7 @@ namespace works {
         TextSize = new PBInt(-10);
         Weight = new PBInt(400);
         FaceName = new PBString("宋体");
-        FontCharSet = new PBFontCharSetValue(PBFontCharSet.ChineseCharSet);
+        FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
         FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
         ID = "cb_exit";
         ClickedEvent += new PBM_EventHandler(this.clicked);
@@ -377,7 +377,7 @@ namespace works {
         TextSize = new PBInt(-10);
         Weight = new PBInt(400);
         FaceName = new PBString("宋体");
-        FontCharSet = new PBFontCharSetValue(PBFontCharSet.ChineseCharSet);
+        FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
         FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
         ID = "cb_ok";
         ClickedEvent += new PBM_EventHandler(this.clicked);
@@ -408,7 +408,7 @@ namespace works {
         TextSize = new PBInt(-10);
         Weight = new PBInt(400);
         FaceName = new PBString("宋体");
-        FontCharSet = new PBFontCharSetValue(PBFontCharSet.ChineseCharSet);
+        FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
         FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
         ID = "cb_delete";
         ClickedEvent += new PBM_EventHandler(this.clicked);
@@ -440,7 +440,7 @@ namespace works {
         TextSize = new PBInt(-10);
         Weight = new PBInt(400);
         FaceName = new PBString("宋体");
-        FontCharSet = new PBFontCharSetValue(PBFontCharSet.ChineseCharSet);
+        FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
         FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
         ID = "cb_insert";
         ClickedEvent += new PBM_EventHandler(this.clicked);
@@ -733,7 +733,7 @@ namespace works {
         Height = new PBInt(636);
         TabOrder = new PBInt(10);
         DataObject = new PBString("d_retrieve");
-        BorderStyle = new PBBorderStyleValue(PBBorderStyle.StyleLowered);
+        BorderStyle = new PBBorderStyleValue(PBBorderStyle.Lowered);
         VScrollBar = new PBBoolean(true);
         LiveScroll = new PBBoolean(true);
         ID = "dw_seek";

@@ -63,11 +63,11 @@ public partial class c__w_error_trap : PBWindow {
 	    }
 	    catch (System.DllNotFoundException)
 	    {
-	      PBRuntimeError.Throw(RuntimeErrorCode.DllNotFoundException, new object[]{"ADVAPI32.DLL"});
+	      PBRuntimeError.Throw(RuntimeErrorCode.FunctionLoadFailed, new object[]{"ADVAPI32.DLL"});
 	    }
 	    catch (System.EntryPointNotFoundException)
 	    {
-	      PBRuntimeError.Throw(RuntimeErrorCode.EntryPointNotFoundException, new object[]{"GetUserNameA"});
+	      PBRuntimeError.Throw(RuntimeErrorCode.BadFunctionSpecified, new object[]{"GetUserNameA"});
 	    }
 	    return default(PBBoolean);
 	    
@@ -75,7 +75,7 @@ public partial class c__w_error_trap : PBWindow {
 	
 	[DllImport("ADVAPI32.DLL", EntryPoint="GetUserNameA", CharSet=CharSet.Ansi)]
 	public static extern short __PBExternal_getusernamea(StringBuilder name, ref uint len);
-	[PBFunction("fw_write2file", new string[] {"transaction","string","string","string"}, PBModifier.None, PBFunctionType.Local)]
+	[PBFunction("fw_write2file", new string[] {"transaction","string","string","string"}, PBModifier.None, PBFunctionType.Function)]
 	public virtual PBInt fw_write2file(PBTransaction as_sqlca, PBString as_sqltext_error, PBString as_userid, PBString as_appname)
 	{
 		PBLong ll_fileid = Sybase.PowerBuilder.PBLong.DefaultValue;
@@ -87,14 +87,14 @@ public partial class c__w_error_trap : PBWindow {
 		return new PBInt(1);
 	}
 
-	[PBFunction("fw_geterrortext", new string[] {"transaction","string","string","string"}, PBModifier.None, PBFunctionType.Local)]
+	[PBFunction("fw_geterrortext", new string[] {"transaction","string","string","string"}, PBModifier.None, PBFunctionType.Function)]
 	public virtual PBString fw_geterrortext(PBTransaction as_sqlca, PBString as_sqltext_error, PBString as_userid, PBString as_appname)
 	{
 		is_errortext = (new PBString(@"       日期时间 : ") + PBSystemFunctions.String((PBAny)PBSystemFunctions.Today(), new PBString(@"YYYY年M月D日")) + new PBString(@"     ") + PBSystemFunctions.String((PBAny)PBSystemFunctions.Now(), new PBString(@"h:mm:ss am/pm")) + (PBString)PBSystemFunctions.Char((PBAny)new PBInt(13)) + (PBString)PBSystemFunctions.Char((PBAny)new PBInt(10)) + new PBString(@"       错误代码 : ") + PBSystemFunctions.String((PBAny)c__computer.GetCurrentApplication().error.Number) + (PBString)PBSystemFunctions.Char((PBAny)new PBInt(13)) + (PBString)PBSystemFunctions.Char((PBAny)new PBInt(10)) + new PBString(@"       错误信息 : ") + c__computer.GetCurrentApplication().error.Text + (PBString)PBSystemFunctions.Char((PBAny)new PBInt(13)) + (PBString)PBSystemFunctions.Char((PBAny)new PBInt(10)) + new PBString(@"SQL语句错误代码 : ") + PBSystemFunctions.String((PBAny)as_sqlca.SQLCode) + (PBString)PBSystemFunctions.Char((PBAny)new PBInt(13)) + (PBString)PBSystemFunctions.Char((PBAny)new PBInt(10)) + new PBString(@" 数据库错误代码 : ") + PBSystemFunctions.String((PBAny)as_sqlca.SQLDBCode) + (PBString)PBSystemFunctions.Char((PBAny)new PBInt(13)) + (PBString)PBSystemFunctions.Char((PBAny)new PBInt(10)) + new PBString(@" 数据库错误信息 : ") + as_sqltext_error + (PBString)PBSystemFunctions.Char((PBAny)new PBInt(13)) + (PBString)PBSystemFunctions.Char((PBAny)new PBInt(10)) + new PBString(@"      窗口/菜单 : ") + c__computer.GetCurrentApplication().error.WindowMenu + (PBString)PBSystemFunctions.Char((PBAny)new PBInt(13)) + (PBString)PBSystemFunctions.Char((PBAny)new PBInt(10)) + new PBString(@"           对象 : ") + c__computer.GetCurrentApplication().error.Object + (PBString)PBSystemFunctions.Char((PBAny)new PBInt(13)) + (PBString)PBSystemFunctions.Char((PBAny)new PBInt(10)) + new PBString(@"      事件/函数 : ") + c__computer.GetCurrentApplication().error.ObjectEvent + (PBString)PBSystemFunctions.Char((PBAny)new PBInt(13)) + (PBString)PBSystemFunctions.Char((PBAny)new PBInt(10)) + new PBString(@"           行号 : ") + PBSystemFunctions.String((PBAny)c__computer.GetCurrentApplication().error.Line) + (PBString)PBSystemFunctions.Char((PBAny)new PBInt(13)) + (PBString)PBSystemFunctions.Char((PBAny)new PBInt(10)) + new PBString(@"     应用程序名 : ") + PBSystemFunctions.Upper(as_appname) + (PBString)PBSystemFunctions.Char((PBAny)new PBInt(13)) + (PBString)PBSystemFunctions.Char((PBAny)new PBInt(10)) + new PBString(@"       数据库名 : ") + PBSystemFunctions.Lower(as_sqlca.Database) + (PBString)PBSystemFunctions.Char((PBAny)new PBInt(13)) + (PBString)PBSystemFunctions.Char((PBAny)new PBInt(10)) + new PBString(@"       服务器名 : ") + PBSystemFunctions.Upper(as_sqlca.ServerName) + (PBString)PBSystemFunctions.Char((PBAny)new PBInt(13)) + (PBString)PBSystemFunctions.Char((PBAny)new PBInt(10)) + new PBString(@"         用户名 : ") + PBSystemFunctions.Upper(as_userid) + (PBString)PBSystemFunctions.Char((PBAny)new PBInt(13)) + (PBString)PBSystemFunctions.Char((PBAny)new PBInt(10)) + (PBString)PBSystemFunctions.Char((PBAny)new PBInt(13)) + (PBString)PBSystemFunctions.Char((PBAny)new PBInt(10)) + new PBString(@"        **********************************************") + (PBString)PBSystemFunctions.Char((PBAny)new PBInt(13)) + (PBString)PBSystemFunctions.Char((PBAny)new PBInt(10)) + (PBString)PBSystemFunctions.Char((PBAny)new PBInt(13)) + (PBString)PBSystemFunctions.Char((PBAny)new PBInt(10)));
 		return is_errortext;
 	}
 
-	[PBFunction("c", new string[] {}, PBModifier.None, PBFunctionType.Local)]
+	[PBFunction("c", new string[] {}, PBModifier.None, PBFunctionType.Function)]
 	public virtual PBInt c()
 	{
 		PBInt ll_user32_Height = Sybase.PowerBuilder.PBInt.DefaultValue;
@@ -109,8 +109,8 @@ public partial class c__w_error_trap : PBWindow {
 		if (PBSystemFunctions.GetEnvironment(ref env) == new PBInt(-1)) {
 			return new PBInt(-1);
 		}
-		ll_user32_Height = PBSystemFunctions.PixelsToUnits((PBInt)env.ScreenHeight, new PBConvertTypeValue(PBConvertType.YPixels));
-		ll_user32_width = PBSystemFunctions.PixelsToUnits((PBInt)env.ScreenWidth, new PBConvertTypeValue(PBConvertType.XPixels));
+		ll_user32_Height = PBSystemFunctions.PixelsToUnits((PBInt)env.ScreenHeight, new PBConvertTypeValue(PBConvertType.YPixelsToUnits));
+		ll_user32_width = PBSystemFunctions.PixelsToUnits((PBInt)env.ScreenWidth, new PBConvertTypeValue(PBConvertType.XPixelsToUnits));
 		if (ll_user32_Height <= new PBInt(0) || ll_user32_width <= new PBInt(0)) {
 			return new PBInt(-1);
 		}
@@ -153,7 +153,7 @@ public partial class c__w_error_trap : PBWindow {
 
 	
 	[PBEvent("open")]
-	[PBEventToken(PBEventTokens.open)]
+	[PBEventToken(PBEventTokens.pbm_open)]
 	public override PBLong open()
 	 	{
 		PBString ls_userid = Sybase.PowerBuilder.PBString.DefaultValue;
@@ -307,7 +307,7 @@ public partial class c__w_error_trap : PBWindow {
 		
 		
 		[PBEvent("clicked")]
-		[PBEventToken(PBEventTokens.clicked)]
+		[PBEventToken(PBEventTokens.pbm_bnclicked)]
 		public override PBLong clicked()
 		{
 		 
@@ -363,7 +363,7 @@ public partial class c__w_error_trap : PBWindow {
 			TabOrder = new PBInt(50);
 			TextSize = new PBInt(-9);
 			Weight = new PBInt(400);
-			FontCharSet = new PBFontCharSetValue(PBFontCharSet.ChineseCharSet);
+			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
 			FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			FaceName = new PBString(@"宋体");
 			Text = new PBString(@"&E-Mail...");
@@ -395,7 +395,7 @@ public partial class c__w_error_trap : PBWindow {
 		
 		
 		[PBEvent("clicked")]
-		[PBEventToken(PBEventTokens.clicked)]
+		[PBEventToken(PBEventTokens.pbm_bnclicked)]
 		public override PBLong clicked()
 		{
 			PBLong ll_job = Sybase.PowerBuilder.PBLong.DefaultValue;
@@ -423,7 +423,7 @@ public partial class c__w_error_trap : PBWindow {
 			TabOrder = new PBInt(40);
 			TextSize = new PBInt(-9);
 			Weight = new PBInt(400);
-			FontCharSet = new PBFontCharSetValue(PBFontCharSet.ChineseCharSet);
+			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
 			FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			FaceName = new PBString(@"宋体");
 			Text = new PBString(@"打印(&P)");
@@ -455,7 +455,7 @@ public partial class c__w_error_trap : PBWindow {
 		
 		
 		[PBEvent("clicked")]
-		[PBEventToken(PBEventTokens.clicked)]
+		[PBEventToken(PBEventTokens.pbm_bnclicked)]
 		public override PBLong clicked()
 		{
 			//close the window
@@ -471,7 +471,7 @@ public partial class c__w_error_trap : PBWindow {
 			TabOrder = new PBInt(30);
 			TextSize = new PBInt(-9);
 			Weight = new PBInt(400);
-			FontCharSet = new PBFontCharSetValue(PBFontCharSet.ChineseCharSet);
+			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
 			FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			FaceName = new PBString(@"宋体");
 			Text = new PBString(@"继续(&C)");
@@ -502,7 +502,7 @@ public partial class c__w_error_trap : PBWindow {
 		
 		
 		[PBEvent("clicked")]
-		[PBEventToken(PBEventTokens.clicked)]
+		[PBEventToken(PBEventTokens.pbm_bnclicked)]
 		public override PBLong clicked()
 		{
 			//停止数据库链接退出
@@ -521,7 +521,7 @@ public partial class c__w_error_trap : PBWindow {
 			TabOrder = new PBInt(20);
 			TextSize = new PBInt(-9);
 			Weight = new PBInt(400);
-			FontCharSet = new PBFontCharSetValue(PBFontCharSet.ChineseCharSet);
+			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
 			FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			FaceName = new PBString(@"宋体");
 			Text = new PBString(@"关闭(&Q)");
@@ -568,7 +568,7 @@ public partial class c__w_error_trap : PBWindow {
 		}
 		
 		
-		[PBEventToken(PBEventTokens.rbuttondown)]
+		[PBEventToken(PBEventTokens.pbm_dwnrbuttondown)]
 		[PBEvent("rbuttondown")]
 		public override PBLong rbuttondown(PBInt xpos, PBInt ypos, PBLong row, PBDWObject dwo)
 		{
@@ -579,7 +579,7 @@ public partial class c__w_error_trap : PBWindow {
 
 
 		
-		[PBEventToken(PBEventTokens.clicked)]
+		[PBEventToken(PBEventTokens.pbm_dwnlbuttonclk)]
 		[PBEvent("clicked")]
 		public override PBLong clicked(PBInt xpos, PBInt ypos, PBLong row, PBDWObject dwo)
 		{
@@ -597,7 +597,7 @@ public partial class c__w_error_trap : PBWindow {
 		}
 
 		
-		[PBEventToken(PBEventTokens.scrollvertical)]
+		[PBEventToken(PBEventTokens.pbm_dwnvscroll)]
 		[PBEvent("scrollvertical")]
 		public override PBLong scrollvertical(PBLong scrollpos)
 		{
@@ -607,7 +607,7 @@ public partial class c__w_error_trap : PBWindow {
 
 
 		
-		[PBEventToken(PBEventTokens.getfocus)]
+		[PBEventToken(PBEventTokens.pbm_setfocus)]
 		[PBEvent("getfocus")]
 		public override PBLong getfocus()
 		{
@@ -673,7 +673,7 @@ public partial class c__w_error_trap : PBWindow {
 			TabOrder = new PBInt(60);
 			TextSize = new PBInt(-9);
 			Weight = new PBInt(400);
-			FontCharSet = new PBFontCharSetValue(PBFontCharSet.ChineseCharSet);
+			FontCharSet = new PBFontCharSetValue(PBFontCharSet.GB2312);
 			FontPitch = new PBFontPitchValue(PBFontPitch.Variable);
 			FaceName = new PBString(@"宋体");
 			TextColor = new PBLong(33554432);

@@ -1,0 +1,188 @@
+// Stand-in for the PowerBuilder .NET runtime: the transaction object and embedded SQL (PBSQL) through
+// ADO.NET (System.Data.SqlClient). Which database a transaction reaches is a setting, not code: the
+// connection string named after its ServerName (gyfront, gyback, lgfront, lgback), or for ODBC the DSN
+// of its DBParm ConnectString, or its Database, taken from PBSQL.ConnectionStrings, which starts as the
+// <connectionStrings> of the host program's .config file. "{LogID}" and "{LogPass}" in it stand for the
+// transaction's LogID and LogPass. Without a connection string Start fails with SQLCode -1.
+// A statement's host variables become parameters @p0, @p1 ... between the statement's pieces; the SQL
+// text itself is used as written. SQLCode: 0 done, 100 no row, -1 error (SQLDBCode, SQLErrText).
+using System;
+using System.Collections.Generic;
+using System.Configuration;
+using System.Data;
+using System.Data.SqlClient;
+using System.Linq;
+using System.Text;
+using System.Text.RegularExpressions;
+
+namespace Sybase.PowerBuilder
+{
+    public class PBTransaction : PBPowerObject
+    {
+        public PBString DBMS { get; set; } = "";
+        public PBString Database { get; set; } = "";
+        public PBString LogID { get; set; } = "";
+        public PBString LogPass { get; set; } = "";
+        public PBString ServerName { get; set; } = "";
+        public PBString UserID { get; set; } = "";
+        public PBString DBPass { get; set; } = "";
+        public PBString Lock { get; set; } = "";
+        public PBString DBParm { get; set; } = "";
+        public PBBoolean AutoCommit { get; set; }
+        public PBLong SQLCode { get; set; }
+        public PBLong SQLDBCode { get; set; }
+        public PBLong SQLNRows { get; set; }
+        public PBString SQLErrText { get; set; } = "";
+        public PBString SQLReturnData { get; set; } = "";
+        internal SqlConnection Connection;
+        internal SqlTransaction Tx;
+    }
+}
+
+namespace Sybase.PowerBuilder.DB
+{
+    public enum DBFetchDirection { Next, First, Prior, Last }
+    public class DBOutputVarInfo { public readonly bool Indicator; public DBOutputVarInfo(bool indicator) { Indicator = indicator; } }
+
+    /// <summary>An embedded SQL statement: its pieces around the host variables, and for SELECT/FETCH its outputs.</summary>
+    public class DBStatement
+    {
+        public readonly string[] Parts;
+        public IPBValue[] Inputs;
+        public readonly DBOutputVarInfo[] Outputs;
+        public readonly DBFetchDirection Direction;
+        public DBStatement(string[] parts, IPBValue[] inputs) { Parts = parts; Inputs = inputs; }
+        public DBStatement(DBStatement st, DBOutputVarInfo[] outputs) { Parts = st.Parts; Inputs = st.Inputs; Outputs = outputs; }
+        public DBStatement(DBOutputVarInfo[] outputs, DBFetchDirection direction) { Outputs = outputs; Direction = direction; }
+    }
+    /// <summary>A declared procedure (or cursor): Execute runs it, Fetch reads its rows, Close ends it.</summary>
+    public class DBProc
+    {
+        public readonly string Name;
+        public readonly DBStatement Statement;
+        public readonly PBTransaction Transaction;
+        public IPBValue[] InputVars { get => Statement.Inputs; set => Statement.Inputs = value; }
+        internal List<object[]> Rows; internal int Next;
+        public DBProc(string name, string[] parts, IPBValue[] inputs, PBTransaction transaction) { Name = name; Statement = new DBStatement(parts, inputs); Transaction = transaction; }
+    }
+
+    public static class PBSQL
+    {
+        /// <summary>Connection strings by ServerName, DSN or Database; starts as the program's .config connectionStrings.</summary>
+        public static readonly Dictionary<string, string> ConnectionStrings =
+            ConfigurationManager.ConnectionStrings.Cast<ConnectionStringSettings>().ToDictionary(c => c.Name, c => c.ConnectionString, StringComparer.OrdinalIgnoreCase);
+
+        static void Result(PBTransaction t, int code, string text = "", int dbcode = 0, int rows = 0)
+        { t.SQLCode = code; t.SQLErrText = text; t.SQLDBCode = dbcode; t.SQLNRows = rows; }
+        static bool Fail(PBTransaction t, Exception e)
+        {
+            if (!(e is SqlException || e is InvalidOperationException || e is ArgumentException)) return false;
+            Result(t, -1, e.Message, (e as SqlException)?.Number ?? -1);
+            return true;
+        }
+        static string Key(PBTransaction t)
+        {
+            var dsn = Regex.Match(t.DBParm.Value ?? "", @"DSN=([^;']+)", RegexOptions.IgnoreCase);
+            return !string.IsNullOrEmpty(t.ServerName.Value) ? t.ServerName.Value : dsn.Success ? dsn.Groups[1].Value : t.Database.Value;
+        }
+
+        public static void Start(object rt, PBTransaction t, PBBoolean freeDBLibraries)
+        {
+            if (t.Connection != null) { Result(t, -1, "Transaction already connected"); return; }
+            if (!ConnectionStrings.TryGetValue(Key(t) ?? "", out var cs)) { Result(t, -1, "No database is set up for " + Key(t)); return; }
+            try
+            {
+                var c = new SqlConnection(cs.Replace("{LogID}", t.LogID.Value).Replace("{LogPass}", t.LogPass.Value));
+                c.Open();
+                t.Connection = c;
+                if (!(bool)t.AutoCommit) t.Tx = c.BeginTransaction();
+                Result(t, 0);
+            }
+            catch (Exception e) when (Fail(t, e)) { }
+        }
+        public static void Stop(object rt, PBTransaction t)
+        {
+            if (t.Connection == null) { Result(t, -1, "Transaction not connected"); return; }
+            try { t.Tx?.Commit(); Result(t, 0); } catch (Exception e) when (Fail(t, e)) { }
+            t.Connection.Dispose(); t.Connection = null; t.Tx = null;
+        }
+        public static void Commit(object rt, PBTransaction t) => EndTx(t, true);
+        public static void Rollback(object rt, PBTransaction t) => EndTx(t, false);
+        static void EndTx(PBTransaction t, bool commit)
+        {
+            if (t.Connection == null) { Result(t, -1, "Transaction not connected"); return; }
+            try
+            {
+                if (t.Tx != null) { if (commit) t.Tx.Commit(); else t.Tx.Rollback(); t.Tx = t.Connection.BeginTransaction(); }
+                Result(t, 0);
+            }
+            catch (Exception e) when (Fail(t, e)) { }
+        }
+
+        static SqlCommand Command(PBTransaction t, DBStatement st, IPBValue[] inputs)
+        {
+            var cmd = new SqlCommand { Connection = t.Connection, Transaction = t.Tx };
+            var sql = new StringBuilder(st.Parts[0]);
+            inputs = inputs ?? st.Inputs ?? new IPBValue[0];
+            for (int i = 1; i < st.Parts.Length; i++)
+            {
+                sql.Append("@p" + (i - 1)).Append(st.Parts[i]);
+                cmd.Parameters.AddWithValue("@p" + (i - 1), i - 1 < inputs.Length ? PBValues.Unwrap(inputs[i - 1]) ?? DBNull.Value : DBNull.Value);
+            }
+            cmd.CommandText = sql.ToString();
+            return cmd;
+        }
+        static List<object[]> Read(SqlCommand cmd)
+        {
+            var rows = new List<object[]>();
+            using (var r = cmd.ExecuteReader())
+                do while (r.Read()) { var row = new object[r.FieldCount]; r.GetValues(row); rows.Add(row); } while (rows.Count == 0 && r.NextResult());
+            return rows;
+        }
+        static void Into(object[] row, PBDataType[] types, IPBValue[] outputs)
+        {
+            for (int i = 0; i < outputs.Length && i < row.Length; i++) outputs[i] = PBValues.FromObject(row[i], i < types.Length ? types[i] : PBDataType.String);
+        }
+
+        /// <summary>SELECT ... INTO: the row goes into outputs (replaced in place); no row gives SQLCode 100, several -1.</summary>
+        public static void Select(object rt, DBStatement st, IPBValue[] inputs, IPBValue[] outputs, PBDataType[] types, PBTransaction t)
+        {
+            if (t.Connection == null) { Result(t, -1, "Transaction not connected"); return; }
+            try
+            {
+                var rows = Read(Command(t, st, inputs));
+                if (rows.Count == 0) { Result(t, 100); return; }
+                if (rows.Count > 1) { Result(t, -1, "Select returned more than one row"); return; }
+                Into(rows[0], types, outputs);
+                Result(t, 0, rows: rows.Count);
+            }
+            catch (Exception e) when (Fail(t, e)) { }
+        }
+        public static void Insert(object rt, DBStatement st, IPBValue[] inputs, PBTransaction t) => NonQuery(st, inputs, t);
+        public static void Update(object rt, DBStatement st, IPBValue[] inputs, PBTransaction t) => NonQuery(st, inputs, t);
+        public static void Delete(object rt, DBStatement st, IPBValue[] inputs, PBTransaction t) => NonQuery(st, inputs, t);
+        static void NonQuery(DBStatement st, IPBValue[] inputs, PBTransaction t)
+        {
+            if (t.Connection == null) { Result(t, -1, "Transaction not connected"); return; }
+            try { int n = Command(t, st, inputs).ExecuteNonQuery(); Result(t, n == 0 ? 100 : 0, rows: Math.Max(0, n)); }
+            catch (Exception e) when (Fail(t, e)) { }
+        }
+        /// <summary>Runs the procedure; its result rows wait for Fetch.</summary>
+        public static void Execute(object rt, DBProc p)
+        {
+            var t = p.Transaction;
+            if (t.Connection == null) { Result(t, -1, "Transaction not connected"); return; }
+            try { p.Rows = Read(Command(t, p.Statement, null)); p.Next = 0; Result(t, 0); }
+            catch (Exception e) when (Fail(t, e)) { }
+        }
+        public static void Fetch(object rt, DBProc p, DBStatement st, PBDataType[] types, IPBValue[] outputs)
+        {
+            var t = p.Transaction;
+            if (p.Rows == null) { Result(t, -1, "Procedure not executed"); return; }
+            if (p.Next >= p.Rows.Count) { Result(t, 100); return; }
+            Into(p.Rows[p.Next++], types, outputs);
+            Result(t, 0, rows: 1);
+        }
+        public static void Close(object rt, DBProc p) { p.Rows = null; Result(p.Transaction, 0); }
+    }
+}
