@@ -30,7 +30,7 @@ public partial class c__w_filter : PBWindow
 			ldt_time = PBSystemFunctions.LeftTrim(PBSystemFunctions.Mid(al_string, li_pos + 1));
 		}
 		else
-			if (PBSystemFunctions.IsTime(al_string))
+			if ( ! PBSystemFunctions.IsTime(al_string))
 			{
 				ldt_date = al_string;
 				ldt_time = PBSystemFunctions.String(PBSystemFunctions.Time(""));
@@ -58,7 +58,7 @@ public partial class c__w_filter : PBWindow
 			ldt_time = PBSystemFunctions.LeftTrim(PBSystemFunctions.Mid(al_string, li_pos + 1));
 		}
 		else
-			if (PBSystemFunctions.IsTime(al_string))
+			if ( ! PBSystemFunctions.IsTime(al_string))
 			{
 				ldt_date = al_string;
 				ldt_time = PBSystemFunctions.String(PBSystemFunctions.Time(""));

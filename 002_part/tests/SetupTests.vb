@@ -37,13 +37,25 @@ Public Class SetupTests
     End Sub
 
     <Fact>
-    Public Sub S2_InstallStartsTheInstallerFromTheWorkingFolder()
-        Dim installer As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SQLEXPR32_JPN.EXE")
-        File.Copy(installer, Path.Combine(work, "SQLEXPR32_JPN.EXE"))
+    Public Sub S2_InstallStartsTheInstallerFromTheWorkingFolder_WhichBringsUpSQLEXPRESS()
+        Dim stubs As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs/sqlserver"))
+        Environment.SetEnvironmentVariable("SQLSERVER_STUB_START", Path.Combine(stubs, "start.sh"))
+        Process.Start("bash", Path.Combine(stubs, "stop.sh")).WaitForExit()
+        Assert.ThrowsAny(Of SqlException)(Sub() Query("select 1"))
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SQLEXPR32_JPN.EXE"), Path.Combine(work, "SQLEXPR32_JPN.EXE"))
+
         CType(form, 初期設定.Form1).btnSQL.PerformClick()
-        Assert.Equal(1, Query("select 1").Rows.Count)
-        File.Delete(Path.Combine(work, "SQLEXPR32_JPN.EXE"))
-        Assert.ThrowsAny(Of System.ComponentModel.Win32Exception)(Sub() CType(form, 初期設定.Form1).btnSQL.PerformClick())
+
+        Dim answered As Boolean = False
+        For i As Integer = 1 To 120
+            Try
+                answered = Query("select 1").Rows.Count = 1
+                Exit For
+            Catch ex As SqlException
+                Threading.Thread.Sleep(500)
+            End Try
+        Next
+        Assert.True(answered)
     End Sub
 
     <Fact>

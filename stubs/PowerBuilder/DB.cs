@@ -2,8 +2,9 @@
 // ADO.NET (System.Data.SqlClient). Which database a transaction reaches is a setting, not code: the
 // connection string named after its ServerName (gyfront, gyback, lgfront, lgback), or for ODBC the DSN
 // of its DBParm ConnectString, or its Database, taken from PBSQL.ConnectionStrings, which starts as the
-// <connectionStrings> of the host program's .config file. "{LogID}" and "{LogPass}" in it stand for the
-// transaction's LogID and LogPass. Without a connection string Start fails with SQLCode -1.
+// <connectionStrings> of the host program's .config file. "{LogID}" and "{LogPass}" in its User ID and
+// Password stand for the transaction's LogID and LogPass. Without a connection string Start fails with
+// SQLCode -1. The session's end (PBSession.Run) disconnects what is still connected, rolling back.
 // A statement's host variables become parameters @p0, @p1 ... between the statement's pieces; the SQL
 // text itself is used as written. SQLCode: 0 done, 100 no row, -1 error (SQLDBCode, SQLErrText).
 using System;
@@ -92,9 +93,11 @@ namespace Sybase.PowerBuilder.DB
             if (!ConnectionStrings.TryGetValue(Key(t) ?? "", out var cs)) { Result(t, -1, "No database is set up for " + Key(t)); return; }
             try
             {
-                var c = new SqlConnection(cs.Replace("{LogID}", t.LogID.Value).Replace("{LogPass}", t.LogPass.Value));
+                var b = new SqlConnectionStringBuilder(cs);
+                b.UserID = b.UserID.Replace("{LogID}", t.LogID.Value); b.Password = b.Password.Replace("{LogPass}", t.LogPass.Value);
+                var c = new SqlConnection(b.ConnectionString);
                 c.Open();
-                t.Connection = c;
+                t.Connection = c; Connected.Add(t);
                 if (!(bool)t.AutoCommit) t.Tx = c.BeginTransaction();
                 Result(t, 0);
             }
@@ -104,7 +107,14 @@ namespace Sybase.PowerBuilder.DB
         {
             if (t.Connection == null) { Result(t, -1, "Transaction not connected"); return; }
             try { t.Tx?.Commit(); Result(t, 0); } catch (Exception e) when (Fail(t, e)) { }
-            t.Connection.Dispose(); t.Connection = null; t.Tx = null;
+            t.Connection.Dispose(); t.Connection = null; t.Tx = null; Connected.Remove(t);
+        }
+        /// <summary>The end of the session: what is still connected is disconnected, its transaction rolled back.</summary>
+        static readonly HashSet<PBTransaction> Connected = new HashSet<PBTransaction>();
+        public static void DisconnectAll()
+        {
+            foreach (var t in Connected) { t.Connection.Dispose(); t.Connection = null; t.Tx = null; }
+            Connected.Clear();
         }
         public static void Commit(object rt, PBTransaction t) => EndTx(t, true);
         public static void Rollback(object rt, PBTransaction t) => EndTx(t, false);

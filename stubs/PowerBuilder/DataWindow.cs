@@ -1,13 +1,12 @@
 // Stand-in for the PowerBuilder .NET runtime: the DataWindow (PBDataWindow, the DataStores of both
-// namespaces, PBDataWindowChild, PBDWObject) over an in-memory row model: named, typed columns
-// (DWColumn), rows with their status (DWRow) in the primary, filter and delete buffers, the current
-// row and column, selection, code tables, and the properties that Modify sets and Describe reads.
-// Working now: InsertRow, DeleteRow, SetItem, GetItem*, RowCount and the counts, GetRow/SetRow/
-// ScrollToRow (with the rowfocus events), SetColumn, SetText/AcceptText (itemchanged), Reset, RowsCopy,
-// RowsMove, SelectRow, Sort on column names, SaveAs, ImportFile (tab-separated), GetFullState/SetFullState.
-// Not yet (a later helper): DataObject definitions (columns, SELECT), Retrieve and Update through SQL,
-// filter/find expressions, Evaluate in Describe; until then Retrieve and Update return -1, Filter keeps
-// every row and Find finds none. A DataWindow without a definition gets a column on its first SetItem.
+// namespaces, PBDataWindowChild, PBDWObject and the Object.* dot notation) over a plain row model: the
+// definition's columns (DWColumn) and other objects (DataWindowSyntax.cs), rows with their status (DWRow) in
+// the primary, filter and delete buffers, the current row and column, selection and code tables.
+// Here: rows and items, current row/column and its events, editing (SetText/AcceptText with itemchanged),
+// filter, sort and Find with DataWindow expressions (DataWindowExpr.cs), computed fields, GetChild,
+// SaveAs (Text and CSV tab/comma-separated GBK text; Excel as an XML Spreadsheet 2003 file), ImportFile
+// (tab-separated GBK text), Print (the report as text to the host), GetFullState/SetFullState.
+// A DataWindow without a definition gets a column on its first SetItem.
 using System;
 using System.Collections.Generic;
 using System.Globalization;
@@ -18,14 +17,6 @@ using System.Text.RegularExpressions;
 
 namespace Sybase.PowerBuilder
 {
-    public class DWColumn
-    {
-        public string Name, DbName;
-        public PBDataType Type;
-        /// <summary>Code table (display value, data value) set by SetValue.</summary>
-        public List<KeyValuePair<string, string>> Values = new List<KeyValuePair<string, string>>();
-        public DWColumn(string name, PBDataType type) { Name = name; Type = type; }
-    }
     public enum DWRowStatus { NotModified, DataModified, New, NewModified }
     public class DWRow
     {
@@ -34,6 +25,7 @@ namespace Sybase.PowerBuilder
         public bool Selected;
         public DWRow(int n) { Values = new IPBValue[n]; Original = new IPBValue[n]; }
         public DWRow Copy() => new DWRow(0) { Values = (IPBValue[])Values.Clone(), Original = (IPBValue[])Original.Clone(), Status = Status };
+        public void RemoveAt(int i) { Values = Values.Where((v, k) => k != i).ToArray(); Original = Original.Where((v, k) => k != i).ToArray(); }
     }
 
     /// <summary>Dot notation on a DataWindow (dw.Object.datawindow.column.count, dw.Object.col[row]).</summary>
@@ -48,7 +40,7 @@ namespace Sybase.PowerBuilder
         public PBAny this[PBString name]
         {
             get => this[name, true];
-            set => dw.Modify(Join(name) + "='" + PBValues.ToPBString(value.Value).Value + "'");
+            set => dw.Modify(Join(name) + "=" + DWSyntax.Quote(PBValues.ToPBString(value.Value).Value));
         }
         public PBAny this[PBString column, PBLong buffer, PBUnboundedLongArray rows]
         {
@@ -76,7 +68,7 @@ namespace Sybase.PowerBuilder.Web
 {
     public class PBDataStore : Sybase.PowerBuilder.PBDataStore { }
 
-    public class PBDataWindow : PBDragObject
+    public partial class PBDataWindow : PBDragObject
     {
         // ---- the model ----
         public List<DWColumn> Columns { get; private set; } = new List<DWColumn>();
@@ -89,7 +81,18 @@ namespace Sybase.PowerBuilder.Web
         PBString dataObject = "";
         public PBTransaction Transaction { get; private set; }
 
-        public PBString DataObject { get => dataObject; set { dataObject = value; Columns = new List<DWColumn>(); props.Clear(); Reset(); } }
+        /// <summary>Setting it loads the DataObject's definition (DataWindowSyntax.cs) and drops the rows.</summary>
+        public PBString DataObject
+        {
+            get => dataObject;
+            set
+            {
+                dataObject = value; Clear();
+                if (string.IsNullOrEmpty(value.Value)) return;
+                var syntax = DWSyntax.Find(value.Value);
+                if (syntax != null) ApplySyntax(syntax); else Console.Error.WriteLine("[DataWindow] no DataObject " + value.Value);
+            }
+        }
         public PBString Title { get; set; }
         public PBBoolean HScrollBar { get; set; }
         public PBBoolean VScrollBar { get; set; }
@@ -101,10 +104,11 @@ namespace Sybase.PowerBuilder.Web
         public int ColumnCount => Columns.Count;
 
         List<DWRow> Buffer(PBDWBuffer b) => b == PBDWBuffer.Delete ? Deleted : b == PBDWBuffer.Filter ? Filtered : Primary;
-        /// <summary>The column by name or by number (1-based); null when there is none.</summary>
+        /// <summary>The column by name, "#n" or number (1-based); null when there is none.</summary>
         public DWColumn Column(object col)
         {
             object c = PBValues.Unwrap(col);
+            if (c == null) return null;
             if (c is string s) return Columns.FirstOrDefault(k => k.Name.Equals(s.Trim(), StringComparison.OrdinalIgnoreCase))
                 ?? (s.StartsWith("#") && int.TryParse(s.Substring(1), out int n) ? Column(n) : null);
             int i = (int)PBValues.ToDouble(c);
@@ -116,18 +120,59 @@ namespace Sybase.PowerBuilder.Web
             var t = value is IPBValue p && !(value is PBAny) ? PBValues.DataTypeOf(p.GetType()) : v is string ? PBDataType.String : v is DateTime ? PBDataType.DateTime : v == null ? PBDataType.String : PBDataType.Double;
             if (t == PBDataType.Int || t == PBDataType.UInt || t == PBDataType.ULong) t = PBDataType.Long;
             var c = new DWColumn(name, t);
-            Columns.Add(c);
+            Columns.Add(c); Objects.Add(c);
             foreach (var r in Primary.Concat(Filtered).Concat(Deleted)) { Array.Resize(ref r.Values, Columns.Count); Array.Resize(ref r.Original, Columns.Count); }
             return c;
         }
-        DWRow NewRow() => new DWRow(Columns.Count) { Status = DWRowStatus.New };
-        /// <summary>The value of a cell (null when the row or column does not exist).</summary>
+        DWRow NewRow()
+        {
+            var r = new DWRow(Columns.Count) { Status = DWRowStatus.New };
+            for (int i = 0; i < Columns.Count; i++) if (Columns[i].Attr("initial") is string init) r.Values[i] = PBValues.FromObject(init, Columns[i].Type);
+            return r;
+        }
+        /// <summary>The value of a cell, or of a computed field on that row (null when the row or column does not exist).</summary>
         public IPBValue Item(long row, object col, PBDWBuffer buffer = PBDWBuffer.Primary, bool original = false)
         {
             var rows = Buffer(buffer); var c = Column(col);
-            if (c == null || row < 1 || row > rows.Count) return null;
+            if (row < 1 || row > rows.Count) return null;
+            if (c == null)
+            {
+                var name = PBValues.Unwrap(col) as string;
+                if (FindObject(name)?.Kind != "compute") return null;
+                var v = ComputeValue(name, new DWScope(this, rows, (int)row - 1));
+                return PBValues.FromObject(v, v is string ? PBDataType.String : v is DateTime ? PBDataType.DateTime : PBDataType.Double);
+            }
             int i = Columns.IndexOf(c);
             return (original ? rows[(int)row - 1].Original[i] : rows[(int)row - 1].Values[i]) ?? PBValues.FromObject(null, c.Type);
+        }
+        /// <summary>A compute object's value on a row (null when it has no valid expression).</summary>
+        public object ComputeValue(string name, DWScope s)
+        {
+            try { return FindObject(name)?.Expression(this).Eval(s); } catch (FormatException) { return null; }
+        }
+        /// <summary>The first and last index of the rows of group level around index (all rows when there is no such group).</summary>
+        public (int, int) GroupRange(List<DWRow> rows, int index, int level)
+        {
+            if (level < 1 || level > Groups.Count || index < 0 || index >= rows.Count) return (0, rows.Count - 1);
+            var keys = Groups.Take(level).SelectMany(g => g).Select(k => DWExpr.Parse(k, this)).ToList();
+            Func<int, string> key = i => string.Join("\u0001", keys.Select(k => DWExpr.Str(k.Eval(this, rows, i)) ?? "\u0002"));
+            string me = key(index);
+            int a = index, b = index;
+            while (a > 0 && key(a - 1) == me) a--;
+            while (b < rows.Count - 1 && key(b + 1) == me) b++;
+            return (a, b);
+        }
+        /// <summary>The display value of a column's value on a row: its code table, or its dddw child's display column.</summary>
+        public string LookUpDisplay(string col, List<DWRow> rows, int index)
+        {
+            var c = Column(col);
+            string v = index >= 0 && index < rows.Count ? DWExpr.Str(DWExpr.Val(rows[index].Values[Columns.IndexOf(c)])) : null;
+            if (v == null) return "";
+            foreach (var kv in c.Values) if (kv.Value == v) return kv.Key;
+            if (children.TryGetValue(c.Name, out var ch) && ch.Column(c.Attr("dddw.datacolumn")) is DWColumn data && ch.Column(c.Attr("dddw.displaycolumn")) is DWColumn disp)
+                foreach (var r in ch.Primary)
+                    if (DWExpr.Str(DWExpr.Val(r.Values[ch.Columns.IndexOf(data)])) == v) return DWExpr.Str(DWExpr.Val(r.Values[ch.Columns.IndexOf(disp)])) ?? "";
+            return v;
         }
 
         // ---- rows ----
@@ -135,7 +180,7 @@ namespace Sybase.PowerBuilder.Web
         public PBLong FilteredCount() => Filtered.Count;
         public PBLong DeletedCount() => Deleted.Count;
         public PBLong ModifiedCount() => Primary.Concat(Filtered).Count(r => r.Status == DWRowStatus.DataModified || r.Status == DWRowStatus.NewModified);
-        /// <summary>Inserts an empty row before row (0: at the end); returns its number.</summary>
+        /// <summary>Inserts an empty row (initial values) before row (0: at the end); returns its number.</summary>
         public PBLong InsertRow(PBLong row)
         {
             int at = row.Value <= 0 || row.Value > Primary.Count ? Primary.Count : row.Value - 1;
@@ -163,7 +208,7 @@ namespace Sybase.PowerBuilder.Web
         public PBInt SetItem(PBLong row, PBAny col, PBAny value)
         {
             var c = Column(col);
-            if (c == null && col.Value is PBString name && !props.ContainsKey("datawindow.table.select")) c = AddColumn(name.Value, value.Value);
+            if (c == null && col.Value is PBString name && !defined) c = AddColumn(name.Value, value.Value);
             if (c == null || row.Value < 1 || row.Value > Primary.Count) return -1;
             var r = Primary[row.Value - 1];
             r.Values[Columns.IndexOf(c)] = PBValues.FromObject(value.Value, c.Type);
@@ -215,8 +260,15 @@ namespace Sybase.PowerBuilder.Web
         }
         /// <summary>Makes a row current, clamped to the rows there are (0 or a huge number: the first or the last).</summary>
         public PBInt ScrollToRow(PBLong row) => Primary.Count == 0 ? (PBInt)(-1) : SetRow(Math.Max(1, Math.Min(Primary.Count, row.Value)));
-        public PBInt ScrollNextPage() => 1;
-        public PBInt ScrollPriorPage() => 1;
+        /// <summary>A page is DWExpr.RowsPerPage rows: the current row moves a page (rowfocuschanged, scrollvertical).</summary>
+        public PBInt ScrollNextPage() => ScrollPage(DWExpr.RowsPerPage);
+        public PBInt ScrollPriorPage() => ScrollPage(-DWExpr.RowsPerPage);
+        PBInt ScrollPage(int by)
+        {
+            var r = ScrollToRow(currentRow + by);
+            Raise("scrollvertical", new PBLong((currentRow - 1) / DWExpr.RowsPerPage * DWExpr.RowsPerPage * (int.TryParse(DescribeOne("datawindow.detail.height"), out int h) ? h : 0)));
+            return r;
+        }
         public PBInt GetColumn() => currentColumn;
         public PBString GetColumnName() => Column(currentColumn)?.Name ?? "";
         public PBInt SetColumn(PBAny col) { var c = Column(col.Value); if (c == null) return -1; currentColumn = Columns.IndexOf(c) + 1; pendingText = null; return 1; }
@@ -231,22 +283,31 @@ namespace Sybase.PowerBuilder.Web
         /// <summary>Puts text in the edit of the current cell (AcceptText applies it).</summary>
         public PBInt SetText(PBString text) { pendingText = text.Value; return 1; }
         public PBString GetText() => pendingText ?? GetItemString(currentRow, currentColumn).Value ?? "";
-        /// <summary>Applies the edit text: itemchanged (1 rejects, with itemerror; 2 keeps the old value), then SetItem.</summary>
+        bool inItemChanged;
+        /// <summary>Applies the edit text (a display value of the column's code table becomes its data value):
+        /// itemchanged (1 rejects, with itemerror; 2 keeps the old value), then SetItem. Called while itemchanged
+        /// runs, it stores the text without raising itemchanged again.</summary>
         public PBInt AcceptText()
         {
             if (pendingText == null || currentRow < 1) return 1;
-            var c = Column(currentColumn); string text = pendingText; pendingText = null;
-            if (c == null) return -1;
+            var c = Column(currentColumn); string text = pendingText;
+            if (c == null) { pendingText = null; return -1; }
+            foreach (var kv in c.Values) if (kv.Key == text) { text = kv.Value; break; }
+            if (inItemChanged) { pendingText = null; SetItem(currentRow, c.Name, text); return 1; }
             var dwo = new PBDWObject(this, c.Name);
-            object r = Raise("itemchanged", new PBLong(currentRow), dwo, new PBString(text));
+            object r;
+            inItemChanged = true;
+            try { r = Raise("itemchanged", new PBLong(currentRow), dwo, new PBString(text)); } finally { inItemChanged = false; pendingText = null; }
             int rv = r is PBLong l ? l.Value : 0;
             if (rv == 1) { Raise("itemerror", new PBLong(currentRow), dwo, new PBString(text)); return -1; }
             if (rv == 0) SetItem(currentRow, c.Name, text);
             return 1;
         }
         public PBInt SetRowFocusIndicator(PBRowFocusIndValue how) => 1;
+        /// <summary>In print preview (datawindow.print.preview=yes), where page() is the page of the current row.</summary>
+        public bool InPreview => props.TryGetValue("datawindow.print.preview", out var p) && p.Equals("yes", StringComparison.OrdinalIgnoreCase);
 
-        // ---- code tables ----
+        // ---- code tables and child DataWindows ----
         public PBInt SetValue(PBAny col, PBInt index, PBString value)
         {
             var c = Column(col.Value); if (c == null || value.Null) return -1;
@@ -261,141 +322,181 @@ namespace Sybase.PowerBuilder.Web
             return c == null || index.Value < 1 || index.Value > c.Values.Count ? PBString.NullValue : c.Values[index.Value - 1].Key + "\t" + c.Values[index.Value - 1].Value;
         }
         public PBInt ClearValues(PBAny col) { var c = Column(col.Value); if (c == null) return -1; c.Values.Clear(); return 1; }
+        /// <summary>The child DataWindow of a dddw column (its dddw.name DataObject); -1 for another column.</summary>
+        public PBInt GetChild(PBString column, ref PBDataWindowChild child)
+        {
+            var c = Column(column.Value);
+            if (c == null) return -1;
+            if (!children.TryGetValue(c.Name, out var ch))
+            {
+                children[c.Name] = ch = new PBDataWindowChild();
+                if (c.Attr("dddw.name") is string d) ch.DataObject = d;
+            }
+            child = ch; return 1;
+        }
 
-        // ---- sorting and filtering ----
-        public PBInt SetSort(PBString spec) { props["datawindow.table.sort"] = spec.Value ?? ""; return 1; }
-        /// <summary>Sorts the primary buffer by the "column A|D, ..." specification of SetSort.</summary>
+        // ---- sorting, filtering, finding ----
+        public PBInt SetSort(PBString spec)
+        {
+            if (spec.Null) return -1;
+            try { SortKeys(spec.Value); } catch (FormatException) { return -1; }
+            props["datawindow.table.sort"] = spec.Value; return 1;
+        }
+        List<(DWExpr key, bool desc)> SortKeys(string spec) =>
+            DWSyntax.Split((spec ?? "").Replace(",", " , ")).Aggregate(new List<List<string>> { new List<string>() }, (l, w) => { if (w == ",") l.Add(new List<string>()); else l.Last().Add(w); return l; })
+                .Where(k => k.Count > 0).Select(k =>
+                {
+                    bool dir = k.Count > 1 && Regex.IsMatch(k.Last(), "^[AaDd]$");
+                    return (DWExpr.Parse(string.Join(" ", dir ? k.Take(k.Count - 1) : k), this), dir && k.Last().Equals("D", StringComparison.OrdinalIgnoreCase));
+                }).ToList();
+        /// <summary>Sorts the primary buffer (stably) by the SetSort specification "expr A|D, ...".</summary>
         public PBInt Sort()
         {
             props.TryGetValue("datawindow.table.sort", out var spec);
-            var keys = (spec ?? "").Split(',').Select(k => k.Trim().Split(' ')).Where(k => k[0].Length > 0)
-                .Select(k => (col: Column(k[0]), desc: k.Length > 1 && k[k.Length - 1].StartsWith("D", StringComparison.OrdinalIgnoreCase))).ToList();
-            if (keys.Any(k => k.col == null)) return -1;
-            var sorted = Primary.OrderBy(r => 0);
+            List<(DWExpr key, bool desc)> keys;
+            try { keys = SortKeys(spec); } catch (FormatException) { return -1; }
+            var all = Primary;
+            var order = Enumerable.Range(0, all.Count).OrderBy(i => 0);
             foreach (var k in keys)
             {
-                int i = Columns.IndexOf(k.col);
-                Func<DWRow, object> key = r => PBValues.Unwrap(r.Values[i]);
-                sorted = k.desc ? sorted.ThenByDescending(key, Comparer.Instance) : sorted.ThenBy(key, Comparer.Instance);
+                var vals = Enumerable.Range(0, all.Count).Select(i => k.key.Eval(this, all, i)).ToList();
+                order = k.desc ? order.ThenByDescending(i => vals[i], ValueOrder.Instance) : order.ThenBy(i => vals[i], ValueOrder.Instance);
             }
-            Primary = sorted.ToList();
+            var cur = currentRow >= 1 && currentRow <= all.Count ? all[currentRow - 1] : null;
+            Primary = order.Select(i => all[i]).ToList();
+            if (cur != null) currentRow = Primary.IndexOf(cur) + 1;
             return 1;
         }
-        class Comparer : IComparer<object>
+        sealed class ValueOrder : IComparer<object>
         {
-            public static readonly Comparer Instance = new Comparer();
+            public static readonly ValueOrder Instance = new ValueOrder();
             public int Compare(object a, object b) => a == null ? (b == null ? 0 : -1) : b == null ? 1
-                : (bool)PBValues.Compare(a, b, c => c < 0) ? -1 : (bool)PBValues.Compare(a, b, c => c > 0) ? 1 : 0;
+                : a is string || b is string ? string.CompareOrdinal(DWExpr.Str(a), DWExpr.Str(b))
+                : a is DateTime da && b is DateTime db ? da.CompareTo(db) : PBValues.ToDouble(a).CompareTo(PBValues.ToDouble(b));
         }
-        public PBInt SetFilter(PBString expr) { props["datawindow.table.filter"] = expr.Value ?? ""; return 1; }
-        /// <summary>Applies the filter: rows of the filter buffer come back; expressions are not evaluated yet (every row passes).</summary>
-        public PBInt Filter() { Primary.AddRange(Filtered); Filtered.Clear(); return 1; }
-        /// <summary>The first row from start to end matching the expression: expressions are not evaluated yet, so 0.</summary>
-        public PBLong Find(PBString expr, PBLong start, PBLong end) => 0;
+        public PBInt SetFilter(PBString expr)
+        {
+            if (expr.Null) return -1;
+            if (expr.Value.Trim().Length > 0) try { DWExpr.Parse(expr.Value, this); } catch (FormatException) { return -1; }
+            props["datawindow.table.filter"] = expr.Value; return 1;
+        }
+        DWExpr FilterExpr() => props.TryGetValue("datawindow.table.filter", out var f) && f.Trim().Length > 0 && f != "?" ? DWExpr.Parse(f, this) : null;
+        /// <summary>Applies the filter to the rows of the primary and filter buffers (rows kept in their order, those
+        /// coming back from the filter buffer at the end); the focus goes to row 1 (rowfocuschanged when that is another row).</summary>
+        public PBInt Filter()
+        {
+            DWExpr e;
+            try { e = FilterExpr(); } catch (FormatException) { return -1; }
+            var cur = currentRow >= 1 && currentRow <= Primary.Count ? Primary[currentRow - 1] : null;
+            var all = Primary.Concat(Filtered).ToList();
+            var keep = Enumerable.Range(0, all.Count).Select(i => e == null || DWExpr.IsTrue(e.Eval(this, all, i))).ToList();
+            Primary = all.Where((r, i) => keep[i]).ToList();
+            Filtered.Clear(); Filtered.AddRange(all.Where((r, i) => !keep[i]));
+            currentRow = Primary.Count > 0 ? 1 : 0;
+            if (currentRow == 1 && Primary[0] != cur) Raise("rowfocuschanged", new PBLong(1));
+            return 1;
+        }
+        /// <summary>The first row from start to end (backwards when start > end) where the expression is true; 0 for none, -1 for a bad expression.</summary>
+        public PBLong Find(PBString expr, PBLong start, PBLong end)
+        {
+            DWExpr e;
+            try { e = DWExpr.Parse(expr.Value, this); } catch (FormatException) { return -1; }
+            int a = Math.Max(1, start.Value), b = Math.Min(Primary.Count, end.Value);
+            if (start.Value > end.Value) { for (int i = Math.Min(start.Value, Primary.Count); i >= Math.Max(1, end.Value); i--) if (DWExpr.IsTrue(e.Eval(this, Primary, i - 1))) return i; }
+            else for (int i = a; i <= b; i++) if (DWExpr.IsTrue(e.Eval(this, Primary, i - 1))) return i;
+            return 0;
+        }
+        /// <summary>Groups and their computed fields are worked out when read, so there is nothing to recalculate.</summary>
         public PBInt GroupCalc() => 1;
 
-        // ---- Describe / Modify ----
-        /// <summary>Answers each attribute of the request (separated by blanks), one per line: "!" when unknown.</summary>
-        public PBString Describe(PBString request) =>
-            string.Join("\n", Regex.Matches(request.Value ?? "", @"\S*\([^)]*\)\S*|\S+").Cast<Match>().Select(m => DescribeOne(m.Value)));
-        string DescribeOne(string attr)
-        {
-            string a = attr.ToLowerInvariant();
-            if (a == "datawindow.column.count") return Columns.Count.ToString();
-            if (a == "datawindow.objects") return string.Join("\t", Columns.Select(c => c.Name));
-            if (props.TryGetValue(attr, out var v)) return v;
-            int dot = attr.IndexOf('.');
-            var c = dot > 0 ? Column(attr.Substring(0, dot)) : null;
-            if (c == null) return "!";
-            switch (a.Substring(dot + 1))
-            {
-                case "name": return c.Name;
-                case "type": return "column";
-                case "id": return (Columns.IndexOf(c) + 1).ToString();
-                case "dbname": return c.DbName ?? c.Name;
-                case "coltype": return c.Type == PBDataType.String ? "char(255)" : c.Type == PBDataType.Long ? "long" : c.Type.ToString().ToLowerInvariant();
-                case "values": return string.Join("/", c.Values.Select(kv => kv.Key + "\t" + kv.Value));
-            }
-            return props.TryGetValue(c.Name + attr.Substring(dot), out v) ? v : "?";
-        }
-        /// <summary>Stores each attribute=value of the request (values may be quoted) for Describe; returns "" on success.</summary>
-        public PBString Modify(PBString request)
-        {
-            foreach (Match m in Regex.Matches(request.Value ?? "", @"([^\s=]+)\s*=\s*('(?:[^'~]|~.)*'|""(?:[^""~]|~.)*""|\S+)"))
-            {
-                string v = m.Groups[2].Value;
-                if (v.Length >= 2 && (v[0] == '\'' || v[0] == '"')) v = v.Substring(1, v.Length - 2);
-                string key = m.Groups[1].Value;
-                var c = key.StartsWith("#") ? Column(key.Substring(0, key.IndexOf('.') > 0 ? key.IndexOf('.') : key.Length)) : null;
-                props[c != null ? c.Name + key.Substring(key.IndexOf('.')) : key] = v;
-            }
-            return "";
-        }
-        public PBString GetSQLSelect() => props.TryGetValue("datawindow.table.select", out var s) ? s : "";
-        public PBInt SetSQLSelect(PBString sql) { props["datawindow.table.select"] = sql.Value ?? ""; return 1; }
-        /// <summary>Keeps the syntax for Describe("datawindow.syntax"); building columns from it is not done yet.</summary>
-        public PBInt Create(PBString syntax) { props["datawindow.syntax"] = syntax.Value ?? ""; return 1; }
-        public PBInt GetChild(PBString column, ref PBDataWindowChild child)
-        {
-            if (!children.TryGetValue(column.Value ?? "", out var c)) children[column.Value ?? ""] = c = new PBDataWindowChild();
-            child = c; return 1;
-        }
-
-        // ---- database (through the transaction: not yet) ----
-        public PBInt SetTransObject(PBTransaction t) { Transaction = t; return 1; }
-        public PBLong Retrieve(params PBAny[] args) => -1;
-        public PBInt Update() => -1;
-        public PBInt Update(PBBoolean accept, PBBoolean resetFlags) => -1;
-
         // ---- state, files, printing ----
-        static readonly Dictionary<string, PBDataWindow> states = new Dictionary<string, PBDataWindow>();
-        /// <summary>The DataWindow's state as a blob (valid in this process).</summary>
+        static readonly Dictionary<string, (string dataObject, string syntax, List<DWRow>[] rows)> states = new Dictionary<string, (string, string, List<DWRow>[])>();
+        /// <summary>The DataWindow's definition and rows as a blob (valid in this process).</summary>
         public PBLong GetFullState(ref PBBlob blob)
         {
-            var copy = new PBDataWindow { dataObject = dataObject, Columns = Columns.ToList() };
-            foreach (var kv in props) copy.props[kv.Key] = kv.Value;
-            copy.Primary.AddRange(Primary.Select(r => r.Copy())); copy.Filtered.AddRange(Filtered.Select(r => r.Copy())); copy.Deleted.AddRange(Deleted.Select(r => r.Copy()));
             string key = Guid.NewGuid().ToString();
-            states[key] = copy;
+            states[key] = (dataObject.Value, Syntax(), new[] { Primary, Filtered, Deleted }.Select(b => b.Select(r => r.Copy()).ToList()).ToArray());
             blob = new PBBlob(Encoding.ASCII.GetBytes(key));
             return blob.Value.Length;
         }
         public PBLong SetFullState(PBBlob blob)
         {
             if (blob.Null || !states.TryGetValue(Encoding.ASCII.GetString(blob.Value), out var s)) return -1;
-            dataObject = s.dataObject; Columns = s.Columns.ToList();
-            props.Clear(); foreach (var kv in s.props) props[kv.Key] = kv.Value;
-            Reset();
-            Primary.AddRange(s.Primary.Select(r => r.Copy())); Filtered.AddRange(s.Filtered.Select(r => r.Copy())); Deleted.AddRange(s.Deleted.Select(r => r.Copy()));
+            ApplySyntax(s.syntax); dataObject = s.dataObject;
+            Primary.AddRange(s.rows[0].Select(r => r.Copy())); Filtered.AddRange(s.rows[1].Select(r => r.Copy())); Deleted.AddRange(s.rows[2].Select(r => r.Copy()));
             currentRow = Primary.Count > 0 ? 1 : 0;
             return 1;
         }
-        /// <summary>The rows as text: a header of column names, then one line per row, separated by the separator.</summary>
-        public string PrintText(string sep = "\t", bool header = true)
+        string Cell(DWRow r, int i) => r.Values[i] == null ? "" : PBValues.ToPBString(r.Values[i]).Value ?? "";
+        /// <summary>The report as text: header texts, the detail rows (unless datawindow.detail.height is 0) with the
+        /// detail computed fields, the trailer of each group and the summary (texts and computed fields), tab-separated.</summary>
+        public string PrintText() => PrintText(i => true);
+        string PrintText(Func<int, bool> printed)
         {
-            Func<IPBValue, string> cell = v => PBValues.ToPBString(v).Value ?? "";
+            Func<string, IEnumerable<DWObject>> band = b => Objects.Where(o => !(o is DWColumn) && o.Attr("band") == b && o.Attr("visible") != "0");
+            var detail = Objects.Where(o => (o is DWColumn || o.Kind == "compute") && (o.Attr("band") ?? "detail") == "detail" && o.Attr("visible") != "0").ToList();
+            Func<DWObject, int, string> val = (o, i) => o is DWColumn c ? Cell(Primary[i], Columns.IndexOf(c)) : o.Kind == "compute" ? DWExpr.Str(ComputeValue(o.Name, new DWScope(this, Primary, i))) ?? "" : o.Attr("text") ?? "";
             var sb = new StringBuilder();
-            if (header) sb.AppendLine(string.Join(sep, Columns.Select(c => c.Name)));
-            foreach (var r in Primary) sb.AppendLine(string.Join(sep, r.Values.Select(v => sep == "," ? "\"" + cell(v).Replace("\"", "\"\"") + "\"" : cell(v))));
+            sb.AppendLine(string.Join("\t", detail.Select(o => FindObject(o.Name + "_t")?.Attr("text") ?? o.Name)));
+            bool rows = DescribeOne("datawindow.detail.height") != "0";
+            for (int i = 0; i < Primary.Count; i++)
+            {
+                if (!printed(i)) continue;
+                if (rows) sb.AppendLine(string.Join("\t", detail.Select(o => val(o, i))));
+                for (int g = Groups.Count; g >= 1; g--)
+                    if (GroupRange(Primary, i, g).Item2 == i && band("trailer." + g).Any()) sb.AppendLine(string.Join("\t", band("trailer." + g).Select(o => val(o, i))));
+            }
+            if (band("summary").Any()) sb.AppendLine(string.Join("\t", band("summary").Select(o => val(o, Math.Max(0, Primary.Count - 1)))));
             return sb.ToString();
         }
-        /// <summary>Sends the rows to the host's printer.</summary>
-        public PBInt Print() { PBSessionBase.Host.Print(dataObject.Value ?? "", PrintText()); return 1; }
+        /// <summary>Sends the report to the host's printer: the rows of the pages of datawindow.print.page.range
+        /// ("1,3-5"; empty: all), datawindow.print.copies times.</summary>
+        public PBInt Print()
+        {
+            var pages = DescribeOne("datawindow.print.page.range").Split(',').Select(p => p.Trim().Split('-')).Where(p => p[0].Length > 0)
+                .Select(p => (lo: int.TryParse(p[0], out int a) ? a : 0, hi: int.TryParse(p[p.Length - 1], out int b) ? b : 0)).ToList();
+            string text = PrintText(i => pages.Count == 0 || pages.Any(p => i / DWExpr.RowsPerPage + 1 >= p.lo && i / DWExpr.RowsPerPage + 1 <= p.hi));
+            int copies = Math.Max(1, int.TryParse(DescribeOne("datawindow.print.copies"), out int n) ? n : 1);
+            PBSessionBase.Host.Print(DescribeOne("datawindow.print.documentname") is string d && d.Length > 0 ? d : dataObject.Value ?? "", string.Concat(Enumerable.Repeat(text, copies)));
+            return 1;
+        }
         public PBInt Print(PBBoolean canceldialog) => Print();
-        /// <summary>Asks for a file name (host), then saves as tab-separated text with headers.</summary>
+        /// <summary>Asks for a file name (host); its extension picks the type: .xls Excel, .csv CSV, else Text (with headers).</summary>
         public PBInt SaveAs()
         {
             PBString path = "", file = "";
-            if (PBSystemFunctions.GetFileSaveName("Save As", ref path, ref file, "txt", "Text Files (*.txt),*.txt") != 1) return -1;
-            return SaveAs(path, new PBSaveAsTypeValue(PBSaveAsType.Text), true);
+            if (PBSystemFunctions.GetFileSaveName("Save As", ref path, ref file, "xls", "Excel Files (*.xls),*.xls,Text Files (*.txt),*.txt,CSV Files (*.csv),*.csv") != 1) return -1;
+            string ext = Path.GetExtension(path.Value ?? "").ToLowerInvariant();
+            return SaveAs(path, new PBSaveAsTypeValue(ext == ".xls" ? PBSaveAsType.Excel : ext == ".csv" ? PBSaveAsType.CSV : PBSaveAsType.Text), true);
         }
-        /// <summary>Writes the rows (GBK text): CSV comma-separated, Text and Excel tab-separated.</summary>
+        /// <summary>Writes the columns of the primary rows, with a line of column names when headers: Text tab-separated and
+        /// CSV comma-separated GBK text, Excel an XML Spreadsheet 2003 workbook (UTF-8; text, number and date cells).</summary>
         public PBInt SaveAs(PBString file, PBSaveAsTypeValue type, PBBoolean headers)
         {
-            try { File.WriteAllText(file.Value, PrintText(type.Value == PBSaveAsType.CSV ? "," : "\t", (bool)headers), PBSystemFunctions.Ansi); return 1; }
+            var sb = new StringBuilder();
+            if (type.Value == PBSaveAsType.Excel)
+            {
+                Func<string, string> x = v => System.Security.SecurityElement.Escape(v);
+                sb.Append("<?xml version=\"1.0\" encoding=\"utf-8\"?>\n<?mso-application progid=\"Excel.Sheet\"?>\n<Workbook xmlns=\"urn:schemas-microsoft-com:office:spreadsheet\" xmlns:ss=\"urn:schemas-microsoft-com:office:spreadsheet\">\n<Worksheet ss:Name=\"Sheet1\"><Table>\n");
+                if ((bool)headers) sb.Append("<Row>").Append(string.Concat(Columns.Select(c => "<Cell><Data ss:Type=\"String\">" + x(c.Name) + "</Data></Cell>"))).Append("</Row>\n");
+                foreach (var r in Primary)
+                    sb.Append("<Row>").Append(string.Concat(Columns.Select((c, i) => PBValues.IsNull(r.Values[i]) ? "<Cell/>"
+                        : "<Cell><Data ss:Type=\"" + (c.Type == PBDataType.String ? "String\">" + x(Cell(r, i)) : c.Type == PBDataType.Date || c.Type == PBDataType.DateTime || c.Type == PBDataType.Time
+                            ? "DateTime\">" + PBValues.ToDateTime(r.Values[i]).Value.ToString("yyyy-MM-ddTHH:mm:ss", CultureInfo.InvariantCulture) : "Number\">" + Cell(r, i)) + "</Data></Cell>"))).Append("</Row>\n");
+                sb.Append("</Table></Worksheet>\n</Workbook>\n");
+            }
+            else
+            {
+                string sep = type.Value == PBSaveAsType.CSV ? "," : "\t";
+                Func<string, string> f = v => sep == "," && (v.Contains(",") || v.Contains("\"")) ? "\"" + v.Replace("\"", "\"\"") + "\"" : v;
+                if ((bool)headers) sb.Append(string.Join(sep, Columns.Select(c => f(c.Name)))).Append("\r\n");
+                foreach (var r in Primary) sb.Append(string.Join(sep, Columns.Select((c, i) => f(Cell(r, i))))).Append("\r\n");
+            }
+            try { File.WriteAllText(file.Value, sb.ToString(), type.Value == PBSaveAsType.Excel ? new UTF8Encoding(false) : PBSystemFunctions.Ansi); return 1; }
             catch (Exception e) when (e is IOException || e is UnauthorizedAccessException || e is ArgumentException) { return -1; }
         }
-        /// <summary>Appends the tab-separated lines of a file (no name: the host's open dialog) as rows; returns the rows added.</summary>
+        /// <summary>Appends the tab-separated lines of a GBK text file (no name: the host's open dialog) as new rows, cells
+        /// to the columns in order; returns the rows added, -1 when the file can't be read.</summary>
         public PBLong ImportFile(PBString file, params PBAny[] args)
         {
             string name = file.Value;
@@ -409,15 +510,13 @@ namespace Sybase.PowerBuilder.Web
             int n = 0;
             foreach (var line in File.ReadAllLines(name, PBSystemFunctions.Ansi).Where(l => l.Length > 0))
             {
-                int row = InsertRow(0).Value; n++;
                 var cells = line.Split('\t');
-                for (int i = 0; i < cells.Length; i++)
-                {
-                    if (Column(i + 1) == null) AddColumn("column" + (i + 1), cells[i]);
-                    SetItem(row, i + 1, cells[i]);
-                }
-                Primary[(int)row - 1].Status = DWRowStatus.NewModified;
+                for (int i = Columns.Count; i < cells.Length && !defined; i++) AddColumn("column" + (i + 1), cells[i]);
+                var r = NewRow(); r.Status = DWRowStatus.NewModified;
+                for (int i = 0; i < cells.Length && i < Columns.Count; i++) r.Values[i] = PBValues.FromObject(cells[i], Columns[i].Type);
+                Primary.Add(r); n++;
             }
+            if (currentRow == 0 && Primary.Count > 0) currentRow = 1;
             return n;
         }
 

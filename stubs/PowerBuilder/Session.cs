@@ -11,7 +11,7 @@
 //           window is closed, or earlier to give up. The host reads the session to do this:
 //           session.Windows (open windows, the active last), PBSession.Controls(window) (its controls,
 //           nested user objects and tab pages included), PBSession.Find(window, "name"), and acts through
-//           session.SetText(control, text) (the text, then its modified event), session.Click(control)
+//           session.SetText(control, text) (the text, then its modified event; on a date picker the date, then valuechanged), session.Click(control)
 //           (check boxes toggle, radio buttons check, then clicked), session.Key(target, PBKeyCode),
 //           session.Focus(control) (losefocus of the control that had it, getfocus),
 //           session.PickMenu(window, "m_item" or its text) (selected, then clicked), session.Fire(target, "event", args...)
@@ -157,6 +157,8 @@ namespace Sybase.PowerBuilder
                 else if (v is PBString || v is string) msg.StringParm = PBValues.ToPBString(v);
                 else msg.DoubleParm = PBValues.ToDouble(v);
             }
+            // a tab control shows its first selection
+            foreach (var tab in Controls(win).OfType<PBTab>()) tab.Raise("selectionchanged", new PBInt(0), tab.SelectedTab);
             win.Raise("open");
             if (!win.IsDestroyed) win.Raise("resize", new PBULong(0), win.WorkSpaceWidth(), win.WorkSpaceHeight());
             DoEvents();
@@ -179,7 +181,8 @@ namespace Sybase.PowerBuilder
 
         // ---- the application ----
         /// <summary>Runs the application: create, InitUnInitedVariables, open; then the host plays the user
-        /// while windows are open; then close and destroy. Halt ends it at any point.</summary>
+        /// while windows are open; then close and destroy, and the session's database connections end
+        /// (rolled back). Halt ends it at any point.</summary>
         public void Run(string commandLine)
         {
             var app = Application;
@@ -200,6 +203,7 @@ namespace Sybase.PowerBuilder
             try { if (runClose) app.close(); } catch (PBHaltException) { }
             foreach (var w in Windows.ToList()) DestroyObject(w);
             DestroyObject(app);
+            DB.PBSQL.DisconnectAll();
         }
         /// <summary>Runs a script as the runtime does: a runtime error goes to the application's SystemError
         /// event, or, when it has none, to a message box and Halt; posted events run afterwards.</summary>
@@ -229,6 +233,8 @@ namespace Sybase.PowerBuilder
         }
         public void SetText(PBGraphicObject c, string text)
         {
+            // on a date picker the user picks a date
+            if (c is PBDatePicker dp && DateTime.TryParse(text, out DateTime d)) { dp.Value = d; Fire(c, "valuechanged"); return; }
             c.GetType().GetProperty("Text")?.SetValue(c, new PBString(text));
             Fire(c, "modified");
         }
@@ -237,10 +243,18 @@ namespace Sybase.PowerBuilder
             if (c is PBCheckBox cb) cb.Checked = !(bool)cb.Checked;
             if (c is PBRadioButton rb && c.Parent != null)
             {
-                foreach (var o in Controls(c.Parent, false).OfType<PBRadioButton>()) o.Checked = false;
+                // radio buttons are grouped by the group box that holds them (or by none)
+                var box = GroupBox(rb);
+                foreach (var o in Controls(c.Parent, false).OfType<PBRadioButton>()) if (GroupBox(o) == box) o.Checked = false;
                 rb.Checked = true;
             }
             Fire(c, "clicked");
+        }
+        static PBGroupBox GroupBox(PBWindowObject c)
+        {
+            int V(PBInt i) => i.Null ? 0 : i.Value;
+            return Controls(c.Parent, false).OfType<PBGroupBox>().FirstOrDefault(g => V(c.X) >= V(g.X) && V(c.Y) >= V(g.Y)
+                && V(c.X) + V(c.Width) <= V(g.X) + V(g.Width) && V(c.Y) + V(c.Height) <= V(g.Y) + V(g.Height));
         }
         public void Focus(PBDragObject c) => Guard(() => c.SetFocus());
         public void Key(PBPowerObject target, PBKeyCode key)

@@ -22,7 +22,8 @@
 //   - CONVERT(char|varchar|nchar|nvarchar[(n)], x[, style]) and CAST(x AS char...) -> tsql_str(x, style)
 //     cast to char(n)/varchar(n) (n defaults to 30, so char is blank-padded to 30): dates in styles 111
 //     'yyyy/mm/dd', 112, 120... (tsql.sql), numbers as their digits. Other target types: CAST(x AS type).
-//   - count(*) -> int, sum() keeps int as int (tsql_sum), isnull -> coalesce, getdate() -> the time now.
+//   - count(*) -> int, sum() keeps int as int (tsql_sum), isnull -> coalesce, getdate() -> the time now,
+//     DATEDIFF(day, a, b) -> the days from a's date to b's (date - date).
 //   - x LIKE y -> tsql_fold(x) LIKE tsql_fold(y) ESCAPE '': case-, width- and kana-insensitive as the default
 //     collation Japanese_CI_AS (tsql.sql), with no escape character, as in SQL Server.
 //   - Types: int, bigint, smallint, tinyint, bit (smallint), decimal/numeric(p,s), money, float, real,
@@ -365,6 +366,19 @@ static class Translator
                         Word("CAST(count(");
                         Emit(i + 2, close);
                         Out.Append(t.Is("COUNT") ? ") AS integer)" : ") AS bigint)");
+                        i = close;
+                        break;
+                    }
+                    case K.Word when call && t.Is("DATEDIFF"):
+                    {
+                        int close = Match(i + 1);
+                        var args = Items(i + 2, close);
+                        if (args.Count != 3 || !(T[args[0].Item1].Is("day") || T[args[0].Item1].Is("dd") || T[args[0].Item1].Is("d"))) throw Syntax(t.Text);
+                        Word("(CAST(");
+                        Emit(args[2].Item1, args[2].Item2);
+                        Out.Append(" AS date) - CAST(");
+                        Emit(args[1].Item1, args[1].Item2);
+                        Out.Append(" AS date))");
                         i = close;
                         break;
                     }

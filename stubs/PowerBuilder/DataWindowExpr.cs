@@ -1,0 +1,366 @@
+// Stand-in for the PowerBuilder .NET runtime: DataWindow expressions, as SetFilter, Find, SetSort keys,
+// computed fields (compute objects and the "default<TAB>expression" form of properties) and
+// Describe("Evaluate('expr', row)") use them. Parsed once into closures, evaluated on a row of a list of rows.
+//   Operators: or, and, not; = <> != < > <= >=, like (% and _, case-sensitive), in (...), between .. and ..
+//   (each with not); + - * / ^ (+ joins strings); ( ). Literals: numbers, 'text' or "text" (~ escapes), true, false.
+//   Names: columns (by name or #n), compute objects (their expression, evaluated on the same row).
+//   Functions: if, isnull, isnumber, isdate, len, upper, lower, trim, lefttrim, righttrim, left, right, mid, pos,
+//   replace, space, fill, string(x[, format]), number, real, dec, long, integer, int, abs, round, truncate, ceiling,
+//   mod, sign, date, datetime, time, today, now, year, month, day, hour, minute, second, daysafter, relativedate,
+//   getrow, currentrow, rowcount, page, pagecount (DWExpr.RowsPerPage rows a page; in print preview page() is the
+//   current row's page), describe, lookupdisplay(col);
+//   aggregates sum, count, avg, max, min, first, last (x [for group n | for all | for page] [distinct]).
+// Values are CLR values: string, double, DateTime (dates at midnight, times on 1900-01-01), bool, null.
+// Null follows SQL: arithmetic and comparisons with null give null, which is not true.
+using System;
+using System.Collections.Generic;
+using System.Globalization;
+using System.Linq;
+using System.Text;
+using System.Text.RegularExpressions;
+using PBDataWindow = Sybase.PowerBuilder.Web.PBDataWindow;
+
+namespace Sybase.PowerBuilder
+{
+    /// <summary>Where an expression is evaluated: row Index (0-based) of Rows of a DataWindow.</summary>
+    public sealed class DWScope
+    {
+        public PBDataWindow Dw; public List<DWRow> Rows; public int Index;
+        public DWScope(PBDataWindow dw, List<DWRow> rows, int index) { Dw = dw; Rows = rows; Index = index; }
+    }
+
+    public sealed class DWExpr
+    {
+        public const int RowsPerPage = 50;
+        public readonly string Text;
+        readonly Func<DWScope, object> eval;
+        DWExpr(string text, Func<DWScope, object> f) { Text = text; eval = f; }
+        public object Eval(DWScope s) => eval(s);
+        public object Eval(PBDataWindow dw, List<DWRow> rows, int index) => eval(new DWScope(dw, rows, index));
+        public static bool IsTrue(object v) => v is bool b && b;
+
+        /// <summary>Parses an expression of the DataWindow; FormatException when it is not valid.</summary>
+        public static DWExpr Parse(string text, PBDataWindow dw)
+        {
+            var p = new Parser(text ?? "", dw);
+            var f = p.Or();
+            if (p.Peek != null) throw new FormatException("Expression is not valid: " + text);
+            return new DWExpr(text, f);
+        }
+
+        // ---- values ----
+        public static object Val(object o)
+        {
+            o = PBValues.Unwrap(o);
+            switch (o)
+            {
+                case null: return null;
+                case string _: case bool _: case DateTime _: return o;
+                case TimeSpan t: return PBDateTime.Base + t;
+                default: return Convert.ToDouble(o, CultureInfo.InvariantCulture);
+            }
+        }
+        public static string Str(object v) =>
+            v == null ? null : v is double d ? d.ToString("0.##########", CultureInfo.InvariantCulture) : v is bool b ? (b ? "true" : "false")
+            : PBValues.ToPBString(v).Value;
+        static double Num(object v) => v is string s ? (double.TryParse(s.Trim(), NumberStyles.Float, CultureInfo.InvariantCulture, out var d) ? d : 0) : PBValues.ToDouble(v);
+        static DateTime? Dt(object v)
+        {
+            if (v == null) return null;
+            if (v is DateTime d) return d;
+            var p = PBValues.ToDateTime(v);
+            return p.Null ? (DateTime?)null : p.Value;
+        }
+        static object Cmp(object a, object b, Func<int, bool> t)
+        {
+            if (a == null || b == null) return null;
+            int c = a is string || b is string ? string.CompareOrdinal(Str(a), Str(b))
+                : a is DateTime || b is DateTime ? (Dt(a) ?? DateTime.MinValue).CompareTo(Dt(b) ?? DateTime.MinValue)
+                : Num(a).CompareTo(Num(b));
+            return t(c);
+        }
+        static object Like(object a, object pat)
+        {
+            if (a == null || pat == null) return null;
+            var re = "^" + string.Concat(Str(pat).Select(ch => ch == '%' ? ".*" : ch == '_' ? "." : Regex.Escape(ch.ToString()))) + "$";
+            return Regex.IsMatch(Str(a), re, RegexOptions.Singleline);
+        }
+
+        // ---- the parser ----
+        sealed class Parser
+        {
+            readonly List<string> toks = new List<string>();
+            readonly List<bool> quoted = new List<bool>();
+            readonly PBDataWindow dw;
+            int at;
+            static readonly HashSet<string> Aggregates = new HashSet<string> { "sum", "count", "avg", "max", "min", "first", "last" };
+
+            public Parser(string s, PBDataWindow dw)
+            {
+                this.dw = dw;
+                for (int i = 0; i < s.Length;)
+                {
+                    char c = s[i];
+                    if (char.IsWhiteSpace(c)) { i++; continue; }
+                    if (c == '\'' || c == '"')
+                    {
+                        var sb = new StringBuilder(); i++;
+                        for (; i < s.Length && s[i] != c; i++)
+                            if (s[i] == '~' && i + 1 < s.Length) { i++; sb.Append(s[i] == 't' ? '\t' : s[i] == 'n' ? '\n' : s[i] == 'r' ? '\r' : s[i]); }
+                            else sb.Append(s[i]);
+                        if (i >= s.Length) throw new FormatException("Unterminated string in: " + s);
+                        i++; toks.Add(sb.ToString()); quoted.Add(true); continue;
+                    }
+                    int st = i;
+                    if (char.IsDigit(c) || c == '.' && i + 1 < s.Length && char.IsDigit(s[i + 1]))
+                        while (i < s.Length && (char.IsDigit(s[i]) || s[i] == '.')) i++;
+                    else if (char.IsLetter(c) || c == '_' || c == '#' || c == '$')
+                        while (i < s.Length && (char.IsLetterOrDigit(s[i]) || s[i] == '_' || s[i] == '#' || s[i] == '$')) i++;
+                    else if (i + 1 < s.Length && (s.Substring(i, 2) == "<>" || s.Substring(i, 2) == "<=" || s.Substring(i, 2) == ">=" || s.Substring(i, 2) == "!=")) i += 2;
+                    else i++;
+                    toks.Add(s.Substring(st, i - st)); quoted.Add(false);
+                }
+            }
+            public string Peek => at < toks.Count && !quoted[at] ? toks[at] : at < toks.Count ? "'" : null;
+            bool Is(string w, int ahead = 0) => at + ahead < toks.Count && !quoted[at + ahead] && string.Equals(toks[at + ahead], w, StringComparison.OrdinalIgnoreCase);
+            bool Eat(string w) { if (!Is(w)) return false; at++; return true; }
+            void Expect(string w) { if (!Eat(w)) throw new FormatException("Expected " + w + " in the expression"); }
+
+            public Func<DWScope, object> Or()
+            {
+                var l = And();
+                while (Eat("or")) { var a = l; var b = And(); l = s => { var x = a(s); if (IsTrue(x)) return true; var y = b(s); return IsTrue(y) ? true : x == null || y == null ? null : (object)false; }; }
+                return l;
+            }
+            Func<DWScope, object> And()
+            {
+                var l = Not();
+                while (Eat("and")) { var a = l; var b = Not(); l = s => { var x = a(s); if (x is bool xb && !xb) return false; var y = b(s); return y is bool yb && !yb ? false : x == null || y == null ? null : (object)true; }; }
+                return l;
+            }
+            Func<DWScope, object> Not()
+            {
+                if (!Eat("not")) return Comparison();
+                var e = Not();
+                return s => e(s) is bool b ? !b : (object)null;
+            }
+            Func<DWScope, object> Comparison()
+            {
+                var l = Additive();
+                bool neg = Is("not") && (Is("like", 1) || Is("in", 1) || Is("between", 1));
+                if (neg) at++;
+                Func<DWScope, object> r = null;
+                if (Eat("like")) { var p = Additive(); r = s => Like(l(s), p(s)); }
+                else if (Eat("in"))
+                {
+                    Expect("("); var list = new List<Func<DWScope, object>> { Additive() };
+                    while (Eat(",")) list.Add(Additive());
+                    Expect(")");
+                    r = s => { var v = l(s); if (v == null) return null; return list.Any(f => IsTrue(Cmp(v, f(s), c => c == 0))); };
+                }
+                else if (Eat("between"))
+                {
+                    var lo = Additive(); Expect("and"); var hi = Additive();
+                    r = s => { var v = l(s); var a = Cmp(v, lo(s), c => c >= 0); var b = Cmp(v, hi(s), c => c <= 0); return a == null || b == null ? null : (object)(IsTrue(a) && IsTrue(b)); };
+                }
+                if (r != null) return neg ? s => r(s) is bool b ? !b : (object)null : r;
+                foreach (var op in new[] { "=", "<>", "!=", "<=", ">=", "<", ">" })
+                    if (Eat(op))
+                    {
+                        var rt = Additive();
+                        Func<int, bool> t = op == "=" ? c => c == 0 : op == "<>" || op == "!=" ? c => c != 0 : op == "<=" ? c => c <= 0
+                            : op == ">=" ? (Func<int, bool>)(c => c >= 0) : op == "<" ? c => c < 0 : c => c > 0;
+                        return s => Cmp(l(s), rt(s), t);
+                    }
+                return l;
+            }
+            Func<DWScope, object> Additive()
+            {
+                var l = Term();
+                while (Is("+") || Is("-"))
+                {
+                    bool plus = toks[at++] == "+"; var a = l; var b = Term();
+                    l = s =>
+                    {
+                        var x = a(s); var y = b(s);
+                        if (x == null || y == null) return null;
+                        if (plus && (x is string || y is string)) return Str(x) + Str(y);
+                        if (x is DateTime dx && !(y is DateTime)) return dx.AddDays(plus ? Num(y) : -Num(y));
+                        return plus ? Num(x) + Num(y) : Num(x) - Num(y);
+                    };
+                }
+                return l;
+            }
+            Func<DWScope, object> Term()
+            {
+                var l = Power();
+                while (Is("*") || Is("/"))
+                {
+                    bool mul = toks[at++] == "*"; var a = l; var b = Power();
+                    l = s => { var x = a(s); var y = b(s); if (x == null || y == null) return null; return mul ? Num(x) * Num(y) : Num(y) == 0 ? null : (object)(Num(x) / Num(y)); };
+                }
+                return l;
+            }
+            Func<DWScope, object> Power()
+            {
+                var l = Unary();
+                if (!Eat("^")) return l;
+                var r = Power();
+                return s => { var x = l(s); var y = r(s); return x == null || y == null ? null : (object)Math.Pow(Num(x), Num(y)); };
+            }
+            Func<DWScope, object> Unary()
+            {
+                if (Eat("-")) { var e = Unary(); return s => { var v = e(s); return v == null ? null : (object)(-Num(v)); }; }
+                if (Eat("+")) return Unary();
+                return Primary();
+            }
+            Func<DWScope, object> Primary()
+            {
+                if (at >= toks.Count) throw new FormatException("Expression ends too early");
+                string t = toks[at];
+                if (quoted[at]) { at++; return s => t; }
+                at++;
+                if (t == "(") { var e = Or(); Expect(")"); return e; }
+                if (char.IsDigit(t[0]) || t[0] == '.')
+                {
+                    double d = double.Parse(t, CultureInfo.InvariantCulture);
+                    return s => d;
+                }
+                if (!(char.IsLetter(t[0]) || t[0] == '_' || t[0] == '#' || t[0] == '$')) throw new FormatException("Unexpected " + t + " in the expression");
+                string name = t.ToLowerInvariant();
+                if (Eat("(")) return Call(name);
+                if (name == "true") return s => true;
+                if (name == "false") return s => false;
+                return Name(t);
+            }
+            Func<DWScope, object> Name(string t)
+            {
+                var col = dw.Column(t);
+                if (col != null)
+                {
+                    int i = dw.Columns.IndexOf(col);
+                    return s => s.Index >= 0 && s.Index < s.Rows.Count ? Val(s.Rows[s.Index].Values[i]) : null;
+                }
+                if (dw.FindObject(t)?.Kind == "compute") return s => s.Dw.ComputeValue(t, s);
+                throw new FormatException("Unknown name " + t + " in the expression");
+            }
+            List<Func<DWScope, object>> Args()
+            {
+                var a = new List<Func<DWScope, object>>();
+                if (Eat(")")) return a;
+                do a.Add(Or()); while (Eat(","));
+                Expect(")");
+                return a;
+            }
+            Func<DWScope, object> Call(string f)
+            {
+                if (Aggregates.Contains(f)) return Aggregate(f);
+                if (f == "lookupdisplay")
+                {
+                    string c = toks[at++]; Expect(")");
+                    if (dw.Column(c) == null) throw new FormatException("Unknown column " + c);
+                    return s => s.Dw.LookUpDisplay(c, s.Rows, s.Index);
+                }
+                var a = Args();
+                Func<int, DWScope, object> A = (i, s) => i < a.Count ? a[i](s) : null;
+                if (f == "if") return s => IsTrue(A(0, s)) ? A(1, s) : A(2, s);
+                if (f == "isnull") return s => A(0, s) == null;
+                var fn = Function(f, a.Count);
+                return s =>
+                {
+                    var v = a.Select(x => x(s)).ToArray();
+                    return fn(s, v);
+                };
+            }
+            Func<DWScope, object> Aggregate(string f)
+            {
+                var e = Or();
+                string over = "all"; int level = 0; bool distinct = false;
+                if (Eat("for"))
+                {
+                    if (Eat("group")) { over = "group"; level = int.Parse(toks[at++], CultureInfo.InvariantCulture); }
+                    else if (Eat("page")) over = "page";
+                    else { Expect("all"); }
+                }
+                if (Eat("distinct")) distinct = true;
+                Expect(")");
+                return s =>
+                {
+                    var (from, to) = over == "group" ? s.Dw.GroupRange(s.Rows, s.Index, level)
+                        : over == "page" ? (s.Index / RowsPerPage * RowsPerPage, Math.Min(s.Rows.Count, (s.Index / RowsPerPage + 1) * RowsPerPage) - 1) : (0, s.Rows.Count - 1);
+                    var vals = new List<object>();
+                    for (int i = from; i <= to; i++) vals.Add(e(new DWScope(s.Dw, s.Rows, i)));
+                    if (f == "first") return vals.FirstOrDefault();
+                    if (f == "last") return vals.LastOrDefault();
+                    var nn = vals.Where(v => v != null);
+                    if (distinct) nn = nn.Distinct();
+                    var l = nn.ToList();
+                    switch (f)
+                    {
+                        case "count": return (double)l.Count;
+                        case "sum": return l.Count == 0 ? null : (object)l.Sum(Num);
+                        case "avg": return l.Count == 0 ? null : (object)l.Average(Num);
+                        default:
+                            if (l.Count == 0) return null;
+                            var best = l[0];
+                            foreach (var v in l.Skip(1)) if (IsTrue(Cmp(v, best, c => f == "max" ? c > 0 : c < 0))) best = v;
+                            return best;
+                    }
+                };
+            }
+            static Func<DWScope, object[], object> Function(string f, int n)
+            {
+                Func<object[], bool> anyNull = v => v.Any(x => x == null);
+                Func<Func<object[], object>, Func<DWScope, object[], object>> strict = g => (s, v) => anyNull(v) ? null : g(v);
+                switch (f)
+                {
+                    case "isnumber": return (s, v) => v[0] != null && double.TryParse(Str(v[0]).Trim(), NumberStyles.Float, CultureInfo.InvariantCulture, out _);
+                    case "isdate": return (s, v) => v[0] != null && (v[0] is DateTime || (bool)PBSystemFunctions.IsDate(Str(v[0])));
+                    case "len": return strict(v => (double)Str(v[0]).Length);
+                    case "upper": return strict(v => Str(v[0]).ToUpperInvariant());
+                    case "lower": return strict(v => Str(v[0]).ToLowerInvariant());
+                    case "trim": return strict(v => Str(v[0]).Trim(' '));
+                    case "lefttrim": return strict(v => Str(v[0]).TrimStart(' '));
+                    case "righttrim": return strict(v => Str(v[0]).TrimEnd(' '));
+                    case "left": return strict(v => { var x = Str(v[0]); return x.Substring(0, Math.Max(0, Math.Min(x.Length, (int)Num(v[1])))); });
+                    case "right": return strict(v => { var x = Str(v[0]); int k = Math.Max(0, Math.Min(x.Length, (int)Num(v[1]))); return x.Substring(x.Length - k); });
+                    case "mid": return strict(v => { var x = Str(v[0]); int st = Math.Max(1, (int)Num(v[1])) - 1; if (st >= x.Length) return ""; int k = v.Length > 2 ? (int)Num(v[2]) : x.Length; return x.Substring(st, Math.Max(0, Math.Min(k, x.Length - st))); });
+                    case "pos": return strict(v => { var x = Str(v[0]); int st = v.Length > 2 ? (int)Num(v[2]) - 1 : 0; return st < 0 || st > x.Length ? 0.0 : (double)(x.IndexOf(Str(v[1]), st, StringComparison.Ordinal) + 1); });
+                    case "replace": return strict(v => { var x = Str(v[0]); int st = Math.Max(1, (int)Num(v[1])) - 1; if (st > x.Length) return x + Str(v[3]); return x.Substring(0, st) + Str(v[3]) + x.Substring(Math.Min(x.Length, st + (int)Num(v[2]))); });
+                    case "space": return strict(v => new string(' ', (int)Num(v[0])));
+                    case "fill": return strict(v => { var x = Str(v[0]); int k = (int)Num(v[1]); var sb = new StringBuilder(); while (sb.Length < k && x.Length > 0) sb.Append(x); return sb.ToString().Substring(0, Math.Min(k, sb.Length)); });
+                    case "string": return (s, v) => v[0] == null ? null : v.Length > 1 && v[1] != null ? PBSystemFunctions.String(new PBAny(v[0] is double d ? (object)new PBDecimal((decimal)d) : v[0]), Str(v[1])).Value : Str(v[0]);
+                    case "number": case "real": case "dec": return strict(v => Num(v[0]));
+                    case "long": case "integer": return strict(v => Math.Truncate(Num(v[0])));
+                    case "int": return strict(v => Math.Floor(Num(v[0])));
+                    case "abs": return strict(v => Math.Abs(Num(v[0])));
+                    case "sign": return strict(v => (double)Math.Sign(Num(v[0])));
+                    case "ceiling": return strict(v => Math.Ceiling(Num(v[0])));
+                    case "round": return strict(v => Math.Round(Num(v[0]), v.Length > 1 ? (int)Num(v[1]) : 0, MidpointRounding.AwayFromZero));
+                    case "truncate": return strict(v => { double p = Math.Pow(10, v.Length > 1 ? Num(v[1]) : 0); return Math.Truncate(Num(v[0]) * p) / p; });
+                    case "mod": return strict(v => Num(v[1]) == 0 ? null : (object)(Num(v[0]) % Num(v[1])));
+                    case "date": return strict(v => Dt(v[0])?.Date);
+                    case "datetime": return strict(v => v.Length > 1 ? Dt(v[0])?.Date + Dt(v[1])?.TimeOfDay : Dt(v[0]));
+                    case "time": return strict(v => Dt(v[0]) is DateTime d ? PBDateTime.Base + d.TimeOfDay : (object)null);
+                    case "today": return (s, v) => DateTime.Today;
+                    case "now": return (s, v) => PBDateTime.Base + DateTime.Now.TimeOfDay;
+                    case "year": return strict(v => (double?)Dt(v[0])?.Year);
+                    case "month": return strict(v => (double?)Dt(v[0])?.Month);
+                    case "day": return strict(v => (double?)Dt(v[0])?.Day);
+                    case "hour": return strict(v => (double?)Dt(v[0])?.Hour);
+                    case "minute": return strict(v => (double?)Dt(v[0])?.Minute);
+                    case "second": return strict(v => (double?)Dt(v[0])?.Second);
+                    case "daysafter": return strict(v => (double?)(Dt(v[1])?.Date - Dt(v[0])?.Date)?.Days);
+                    case "relativedate": return strict(v => Dt(v[0])?.AddDays(Num(v[1])));
+                    case "getrow": return (s, v) => (double)(s.Index + 1);
+                    case "currentrow": return (s, v) => (double)(long)s.Dw.GetRow();
+                    case "rowcount": return (s, v) => (double)s.Rows.Count;
+                    case "page": return (s, v) => (double)((s.Dw.InPreview && s.Dw.GetRow() > 0 ? (int)s.Dw.GetRow() - 1 : s.Index) / RowsPerPage + 1);
+                    case "pagecount": return (s, v) => (double)Math.Max(1, (s.Rows.Count + RowsPerPage - 1) / RowsPerPage);
+                    case "describe": return (s, v) => v[0] == null ? null : s.Dw.Describe(Str(v[0])).Value;
+                }
+                throw new FormatException("Unknown function " + f + " in the expression");
+            }
+        }
+    }
+}
