@@ -10,7 +10,6 @@
 set -e
 cd "$(dirname "$0")"
 root=$PWD
-export MONO_IOMAP=all
 export SQLSERVER_STUB_START="$root/stubs/sqlserver/start.sh"
 bash stubs/sqlserver/start.sh
 mkdir -p work

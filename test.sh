@@ -3,7 +3,6 @@
 # Needs a display (a real one or Xvfb: xvfb-run -a ./test.sh), Mono and the PostgreSQL 15 binaries.
 set -u
 cd "$(dirname "$0")"
-export MONO_IOMAP=all
 bash stubs/sqlserver/start.sh || exit 1
 
 tests=(

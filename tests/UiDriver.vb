@@ -1,3 +1,4 @@
+Imports System.Diagnostics
 Imports System.Reflection
 
 ''' <summary>
@@ -24,19 +25,47 @@ Public Module UiDriver
     End Function
 
     ''' <summary>
-    ''' Runs action; each modal window that opens meanwhile is handed to handler, which deals with it.
-    ''' Returns the message boxes seen, as "caption: text".
+    ''' Runs action. Message boxes are answered Yes (an OK box closes as well; or the answer given); each other modal window
+    ''' gets the steps, later, outside the timer tick, so the steps may open further modal windows.
+    ''' A dialog shown again (the default instances are reused) is handled again. A step that fails
+    ''' closes its window and fails the test. Returns the message boxes seen, as "caption: text".
     ''' </summary>
-    Public Function WhileModal(ByVal action As Action, ByVal handler As Action(Of Form)) As List(Of String)
+    Public Function Drive(ByVal action As Action, ByVal ParamArray steps() As Action(Of Form)) As List(Of String)
+        Return Drive(action, DialogResult.Yes, steps)
+    End Function
+
+    ''' <summary>As Drive, answering the message boxes with answer.</summary>
+    Public Function Drive(ByVal action As Action, ByVal answer As DialogResult, ByVal ParamArray steps() As Action(Of Form)) As List(Of String)
         Dim seen As New List(Of String)
-        Dim done As New HashSet(Of Form)
-        Dim before As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form)())
+        Dim failed As Exception = Nothing
+        Dim modal = Function() Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal AndAlso f.Visible).ToList()
+        Dim handled As New HashSet(Of Form)(modal())
+        Dim clock As Stopwatch = Stopwatch.StartNew()
         Dim timer As New Timer With {.Interval = 100}
         AddHandler timer.Tick, Sub()
-                                   For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                       If f.Modal AndAlso Not before.Contains(f) AndAlso done.Add(f) Then
-                                           If f.GetType().Name = "MessageBoxForm" Then seen.Add(MessageOf(f))
-                                           handler(f)
+                                   If clock.Elapsed.TotalSeconds > 30 Then
+                                       ' A window the steps leave open would hang the run: close it and fail.
+                                       failed = If(failed, New TimeoutException("still open: " & String.Join(", ", modal().Select(Function(x) x.Text))))
+                                       modal().ForEach(Sub(x) x.Close())
+                                       Return
+                                   End If
+                                   For Each f In modal().Where(Function(x) handled.Add(x))
+                                       AddHandler f.VisibleChanged, AddressOf New Hidden With {.Handled = handled}.Forget
+                                       If f.GetType().Name = "MessageBoxForm" Then
+                                           seen.Add(MessageOf(f))
+                                           f.DialogResult = answer
+                                       Else
+                                           Dim form As Form = f
+                                           form.BeginInvoke(New Action(Sub()
+                                                                           Try
+                                                                               For Each s In steps
+                                                                                   s(form)
+                                                                               Next
+                                                                           Catch ex As Exception
+                                                                               failed = If(failed, ex)
+                                                                               form.Close()
+                                                                           End Try
+                                                                       End Sub))
                                        End If
                                    Next
                                End Sub
@@ -44,19 +73,21 @@ Public Module UiDriver
         Try
             action()
         Finally
-            timer.Stop()
             timer.Dispose()
         End Try
+        If failed IsNot Nothing Then Throw New Exception("A step failed: " & failed.Message, failed)
         Return seen
     End Function
 
-    ''' <summary>Runs action, answering every message box with the results given, in turn (the last repeats).</summary>
-    Public Function Answering(ByVal action As Action, ByVal ParamArray answers() As DialogResult) As List(Of String)
-        Dim n As Integer = 0
-        Return WhileModal(action, Sub(f)
-                                      f.DialogResult = answers(Math.Min(n, answers.Length - 1))
-                                      n += 1
-                                  End Sub)
-    End Function
+    ''' <summary>Forgets a handled window once it is hidden, so its next showing is handled again.</summary>
+    Private Class Hidden
+        Public Handled As HashSet(Of Form)
+        Public Sub Forget(ByVal sender As Object, ByVal e As EventArgs)
+            Dim f As Form = CType(sender, Form)
+            If f.Visible Then Return
+            Handled.Remove(f)
+            RemoveHandler f.VisibleChanged, AddressOf Forget
+        End Sub
+    End Class
 
 End Module

@@ -66,7 +66,7 @@ Public Class SetupTests
         End Try
         Dim setup As 初期設定.Form1 = CType(form, 初期設定.Form1)
 
-        Dim seen = Answering(Sub() setup.btnTable.PerformClick(), DialogResult.OK)
+        Dim seen = Drive(Sub() setup.btnTable.PerformClick())
 
         Assert.Equal({"初期設定: データを設定します。", "初期設定: データ設定が完了しました！"}, seen)
         Dim xml As String = File.ReadAllText(Path.Combine(work, "computerDB.xml"), System.Text.Encoding.GetEncoding("Shift-JIS"))
@@ -80,7 +80,7 @@ Public Class SetupTests
         Next
 
         Dim second As SqlException = Nothing
-        Answering(Sub() second = Assert.Throws(Of SqlException)(Sub() setup.btnTable.PerformClick()), DialogResult.OK)
+        Drive(Sub() second = Assert.Throws(Of SqlException)(Sub() setup.btnTable.PerformClick()))
         Assert.Equal(1801, second.Number)
     End Sub
 

@@ -101,9 +101,9 @@ Public Class KikaiKensaku
         End If
         Gyou = CInt(dgvKikaiKensaku(0, dgvKikaiKensaku.CurrentCell.RowIndex).Value)
         Tantou = ""
-        ' Column 5 is 設置場所 in that select order; a null leaves Tantou empty.
-        If IsDBNull(dgvKikaiKensaku(5, dgvKikaiKensaku.CurrentCell.RowIndex).Value) = False Then
-            Tantou = CStr(dgvKikaiKensaku(5, dgvKikaiKensaku.CurrentCell.RowIndex).Value)
+        ' Column 6 is 氏名 in that select order; a null leaves Tantou empty.
+        If IsDBNull(dgvKikaiKensaku(6, dgvKikaiKensaku.CurrentCell.RowIndex).Value) = False Then
+            Tantou = CStr(dgvKikaiKensaku(6, dgvKikaiKensaku.CurrentCell.RowIndex).Value)
         End If
         SQLSTR = "select 機械区分 from 機械 where 機械ID = " & Gyou
         sql(SQLSTR)

@@ -91,7 +91,7 @@ Public Class UserKensaku
         sql(SQLSTR)
         For i = 0 To ds.Tables("保存").Rows.Count - 1
             ' Column 0 becomes the label 退職者 when it holds "1" and is blank otherwise.
-            If ds.Tables("保存").Rows(i)(0) = "1" Then
+            If Trim(ds.Tables("保存").Rows(i)(0)) = "1" Then
                 ds.Tables("保存").Rows(i)(0) = "退職者"
             Else
                 ds.Tables("保存").Rows(i)(0) = ""

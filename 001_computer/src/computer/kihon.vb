@@ -217,8 +217,8 @@ Public Class kihon
                 Renraku = dgvSagyo(6, z).Value
 
             End If
-            If IsDBNull(dgvSagyo(7, z).Value) = False Then '担当者
-                Tantou = dgvSagyo(7, z).Value
+            If IsDBNull(dgvSagyo(8, z).Value) = False Then '担当者
+                Tantou = dgvSagyo(8, z).Value
 
             End If
 
@@ -628,8 +628,8 @@ Public Class kihon
                 Renraku = dgvSagyo(6, num).Value
 
             End If
-            If IsDBNull(dgvSagyo(7, num).Value) = False Then '担当者
-                Tantou = dgvSagyo(7, num).Value
+            If IsDBNull(dgvSagyo(8, num).Value) = False Then '担当者
+                Tantou = dgvSagyo(8, num).Value
 
             End If
             EnSagyo.lblBun.Text = "作業情報を変更してください。"
