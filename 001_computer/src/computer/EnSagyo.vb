@@ -54,20 +54,6 @@ Public Class EnSagyo
 
     End Sub
 
-    ''' <summary>Fills a combo with column 1 of the query and ids with column 0, after a blank item.</summary>
-    Private Sub MyList(ByVal cmb As ComboBox, ByVal ids As List(Of Integer), ByVal str As String)
-        cmb.Items.Clear()
-        ids.Clear()
-        cmb.Items.Add("")
-        ids.Add(0)
-        sql(str)
-        For i As Integer = 0 To ds.Tables("保存").Rows.Count - 1
-            ids.Add(ds.Tables("保存").Rows(i).Item(0))
-            cmb.Items.Add(ds.Tables("保存").Rows(i).Item(1))
-        Next
-        cmb.SelectedIndex = 0
-    End Sub
-
     Private Sub btnJikkou_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnJikkou.Click
         Dim Hassei, Kaiketsu, Nouki As Date
         Dim Jikan, Hiyou As Integer
@@ -145,46 +131,6 @@ Public Class EnSagyo
         Me.Close()
 
     End Sub
-
-    ''' <summary>
-    ''' The code of the name shown in the combo: the picked item's, else the first item of that name;
-    ''' 0 (none) for a blank or unknown name.
-    ''' </summary>
-    Private Function MyCode(ByVal cmb As ComboBox, ByVal ids As List(Of Integer)) As Integer
-        Dim i As Integer = cmb.SelectedIndex
-        If i < 0 OrElse CStr(cmb.Items(i)) <> cmb.Text Then i = cmb.Items.IndexOf(cmb.Text)
-        If i < 0 Then Return 0
-        Return ids(i)
-    End Function
-
-    ''' <summary>A date of 1900/01/01 means "no date" and shows as an empty box.</summary>
-    Private Function MyHizuke(ByVal hi As Object) As String
-        If IsDBNull(hi) OrElse CDate(hi) = #1/1/1900# Then Return ""
-        Return Format(CDate(hi), "yyyy/MM/dd")
-    End Function
-
-    ''' <summary>An empty box gives 1900/01/01, the "no date" of the lists; other text must be a date.</summary>
-    Private Function Check_hizuke(ByVal mtxt As MaskedTextBox, ByVal ms As String, ByRef hi As Date) As Boolean
-        hi = #1/1/1900#
-        If mtxt.Text = "    /  /" Then Return True
-        Try
-            hi = DateValue(mtxt.Text)
-        Catch ex As Exception
-            MessageBox.Show(ms & "を確認してください。", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            mtxt.Focus()
-            Return False
-        End Try
-        Return True
-    End Function
-
-    ''' <summary>An empty box gives 0; other text must be a whole number that fits the int column.</summary>
-    Private Function Check_suji(ByVal txt As TextBox, ByVal ms As String, ByRef su As Integer) As Boolean
-        su = 0
-        If Trim(txt.Text) = "" OrElse Integer.TryParse(Trim(txt.Text), su) Then Return True
-        MessageBox.Show(ms & "を確認してください。", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
-        txt.Focus()
-        Return False
-    End Function
 
     Private Sub txtJikan_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtJikan.KeyPress, txtHiyou.KeyPress
         If (e.KeyChar < "0"c Or "9"c < e.KeyChar) And e.KeyChar <> vbBack Then
