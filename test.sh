@@ -5,27 +5,22 @@ set -u
 cd "$(dirname "$0")"
 bash stubs/sqlserver/start.sh || exit 1
 
-tests=(
-  002_part/tests/part.Tests.vbproj
-  001_computer/tests/notes/computer.Tests.vbproj
-  001_computer/tests/pb/PBWebApp.Tests.csproj
-)
-runner=$(ls -d ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48 2>/dev/null)
 passed=0 failed=0
-for proj in "${tests[@]}"; do
-  [ -f "$proj" ] || continue
+# The PowerBuilder program's console host has no tests of its own: it must build.
+dotnet build stubs/pbhost/pbhost.csproj -nologo -v q -clp:ErrorsOnly || { echo "BUILD FAILED: stubs/pbhost"; failed=1; }
+for proj in 002_part/tests/part.Tests.vbproj 001_computer/tests/notes/computer.Tests.vbproj 001_computer/tests/pb/PBWebApp.Tests.csproj; do
   if ! dotnet build "$proj" -nologo -v q -clp:ErrorsOnly; then
     echo "BUILD FAILED: $proj"; failed=$((failed + 1)); continue
   fi
-  [ -n "$runner" ] || runner=$(ls -d ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48)
+  runner=$(ls -d ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48)
   dir=$(dirname "$proj")/bin/Debug/net48
   name=$(basename "$proj" | sed -E 's/\.(vb|cs)proj$//')
   xml=$(mktemp)
   (cd "$dir" && timeout 1800 mono "$runner/xunit.console.exe" "$name.dll" -parallel none -noshadow -xml "$xml")
   counts=$(grep -o '<assembly [^>]*>' "$xml" | sed -E 's/.* passed="([0-9]+)" failed="([0-9]+)".*/\1 \2/' | head -1)
+  rm -f "$xml"
   if [ -z "$counts" ]; then echo "NO RESULTS: $proj"; failed=$((failed + 1)); continue; fi
   passed=$((passed + ${counts% *})); failed=$((failed + ${counts#* }))
-  rm -f "$xml"
 done
 echo "$passed passed, $failed failed"
 [ "$failed" = 0 ]

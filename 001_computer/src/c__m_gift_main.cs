@@ -13,7 +13,7 @@ public class c__m_gift_main : PBMenu {
 	public override void create ()
 	{
 		base.InitMenu(PBMenu.MenuType.Menu);
-		if (this.GetType () == typeof(c__m_gift_main)) c__computer.GetCurrentApplication ().m_gift_main = this;
+		c__computer.GetCurrentApplication ().m_gift_main = this;
 		m_base = (c__m_base) CreateInstance(this, "c__m_base");
 		m_会员号码 = (c__m_会员号码) CreateInstance(this, "c__m_会员号码");
 		m_operate = (c__m_operate) CreateInstance(this, "c__m_operate");
@@ -44,7 +44,7 @@ public class c__m_gift_main : PBMenu {
 		return new PBInt(1);
 	}
 
-	// the m_operate items fire the same-named ue_* event of the active sheet
+	// each m_operate item fires its ue_* event on the active sheet
 	public static PBLong of_sheetevent (PBString as_event)
 	{
 		PBWindow lw_sheet = c__computer.GetCurrentApplication ().w_main_base.GetActiveSheet();

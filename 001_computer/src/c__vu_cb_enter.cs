@@ -13,17 +13,6 @@ public class c__vu_cb_enter : PBCommandButton {
 		return new PBLong(0);
 	}
 
-
-	// Enter on the focused button clicks it
-	[PBEvent("ue_enter")]
-	[PBEventToken(PBEventTokens.pbm_keydown)]
-	public virtual PBLong ue_enter (PBKeyCodeValue key, PBULong keyflags)
-	{
-		if ((bool)(key == new PBKeyCodeValue(PBKeyCode.Enter))) {
-			this.clicked();
-		} 
-		return new PBLong(0);
-	}
 	#endregion
 
 	#region Construction
@@ -36,7 +25,6 @@ public class c__vu_cb_enter : PBCommandButton {
 		Weight = new PBInt(400);
 		FaceName = new PBString("宋体");
 		ClickedEvent += new PBM_EventHandler(clicked);
-		KeyEvent += new PBM_EventHandler_key(ue_enter);
 	}
 
 	public c__vu_cb_enter ()

@@ -22,7 +22,8 @@ namespace Sybase.PowerBuilder
         public readonly bool Bounded;
         readonly object defaultValue;
 
-        protected PBArray(Type elementType, ArrayBounds bounds = null, object defaultValue = null)
+        /// <summary>An array of the element type: bounded when there are bounds, with the values in its first elements.</summary>
+        protected PBArray(Type elementType, ArrayBounds bounds = null, object defaultValue = null, Array values = null)
         {
             ElementType = elementType;
             this.defaultValue = defaultValue ?? (elementType.IsValueType ? Activator.CreateInstance(elementType) : null);
@@ -31,6 +32,7 @@ namespace Sybase.PowerBuilder
                 Bounded = true; Lower = bounds.Bounds[0];
                 for (int i = Lower; i <= bounds.Bounds[1]; i++) items.Add(this.defaultValue);
             }
+            for (int i = 0; values != null && i < values.Length && i < Count; i++) items[i] = Coerce(values.GetValue(i), elementType);
         }
 
         public int Count => items.Count;
@@ -75,8 +77,7 @@ namespace Sybase.PowerBuilder
 
     public class PBBoundedArray : PBArray
     {
-        public PBBoundedArray(Type elementType, ArrayBounds bounds, Array values) : base(elementType, bounds)
-        { for (int i = 0; i < values.Length && i < Count; i++) items[i] = Coerce(values.GetValue(i), elementType); }
+        public PBBoundedArray(Type elementType, ArrayBounds bounds, Array values) : base(elementType, bounds, values: values) { }
     }
     public class PBUnboundedArray : PBArray
     {
@@ -85,14 +86,12 @@ namespace Sybase.PowerBuilder
     public class PBBoundedLongArray : PBArray
     {
         public PBBoundedLongArray(ArrayBounds bounds) : base(typeof(PBLong), bounds) { }
-        public PBBoundedLongArray(ArrayBounds bounds, PBLong[] values) : this(bounds) { for (int i = 0; i < values.Length && i < Count; i++) items[i] = values[i]; }
+        public PBBoundedLongArray(ArrayBounds bounds, PBLong[] values) : base(typeof(PBLong), bounds, values: values) { }
         public new PBLong this[PBLong i] { get => (PBLong)Get(i.Value); set => Set(i.Value, value); }
     }
     public class PBBoundedStringArray : PBArray
     {
-        public PBBoundedStringArray(ArrayBounds bounds) : base(typeof(PBString), bounds) { }
-        public PBBoundedStringArray(ArrayBounds bounds, PBString[] values) : this(bounds) { for (int i = 0; i < values.Length && i < Count; i++) items[i] = values[i]; }
-        public new PBString this[PBLong i] { get => (PBString)Get(i.Value); set => Set(i.Value, value); }
+        public PBBoundedStringArray(ArrayBounds bounds, PBString[] values) : base(typeof(PBString), bounds, values: values) { }
     }
     public class PBUnboundedStringArray : PBUnboundedArray
     {

@@ -12,8 +12,6 @@ namespace Sybase.PowerBuilder.Web
         public PBBoolean Visible { get; set; } = true;
         public PBBoolean Enabled { get; set; } = true;
         public PBString Tag { get; set; }
-        public PBInt Show() { Visible = true; return 1; }
-        public PBInt Hide() { Visible = false; return 1; }
         public PBInt SetRedraw(PBBoolean redraw) => 1;
         /// <summary>The window this object sits in.</summary>
         public PBWindow GetParentWindow() { PBGraphicObject p = this; while (p != null && !(p is PBWindow)) p = p.Parent; return (PBWindow)p; }
@@ -39,8 +37,6 @@ namespace Sybase.PowerBuilder.Web
         public PBBoolean Border { get; set; }
         public PBBorderStyleValue BorderStyle { get; set; }
         public PBLong BackColor { get; set; }
-        public PBString Pointer { get; set; }
-        public PBBoolean DragAuto { get; set; }
         public event PBM_EventHandler GetFocusEvent { add => Hook("getfocus", value); remove => Unhook("getfocus", value); }
         public event PBM_EventHandler LoseFocusEvent { add => Hook("losefocus", value); remove => Unhook("losefocus", value); }
         public event PBM_EventHandler_key KeyEvent { add => Hook("key", value); remove => Unhook("key", value); }
@@ -70,8 +66,6 @@ namespace Sybase.PowerBuilder.Web
         public PBFontFamilyValue FontFamily { get; set; }
         public PBString FaceName { get; set; }
         public PBLong TextColor { get; set; }
-        public PBBoolean Italic { get; set; }
-        public PBBoolean Underline { get; set; }
         public PBAlignmentValue Alignment { get; set; }
         public PBBoolean DisplayOnly { get; set; }
     }
@@ -94,7 +88,6 @@ namespace Sybase.PowerBuilder.Web
     public class PBRadioButton : PBTextControl
     {
         public PBBoolean Checked { get; set; }
-        public PBBoolean LeftText { get; set; }
         public event PBM_EventHandler ClickedEvent { add => Hook("clicked", value); remove => Unhook("clicked", value); }
         public virtual PBLong clicked() => 0;
     }
@@ -102,16 +95,12 @@ namespace Sybase.PowerBuilder.Web
     {
         public PBBoolean FocusRectangle { get; set; }
         public PBLong BorderColor { get; set; }
-        public event PBM_EventHandler ClickedEvent { add => Hook("clicked", value); remove => Unhook("clicked", value); }
-        public virtual PBLong clicked() => 0;
     }
     public class PBGroupBox : PBTextControl { }
 
     public class PBSingleLineEdit : PBTextControl
     {
         public PBBoolean Password { get; set; }
-        public PBInt Limit { get; set; }
-        public PBBoolean AutoHScroll { get; set; }
         int selStart, selLength;
         public event PBM_EventHandler ModifiedEvent { add => Hook("modified", value); remove => Unhook("modified", value); }
         public virtual PBLong modified() => 0;
@@ -120,15 +109,8 @@ namespace Sybase.PowerBuilder.Web
         public PBInt SelectText(PBULong start, PBULong length) => SelectText((PBLong)start, (PBLong)length);
         public PBLong SelectedStart() => selStart;
         public PBLong SelectedLength() => selLength;
-        public PBString SelectedText() => PBSystemFunctions.Mid(Text, selStart, selLength);
-        public PBInt ReplaceText(PBString s) { Text = PBSystemFunctions.Replace(Text, Math.Max(1, selStart), selLength, s); selLength = 0; return s.Length; }
     }
-    public class PBMultiLineEdit : PBSingleLineEdit
-    {
-        public PBBoolean VScrollBar { get; set; }
-        public PBBoolean HScrollBar { get; set; }
-        public PBBoolean AutoVScroll { get; set; }
-    }
+    public class PBMultiLineEdit : PBSingleLineEdit { }
     public class PBEditMask : PBSingleLineEdit
     {
         public PBString Mask { get; set; }
@@ -136,7 +118,6 @@ namespace Sybase.PowerBuilder.Web
         public PBBoolean Spin { get; set; }
         public PBDouble Increment { get; set; }
         public PBString MinMax { get; set; }
-        public PBBoolean UseCodeTable { get; set; }
     }
     public class PBDropDownListBox : PBTextControl
     {
@@ -144,32 +125,15 @@ namespace Sybase.PowerBuilder.Web
         public PBBoolean AllowEdit { get; set; }
         public PBBoolean Sorted { get; set; }
         public PBBoolean VScrollBar { get; set; }
-        public PBBoolean ShowList { get; set; }
-        public PBInt Limit { get; set; }
-        public PBBoolean AutoHScroll { get; set; }
         public event PBM_EventHandler ModifiedEvent { add => Hook("modified", value); remove => Unhook("modified", value); }
-        public event PBM_EventHandler_i SelectionChangedEvent { add => Hook("selectionchanged", value); remove => Unhook("selectionchanged", value); }
         public virtual PBLong modified() => 0;
         public PBInt TotalItems() => Item.Count;
-        public PBInt AddItem(PBString s) { Item.Add(s); return Item.Count; }
-        public PBInt DeleteItem(PBInt i) { if (i.Value < 1 || i.Value > Item.Count) return -1; var rest = Enumerable.Range(1, Item.Count).Where(k => k != i.Value).Select(k => Item[k]).ToArray(); Reset(); foreach (var s in rest) Item.Add(s); return Item.Count; }
-        public PBInt Reset() { Item.AssignFrom(new PBUnboundedStringArray()); Text = ""; return 1; }
-        /// <summary>The first item after index start that begins with the text, or -1.</summary>
-        public PBInt FindItem(PBString s, PBInt start)
-        {
-            for (int k = Math.Max(1, start.Value + 1); k <= Item.Count; k++) if (Item[k].Value.StartsWith(s.Value ?? "", StringComparison.Ordinal)) return k;
-            return -1;
-        }
         public PBInt SelectItem(PBInt index) { if (index.Value < 1 || index.Value > Item.Count) { Text = ""; return 0; } Text = Item[index.Value]; return index; }
-        public PBInt SelectItem(PBString s, PBInt start) { int k = FindItem(s, start).Value; return k > 0 ? SelectItem(k) : (PBInt)0; }
     }
     public class PBPicture : PBDragObject
     {
         public PBString PictureName { get; set; }
         public PBBoolean FocusRectangle { get; set; }
-        public PBBoolean OriginalSize { get; set; }
-        public event PBM_EventHandler ClickedEvent { add => Hook("clicked", value); remove => Unhook("clicked", value); }
-        public virtual PBLong clicked() => 0;
     }
     public class PBHProgressBar : PBDragObject
     {
@@ -178,7 +142,6 @@ namespace Sybase.PowerBuilder.Web
         public PBUInt Position { get; set; }
         public PBInt SetStep { get; set; } = 10;
         public PBBoolean SmoothScroll { get; set; }
-        public PBInt StepIt() { Position = (PBUInt)Math.Min(MaxPosition.Value, Position.Value + SetStep.Value); return (PBInt)Position; }
     }
     public class PBDatePicker : PBTextControl
     {
@@ -188,11 +151,7 @@ namespace Sybase.PowerBuilder.Web
         public PBInt CalendarFontWeight { get; set; }
         public PBBoolean TodaySection { get; set; }
         public PBBoolean TodayCircle { get; set; }
-        public PBString CustomFormat { get; set; }
-        public event PBM_EventHandler ValueChangedEvent { add => Hook("valuechanged", value); remove => Unhook("valuechanged", value); }
         public PBInt GetValue(ref PBDateTime v) { v = Value; return 1; }
-        public PBInt GetValue(ref PBDate d, ref PBTime t) { d = (PBDate)Value; t = (PBTime)Value; return 1; }
-        public PBInt SetValue(PBDateTime v) { Value = v; return 1; }
     }
     public class PBDrawObject : PBWindowObject
     {
@@ -207,10 +166,7 @@ namespace Sybase.PowerBuilder.Web
     {
         public PBUnboundedAnyArray Control { get; } = new PBUnboundedAnyArray();
         public PBString Text { get; set; }
-        public PBString PictureName { get; set; }
-        public PBString PowerTipText { get; set; }
         public PBLong TabTextColor { get; set; }
-        public PBLong TabBackColor { get; set; }
         public PBLong PictureMaskColor { get; set; }
     }
     public class PBTab : PBTextControl
@@ -218,20 +174,15 @@ namespace Sybase.PowerBuilder.Web
         public PBUnboundedAnyArray Control { get; } = new PBUnboundedAnyArray();
         public PBInt SelectedTab { get; set; } = 1;
         public PBBoolean RaggedRight { get; set; }
-        public PBBoolean BoldSelectedText { get; set; }
-        public PBBoolean ShowPicture { get; set; }
-        public PBBoolean ShowText { get; set; } = true;
         public PBBoolean FocusOnButtonDown { get; set; }
         public event PBM_EventHandler_ii SelectionChangedEvent { add => Hook("selectionchanged", value); remove => Unhook("selectionchanged", value); }
-        public event PBM_EventHandler_ii SelectionChangingEvent { add => Hook("selectionchanging", value); remove => Unhook("selectionchanging", value); }
         public virtual PBLong selectionchanged(PBInt oldIndex, PBInt newIndex) => 0;
-        /// <summary>Selects a tab page: selectionchanging (1 prevents it), then selectionchanged.</summary>
+        /// <summary>Selects a tab page, then raises selectionchanged.</summary>
         public PBInt SelectTab(PBInt index)
         {
             if (index.Value < 1 || index.Value > Control.Count) return -1;
             PBInt old = SelectedTab;
             if (old.Value == index.Value) return 1;
-            if (Raise("selectionchanging", old, index) is PBLong r && r.Value == 1) return -1;
             SelectedTab = index;
             Raise("selectionchanged", old, index);
             return 1;
@@ -257,24 +208,21 @@ namespace Sybase.PowerBuilder.Web
         public PBBoolean Center { get; set; }
         public PBBoolean Border { get; set; } = true;
         public PBString Icon { get; set; }
-        public PBString Pointer { get; set; }
         public PBToolbarAlignmentValue ToolbarAlignment { get; set; } = new PBToolbarAlignmentValue(PBToolbarAlignment.AlignAtTop);
         public PBBoolean ToolbarVisible { get; set; } = true;
-        public PBBoolean KeyboardIcon { get; set; }
 
-        /// <summary>The frame a sheet was opened into; the sheets of a frame, the active one last.</summary>
+        /// <summary>The frame a sheet was opened into; the sheets of a frame: its open sheets in the session's order (the active one last).</summary>
         public PBWindow Frame { get; internal set; }
-        public System.Collections.Generic.List<PBWindow> Sheets { get; } = new System.Collections.Generic.List<PBWindow>();
+        public System.Collections.Generic.IEnumerable<PBWindow> Sheets => PBSessionBase.Current.Windows.Where(w => w.Frame == this);
         public bool IsFrame => Control.Cast<object>().Any(o => PBValues.Unwrap(o) is PBMDIClient);
         public PBDragObject Focused { get; internal set; }
-        /// <summary>Seconds between Timer events (0: none), set by Timer(); the host raises them.</summary>
+        /// <summary>Seconds between Timer events (0: none), as set by Timer(); nothing raises them (see Session.cs).</summary>
         public double TimerInterval { get; set; }
 
         public event PBM_EventHandler OpenEvent { add => Hook("open", value); remove => Unhook("open", value); }
         public event PBM_EventHandler CloseEvent { add => Hook("close", value); remove => Unhook("close", value); }
         public event PBM_EventHandler CloseQueryEvent { add => Hook("closequery", value); remove => Unhook("closequery", value); }
         public event PBM_EventHandler ActivateEvent { add => Hook("activate", value); remove => Unhook("activate", value); }
-        public event PBM_EventHandler DeactivateEvent { add => Hook("deactivate", value); remove => Unhook("deactivate", value); }
         public event PBM_EventHandler TimerEvent { add => Hook("timer", value); remove => Unhook("timer", value); }
         public event PBM_EventHandler_uii ResizeEvent { add => Hook("resize", value); remove => Unhook("resize", value); }
         public event PBM_EventHandler_uii ClickedEvent { add => Hook("clicked", value); remove => Unhook("clicked", value); }
@@ -285,7 +233,6 @@ namespace Sybase.PowerBuilder.Web
         public virtual PBLong close() => 0;
         public virtual PBLong closequery() => 0;
         public virtual PBLong activate() => 0;
-        public virtual PBLong deactivate() => 0;
         public virtual PBLong timer() => 0;
         public virtual PBLong resize(PBULong sizetype, PBInt newwidth, PBInt newheight) => 0;
         public virtual PBLong clicked(PBULong flags, PBInt xpos, PBInt ypos) => 0;
@@ -296,43 +243,23 @@ namespace Sybase.PowerBuilder.Web
         /// <summary>The inside of the window: its size less a border, title bar and menu bar of fixed size.</summary>
         public PBInt WorkSpaceWidth() => Math.Max(0, Width.Value - 37);
         public PBInt WorkSpaceHeight() => Math.Max(0, Height.Value - ((bool)TitleBar ? 100 : 12) - (MenuID != null ? 80 : 0));
-        public PBInt WorkSpaceX() => X;
-        public PBInt WorkSpaceY() => Y;
-        public PBInt PointerX() => 0;
-        public PBInt PointerY() => 0;
         public PBInt Move(PBInt x, PBInt y) { X = x; Y = y; return 1; }
-        /// <summary>Sets the size and raises the resize event.</summary>
-        public PBInt Resize(PBInt w, PBInt h) { Width = w; Height = h; Raise("resize", new PBULong(0), WorkSpaceWidth(), WorkSpaceHeight()); return 1; }
-        public PBWindow ParentWindow() => Frame;
-        public PBWindow GetActiveSheet() => Sheets.LastOrDefault(s => !s.IsDestroyed);
+        public PBWindow GetActiveSheet() => Sheets.LastOrDefault();
         /// <summary>Arranging only reorders nothing here: sheets have no positions on screen.</summary>
         public PBInt ArrangeSheets(PBArrangeTypesValue how) => 1;
-        public PBInt SetMicroHelp(PBString s) => 1;
     }
 
     /// <summary>A menu or menu item; Item holds its submenus.</summary>
     public class PBMenu : PBGraphicObject
     {
         public enum MenuType { Menu, MenuCascade }
-        public MenuType Type { get; private set; }
-        public void InitMenu(MenuType type) { Type = type; }
+        /// <summary>Called by each menu's _init with its kind (a menu bar or a cascading menu; nothing here depends on it).</summary>
+        public void InitMenu(MenuType type) { }
         public PBUnboundedArray Item { get; } = new PBUnboundedArray(typeof(PBMenu));
         public PBString Text { get; set; } = "";
-        public PBBoolean Checked { get; set; }
-        public PBString MicroHelp { get; set; }
-        public PBString ToolbarItemName { get; set; }
-        public PBString ToolbarItemText { get; set; }
         public PBBoolean ToolbarItemVisible { get; set; } = true;
-        public PBBoolean ToolbarItemDown { get; set; }
         public event PBM_EventHandler ClickedEvent { add => Hook("clicked", value); remove => Unhook("clicked", value); }
-        public event PBM_EventHandler SelectedEvent { add => Hook("selected", value); remove => Unhook("selected", value); }
         public virtual PBLong clicked() => 0;
-        public virtual PBLong selected() => 0;
-        public PBWindow ParentWindow => GetParentWindow();
-        public PBInt Check() { Checked = true; return 1; }
-        public PBInt Uncheck() { Checked = false; return 1; }
-        public PBInt Enable() { Enabled = true; return 1; }
-        public PBInt Disable() { Enabled = false; return 1; }
         /// <summary>The item of that name (or text, without its &amp;) in the menu tree, depth first; null when none.</summary>
         public static PBMenu Find(PBMenu m, string name)
         {

@@ -26,15 +26,12 @@ namespace Sybase.PowerBuilder
         public PBString LogPass { get; set; } = "";
         public PBString ServerName { get; set; } = "";
         public PBString UserID { get; set; } = "";
-        public PBString DBPass { get; set; } = "";
         public PBString Lock { get; set; } = "";
         public PBString DBParm { get; set; } = "";
         public PBBoolean AutoCommit { get; set; }
         public PBLong SQLCode { get; set; }
         public PBLong SQLDBCode { get; set; }
-        public PBLong SQLNRows { get; set; }
         public PBString SQLErrText { get; set; } = "";
-        public PBString SQLReturnData { get; set; } = "";
         internal SqlConnection Connection;
         internal SqlTransaction Tx;
     }
@@ -42,29 +39,27 @@ namespace Sybase.PowerBuilder
 
 namespace Sybase.PowerBuilder.DB
 {
-    public enum DBFetchDirection { Next, First, Prior, Last }
-    public class DBOutputVarInfo { public readonly bool Indicator; public DBOutputVarInfo(bool indicator) { Indicator = indicator; } }
+    public enum DBFetchDirection { Next }
+    /// <summary>An output of a SELECT or FETCH (the values go into the statement's output array).</summary>
+    public class DBOutputVarInfo { public DBOutputVarInfo(bool indicator) { } }
 
-    /// <summary>An embedded SQL statement: its pieces around the host variables, and for SELECT/FETCH its outputs.</summary>
+    /// <summary>An embedded SQL statement: its pieces around the host variables (none for a FETCH).</summary>
     public class DBStatement
     {
         public readonly string[] Parts;
         public IPBValue[] Inputs;
-        public readonly DBOutputVarInfo[] Outputs;
-        public readonly DBFetchDirection Direction;
         public DBStatement(string[] parts, IPBValue[] inputs) { Parts = parts; Inputs = inputs; }
-        public DBStatement(DBStatement st, DBOutputVarInfo[] outputs) { Parts = st.Parts; Inputs = st.Inputs; Outputs = outputs; }
-        public DBStatement(DBOutputVarInfo[] outputs, DBFetchDirection direction) { Outputs = outputs; Direction = direction; }
+        public DBStatement(DBStatement st, DBOutputVarInfo[] outputs) { Parts = st.Parts; Inputs = st.Inputs; }
+        public DBStatement(DBOutputVarInfo[] outputs, DBFetchDirection direction) { }
     }
     /// <summary>A declared procedure (or cursor): Execute runs it, Fetch reads its rows, Close ends it.</summary>
     public class DBProc
     {
-        public readonly string Name;
         public readonly DBStatement Statement;
         public readonly PBTransaction Transaction;
         public IPBValue[] InputVars { get => Statement.Inputs; set => Statement.Inputs = value; }
         internal List<object[]> Rows; internal int Next;
-        public DBProc(string name, string[] parts, IPBValue[] inputs, PBTransaction transaction) { Name = name; Statement = new DBStatement(parts, inputs); Transaction = transaction; }
+        public DBProc(string name, string[] parts, IPBValue[] inputs, PBTransaction transaction) { Statement = new DBStatement(parts, inputs); Transaction = transaction; }
     }
 
     public static class PBSQL
@@ -73,12 +68,19 @@ namespace Sybase.PowerBuilder.DB
         public static readonly Dictionary<string, string> ConnectionStrings =
             ConfigurationManager.ConnectionStrings.Cast<ConnectionStringSettings>().ToDictionary(c => c.Name, c => c.ConnectionString, StringComparer.OrdinalIgnoreCase);
 
-        static void Result(PBTransaction t, int code, string text = "", int dbcode = 0, int rows = 0)
-        { t.SQLCode = code; t.SQLErrText = text; t.SQLDBCode = dbcode; t.SQLNRows = rows; }
+        static void Result(PBTransaction t, int code, string text = "", int dbcode = 0)
+        { t.SQLCode = code; t.SQLErrText = text; t.SQLDBCode = dbcode; }
         static bool Fail(PBTransaction t, Exception e)
         {
             if (!(e is SqlException || e is InvalidOperationException || e is ArgumentException)) return false;
             Result(t, -1, e.Message, (e as SqlException)?.Number ?? -1);
+            return true;
+        }
+        /// <summary>Runs a statement on a connected transaction; database errors become SQLCode -1. False when not connected.</summary>
+        static bool OnConnection(PBTransaction t, Action statement)
+        {
+            if (t.Connection == null) { Result(t, -1, "Transaction not connected"); return false; }
+            try { statement(); } catch (Exception e) when (Fail(t, e)) { }
             return true;
         }
         static string Key(PBTransaction t)
@@ -105,8 +107,7 @@ namespace Sybase.PowerBuilder.DB
         }
         public static void Stop(object rt, PBTransaction t)
         {
-            if (t.Connection == null) { Result(t, -1, "Transaction not connected"); return; }
-            try { t.Tx?.Commit(); Result(t, 0); } catch (Exception e) when (Fail(t, e)) { }
+            if (!OnConnection(t, () => { t.Tx?.Commit(); Result(t, 0); })) return;
             t.Connection.Dispose(); t.Connection = null; t.Tx = null; Connected.Remove(t);
         }
         /// <summary>The end of the session: what is still connected is disconnected, its transaction rolled back.</summary>
@@ -118,16 +119,11 @@ namespace Sybase.PowerBuilder.DB
         }
         public static void Commit(object rt, PBTransaction t) => EndTx(t, true);
         public static void Rollback(object rt, PBTransaction t) => EndTx(t, false);
-        static void EndTx(PBTransaction t, bool commit)
+        static void EndTx(PBTransaction t, bool commit) => OnConnection(t, () =>
         {
-            if (t.Connection == null) { Result(t, -1, "Transaction not connected"); return; }
-            try
-            {
-                if (t.Tx != null) { if (commit) t.Tx.Commit(); else t.Tx.Rollback(); t.Tx = t.Connection.BeginTransaction(); }
-                Result(t, 0);
-            }
-            catch (Exception e) when (Fail(t, e)) { }
-        }
+            if (t.Tx != null) { if (commit) t.Tx.Commit(); else t.Tx.Rollback(); t.Tx = t.Connection.BeginTransaction(); }
+            Result(t, 0);
+        });
 
         static SqlCommand Command(PBTransaction t, DBStatement st, IPBValue[] inputs)
         {
@@ -155,43 +151,28 @@ namespace Sybase.PowerBuilder.DB
         }
 
         /// <summary>SELECT ... INTO: the row goes into outputs (replaced in place); no row gives SQLCode 100, several -1.</summary>
-        public static void Select(object rt, DBStatement st, IPBValue[] inputs, IPBValue[] outputs, PBDataType[] types, PBTransaction t)
+        public static void Select(object rt, DBStatement st, IPBValue[] inputs, IPBValue[] outputs, PBDataType[] types, PBTransaction t) => OnConnection(t, () =>
         {
-            if (t.Connection == null) { Result(t, -1, "Transaction not connected"); return; }
-            try
-            {
-                var rows = Read(Command(t, st, inputs));
-                if (rows.Count == 0) { Result(t, 100); return; }
-                if (rows.Count > 1) { Result(t, -1, "Select returned more than one row"); return; }
-                Into(rows[0], types, outputs);
-                Result(t, 0, rows: rows.Count);
-            }
-            catch (Exception e) when (Fail(t, e)) { }
-        }
+            var rows = Read(Command(t, st, inputs));
+            if (rows.Count == 0) { Result(t, 100); return; }
+            if (rows.Count > 1) { Result(t, -1, "Select returned more than one row"); return; }
+            Into(rows[0], types, outputs);
+            Result(t, 0);
+        });
         public static void Insert(object rt, DBStatement st, IPBValue[] inputs, PBTransaction t) => NonQuery(st, inputs, t);
         public static void Update(object rt, DBStatement st, IPBValue[] inputs, PBTransaction t) => NonQuery(st, inputs, t);
-        public static void Delete(object rt, DBStatement st, IPBValue[] inputs, PBTransaction t) => NonQuery(st, inputs, t);
-        static void NonQuery(DBStatement st, IPBValue[] inputs, PBTransaction t)
-        {
-            if (t.Connection == null) { Result(t, -1, "Transaction not connected"); return; }
-            try { int n = Command(t, st, inputs).ExecuteNonQuery(); Result(t, n == 0 ? 100 : 0, rows: Math.Max(0, n)); }
-            catch (Exception e) when (Fail(t, e)) { }
-        }
+        static void NonQuery(DBStatement st, IPBValue[] inputs, PBTransaction t) =>
+            OnConnection(t, () => Result(t, Command(t, st, inputs).ExecuteNonQuery() == 0 ? 100 : 0));
         /// <summary>Runs the procedure; its result rows wait for Fetch.</summary>
-        public static void Execute(object rt, DBProc p)
-        {
-            var t = p.Transaction;
-            if (t.Connection == null) { Result(t, -1, "Transaction not connected"); return; }
-            try { p.Rows = Read(Command(t, p.Statement, null)); p.Next = 0; Result(t, 0); }
-            catch (Exception e) when (Fail(t, e)) { }
-        }
+        public static void Execute(object rt, DBProc p) =>
+            OnConnection(p.Transaction, () => { p.Rows = Read(Command(p.Transaction, p.Statement, null)); p.Next = 0; Result(p.Transaction, 0); });
         public static void Fetch(object rt, DBProc p, DBStatement st, PBDataType[] types, IPBValue[] outputs)
         {
             var t = p.Transaction;
             if (p.Rows == null) { Result(t, -1, "Procedure not executed"); return; }
             if (p.Next >= p.Rows.Count) { Result(t, 100); return; }
             Into(p.Rows[p.Next++], types, outputs);
-            Result(t, 0, rows: 1);
+            Result(t, 0);
         }
         public static void Close(object rt, DBProc p) { p.Rows = null; Result(p.Transaction, 0); }
     }

@@ -20,12 +20,12 @@ namespace Sybase.PowerBuilder
     public enum DWRowStatus { NotModified, DataModified, New, NewModified }
     public class DWRow
     {
-        public IPBValue[] Values, Original;
+        public IPBValue[] Values;
         public DWRowStatus Status;
         public bool Selected;
-        public DWRow(int n) { Values = new IPBValue[n]; Original = new IPBValue[n]; }
-        public DWRow Copy() => new DWRow(0) { Values = (IPBValue[])Values.Clone(), Original = (IPBValue[])Original.Clone(), Status = Status };
-        public void RemoveAt(int i) { Values = Values.Where((v, k) => k != i).ToArray(); Original = Original.Where((v, k) => k != i).ToArray(); }
+        public DWRow(int n) { Values = new IPBValue[n]; }
+        public DWRow Copy() => new DWRow(0) { Values = (IPBValue[])Values.Clone(), Status = Status };
+        public void RemoveAt(int i) { Values = Values.Where((v, k) => k != i).ToArray(); }
     }
 
     /// <summary>Dot notation on a DataWindow (dw.Object.datawindow.column.count, dw.Object.col[row]).</summary>
@@ -98,8 +98,6 @@ namespace Sybase.PowerBuilder.Web
         public PBBoolean VScrollBar { get; set; }
         public PBBoolean HSplitScroll { get; set; }
         public PBBoolean LiveScroll { get; set; }
-        public PBBoolean ControlMenu { get; set; }
-        public PBBoolean TitleBar { get; set; }
         public PBExtObject Object => new PBExtObject(this, "");
         public int ColumnCount => Columns.Count;
 
@@ -121,7 +119,7 @@ namespace Sybase.PowerBuilder.Web
             if (t == PBDataType.Int || t == PBDataType.UInt || t == PBDataType.ULong) t = PBDataType.Long;
             var c = new DWColumn(name, t);
             Columns.Add(c); Objects.Add(c);
-            foreach (var r in Primary.Concat(Filtered).Concat(Deleted)) { Array.Resize(ref r.Values, Columns.Count); Array.Resize(ref r.Original, Columns.Count); }
+            foreach (var r in Primary.Concat(Filtered).Concat(Deleted)) Array.Resize(ref r.Values, Columns.Count);
             return c;
         }
         DWRow NewRow()
@@ -131,7 +129,7 @@ namespace Sybase.PowerBuilder.Web
             return r;
         }
         /// <summary>The value of a cell, or of a computed field on that row (null when the row or column does not exist).</summary>
-        public IPBValue Item(long row, object col, PBDWBuffer buffer = PBDWBuffer.Primary, bool original = false)
+        public IPBValue Item(long row, object col, PBDWBuffer buffer = PBDWBuffer.Primary)
         {
             var rows = Buffer(buffer); var c = Column(col);
             if (row < 1 || row > rows.Count) return null;
@@ -143,12 +141,12 @@ namespace Sybase.PowerBuilder.Web
                 return PBValues.FromObject(v, v is string ? PBDataType.String : v is DateTime ? PBDataType.DateTime : PBDataType.Double);
             }
             int i = Columns.IndexOf(c);
-            return (original ? rows[(int)row - 1].Original[i] : rows[(int)row - 1].Values[i]) ?? PBValues.FromObject(null, c.Type);
+            return rows[(int)row - 1].Values[i] ?? PBValues.FromObject(null, c.Type);
         }
         /// <summary>A compute object's value on a row (null when it has no valid expression).</summary>
         public object ComputeValue(string name, DWScope s)
         {
-            try { return FindObject(name)?.Expression(this).Eval(s); } catch (FormatException) { return null; }
+            try { return FindObject(name)?.Expression(this).Eval(s); } catch (Exception e) when (DWExpr.Failed(e)) { return null; }
         }
         /// <summary>The first and last index of the rows of group level around index (all rows when there is no such group).</summary>
         public (int, int) GroupRange(List<DWRow> rows, int index, int level)
@@ -177,7 +175,6 @@ namespace Sybase.PowerBuilder.Web
 
         // ---- rows ----
         public PBLong RowCount() => Primary.Count;
-        public PBLong FilteredCount() => Filtered.Count;
         public PBLong DeletedCount() => Deleted.Count;
         public PBLong ModifiedCount() => Primary.Concat(Filtered).Count(r => r.Status == DWRowStatus.DataModified || r.Status == DWRowStatus.NewModified);
         /// <summary>Inserts an empty row (initial values) before row (0: at the end); returns its number.</summary>
@@ -199,12 +196,6 @@ namespace Sybase.PowerBuilder.Web
             return 1;
         }
         public PBInt Reset() { Primary.Clear(); Filtered.Clear(); Deleted.Clear(); currentRow = 0; pendingText = null; return 1; }
-        public PBInt ResetUpdate()
-        {
-            Deleted.Clear();
-            foreach (var r in Primary.Concat(Filtered)) { r.Status = DWRowStatus.NotModified; r.Original = (IPBValue[])r.Values.Clone(); }
-            return 1;
-        }
         public PBInt SetItem(PBLong row, PBAny col, PBAny value)
         {
             var c = Column(col);
@@ -217,9 +208,8 @@ namespace Sybase.PowerBuilder.Web
             return 1;
         }
         public PBString GetItemString(PBLong row, PBAny col) => PBValues.ToPBString(Item(row.Value, col.Value));
-        public PBString GetItemString(PBLong row, PBAny col, PBDWBufferValue buffer, PBBoolean original) => PBValues.ToPBString(Item(row.Value, col.Value, buffer.Value, (bool)original));
-        public PBDouble GetItemNumber(PBLong row, PBAny col) => (PBDouble)new PBAny(Item(row.Value, col.Value));
-        public PBDecimal GetItemDecimal(PBLong row, PBAny col) => (PBDecimal)new PBAny(Item(row.Value, col.Value));
+        public PBDouble GetItemNumber(PBLong row, PBAny col) => (PBDouble)PBValues.FromObject(Item(row.Value, col.Value), PBDataType.Double);
+        public PBDecimal GetItemDecimal(PBLong row, PBAny col) => (PBDecimal)PBValues.FromObject(Item(row.Value, col.Value), PBDataType.Decimal);
         public PBDate GetItemDate(PBLong row, PBAny col) => (PBDate)PBValues.ToDateTime(Item(row.Value, col.Value));
         public PBTime GetItemTime(PBLong row, PBAny col) => (PBTime)PBValues.ToDateTime(Item(row.Value, col.Value));
         public PBDateTime GetItemDateTime(PBLong row, PBAny col) => PBValues.ToDateTime(Item(row.Value, col.Value));
@@ -282,7 +272,6 @@ namespace Sybase.PowerBuilder.Web
         public PBLong GetSelectedRow(PBLong after) { for (int i = Math.Max(0, after.Value); i < Primary.Count; i++) if (Primary[i].Selected) return i + 1; return 0; }
         /// <summary>Puts text in the edit of the current cell (AcceptText applies it).</summary>
         public PBInt SetText(PBString text) { pendingText = text.Value; return 1; }
-        public PBString GetText() => pendingText ?? GetItemString(currentRow, currentColumn).Value ?? "";
         bool inItemChanged;
         /// <summary>Applies the edit text (a display value of the column's code table becomes its data value):
         /// itemchanged (1 rejects, with itemerror; 2 keeps the old value), then SetItem. Called while itemchanged
@@ -316,11 +305,6 @@ namespace Sybase.PowerBuilder.Web
             if (index.Value >= 1 && index.Value <= c.Values.Count) c.Values[index.Value - 1] = kv; else c.Values.Add(kv);
             return 1;
         }
-        public PBString GetValue(PBAny col, PBInt index)
-        {
-            var c = Column(col.Value);
-            return c == null || index.Value < 1 || index.Value > c.Values.Count ? PBString.NullValue : c.Values[index.Value - 1].Key + "\t" + c.Values[index.Value - 1].Value;
-        }
         public PBInt ClearValues(PBAny col) { var c = Column(col.Value); if (c == null) return -1; c.Values.Clear(); return 1; }
         /// <summary>The child DataWindow of a dddw column (its dddw.name DataObject); -1 for another column.</summary>
         public PBInt GetChild(PBString column, ref PBDataWindowChild child)
@@ -339,7 +323,7 @@ namespace Sybase.PowerBuilder.Web
         public PBInt SetSort(PBString spec)
         {
             if (spec.Null) return -1;
-            try { SortKeys(spec.Value); } catch (FormatException) { return -1; }
+            try { SortKeys(spec.Value); } catch (Exception e) when (DWExpr.Failed(e)) { return -1; }
             props["datawindow.table.sort"] = spec.Value; return 1;
         }
         List<(DWExpr key, bool desc)> SortKeys(string spec) =>
@@ -353,15 +337,17 @@ namespace Sybase.PowerBuilder.Web
         public PBInt Sort()
         {
             props.TryGetValue("datawindow.table.sort", out var spec);
-            List<(DWExpr key, bool desc)> keys;
-            try { keys = SortKeys(spec); } catch (FormatException) { return -1; }
             var all = Primary;
             var order = Enumerable.Range(0, all.Count).OrderBy(i => 0);
-            foreach (var k in keys)
+            try
             {
-                var vals = Enumerable.Range(0, all.Count).Select(i => k.key.Eval(this, all, i)).ToList();
-                order = k.desc ? order.ThenByDescending(i => vals[i], ValueOrder.Instance) : order.ThenBy(i => vals[i], ValueOrder.Instance);
+                foreach (var k in SortKeys(spec))
+                {
+                    var vals = Enumerable.Range(0, all.Count).Select(i => k.key.Eval(this, all, i)).ToList();
+                    order = k.desc ? order.ThenByDescending(i => vals[i], ValueOrder.Instance) : order.ThenBy(i => vals[i], ValueOrder.Instance);
+                }
             }
+            catch (Exception e) when (DWExpr.Failed(e)) { return -1; }
             var cur = currentRow >= 1 && currentRow <= all.Count ? all[currentRow - 1] : null;
             Primary = order.Select(i => all[i]).ToList();
             if (cur != null) currentRow = Primary.IndexOf(cur) + 1;
@@ -370,41 +356,48 @@ namespace Sybase.PowerBuilder.Web
         sealed class ValueOrder : IComparer<object>
         {
             public static readonly ValueOrder Instance = new ValueOrder();
-            public int Compare(object a, object b) => a == null ? (b == null ? 0 : -1) : b == null ? 1
-                : a is string || b is string ? string.CompareOrdinal(DWExpr.Str(a), DWExpr.Str(b))
-                : a is DateTime da && b is DateTime db ? da.CompareTo(db) : PBValues.ToDouble(a).CompareTo(PBValues.ToDouble(b));
+            /// <summary>Nulls first, then PBValues.Order.</summary>
+            public int Compare(object a, object b) => a == null ? (b == null ? 0 : -1) : b == null ? 1 : PBValues.Order(a, b);
         }
         public PBInt SetFilter(PBString expr)
         {
             if (expr.Null) return -1;
-            if (expr.Value.Trim().Length > 0) try { DWExpr.Parse(expr.Value, this); } catch (FormatException) { return -1; }
+            if (expr.Value.Trim().Length > 0) try { DWExpr.Parse(expr.Value, this); } catch (Exception e) when (DWExpr.Failed(e)) { return -1; }
             props["datawindow.table.filter"] = expr.Value; return 1;
         }
-        DWExpr FilterExpr() => props.TryGetValue("datawindow.table.filter", out var f) && f.Trim().Length > 0 && f != "?" ? DWExpr.Parse(f, this) : null;
+        /// <summary>The filter expression's text; null when there is none.</summary>
+        string FilterText => props.TryGetValue("datawindow.table.filter", out var f) && f.Trim().Length > 0 && f != "?" ? f : null;
         /// <summary>Applies the filter to the rows of the primary and filter buffers (rows kept in their order, those
         /// coming back from the filter buffer at the end); the focus goes to row 1 (rowfocuschanged when that is another row).</summary>
         public PBInt Filter()
         {
-            DWExpr e;
-            try { e = FilterExpr(); } catch (FormatException) { return -1; }
-            var cur = currentRow >= 1 && currentRow <= Primary.Count ? Primary[currentRow - 1] : null;
             var all = Primary.Concat(Filtered).ToList();
-            var keep = Enumerable.Range(0, all.Count).Select(i => e == null || DWExpr.IsTrue(e.Eval(this, all, i))).ToList();
+            List<bool> keep;
+            try
+            {
+                var e = FilterText is string f ? DWExpr.Parse(f, this) : null;
+                keep = Enumerable.Range(0, all.Count).Select(i => e == null || DWExpr.IsTrue(e.Eval(this, all, i))).ToList();
+            }
+            catch (Exception ex) when (DWExpr.Failed(ex)) { return -1; }
+            var cur = currentRow >= 1 && currentRow <= Primary.Count ? Primary[currentRow - 1] : null;
             Primary = all.Where((r, i) => keep[i]).ToList();
             Filtered.Clear(); Filtered.AddRange(all.Where((r, i) => !keep[i]));
             currentRow = Primary.Count > 0 ? 1 : 0;
             if (currentRow == 1 && Primary[0] != cur) Raise("rowfocuschanged", new PBLong(1));
             return 1;
         }
-        /// <summary>The first row from start to end (backwards when start > end) where the expression is true; 0 for none, -1 for a bad expression.</summary>
+        /// <summary>The first row from start to end (backwards when start > end) where the expression is true; 0 for none, -1 when the expression fails.</summary>
         public PBLong Find(PBString expr, PBLong start, PBLong end)
         {
-            DWExpr e;
-            try { e = DWExpr.Parse(expr.Value, this); } catch (FormatException) { return -1; }
-            int a = Math.Max(1, start.Value), b = Math.Min(Primary.Count, end.Value);
-            if (start.Value > end.Value) { for (int i = Math.Min(start.Value, Primary.Count); i >= Math.Max(1, end.Value); i--) if (DWExpr.IsTrue(e.Eval(this, Primary, i - 1))) return i; }
-            else for (int i = a; i <= b; i++) if (DWExpr.IsTrue(e.Eval(this, Primary, i - 1))) return i;
-            return 0;
+            try
+            {
+                var e = DWExpr.Parse(expr.Value, this);
+                int a = Math.Max(1, start.Value), b = Math.Min(Primary.Count, end.Value);
+                if (start.Value > end.Value) { for (int i = Math.Min(start.Value, Primary.Count); i >= Math.Max(1, end.Value); i--) if (DWExpr.IsTrue(e.Eval(this, Primary, i - 1))) return i; }
+                else for (int i = a; i <= b; i++) if (DWExpr.IsTrue(e.Eval(this, Primary, i - 1))) return i;
+                return 0;
+            }
+            catch (Exception ex) when (DWExpr.Failed(ex)) { return -1; }
         }
         /// <summary>Groups and their computed fields are worked out when read, so there is nothing to recalculate.</summary>
         public PBInt GroupCalc() => 1;
@@ -460,7 +453,6 @@ namespace Sybase.PowerBuilder.Web
             PBSessionBase.Host.Print(DescribeOne("datawindow.print.documentname") is string d && d.Length > 0 ? d : dataObject.Value ?? "", string.Concat(Enumerable.Repeat(text, copies)));
             return 1;
         }
-        public PBInt Print(PBBoolean canceldialog) => Print();
         /// <summary>Asks for a file name (host); its extension picks the type: .xls Excel, .csv CSV, else Text (with headers).</summary>
         public PBInt SaveAs()
         {
@@ -522,7 +514,6 @@ namespace Sybase.PowerBuilder.Web
 
         // ---- events ----
         public event PBM_EventHandler_dwn_iildw ClickedEvent { add => Hook("clicked", value); remove => Unhook("clicked", value); }
-        public event PBM_EventHandler_dwn_iildw DoubleClickedEvent { add => Hook("doubleclicked", value); remove => Unhook("doubleclicked", value); }
         public event PBM_EventHandler_dwn_iildw RButtonDownEvent { add => Hook("rbuttondown", value); remove => Unhook("rbuttondown", value); }
         public event PBM_EventHandler_dwn_ldws ItemChangedEvent { add => Hook("itemchanged", value); remove => Unhook("itemchanged", value); }
         public event PBM_EventHandler_dwn_ldws ItemErrorEvent { add => Hook("itemerror", value); remove => Unhook("itemerror", value); }
@@ -533,7 +524,6 @@ namespace Sybase.PowerBuilder.Web
         public event PBM_EventHandler_dwn_error DBErrorEvent { add => Hook("dberror", value); remove => Unhook("dberror", value); }
         public event PBErrorHandler_4s ErrorEvent { add => Hook("error", value); remove => Unhook("error", value); }
         public virtual PBLong clicked(PBInt xpos, PBInt ypos, PBLong row, PBDWObject dwo) => 0;
-        public virtual PBLong doubleclicked(PBInt xpos, PBInt ypos, PBLong row, PBDWObject dwo) => 0;
         public virtual PBLong rbuttondown(PBInt xpos, PBInt ypos, PBLong row, PBDWObject dwo) => 0;
         public virtual PBLong itemchanged(PBLong row, PBDWObject dwo, PBString data) => 0;
         public virtual PBLong itemerror(PBLong row, PBDWObject dwo, PBString data) => 0;

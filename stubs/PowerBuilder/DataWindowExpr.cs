@@ -1,6 +1,9 @@
 // Stand-in for the PowerBuilder .NET runtime: DataWindow expressions, as SetFilter, Find, SetSort keys,
-// computed fields (compute objects and the "default<TAB>expression" form of properties) and
-// Describe("Evaluate('expr', row)") use them. Parsed once into closures, evaluated on a row of a list of rows.
+// computed fields (compute objects) and Describe("Evaluate('expr', row)") use them. Parsed once into
+// closures, evaluated on a row of a list of rows. An expression that is not valid, or fails on the values
+// it meets, makes Filter/Find/Sort return -1, a computed field null and Evaluate "!" (DWExpr.Failed).
+// len, upper, lower, trim, lefttrim, righttrim, left, right, mid, pos, replace, space, isnumber and mod are
+// PowerScript's (PBSystemFunctions).
 //   Operators: or, and, not; = <> != < > <= >=, like (% and _, case-sensitive), in (...), between .. and ..
 //   (each with not); + - * / ^ (+ joins strings); ( ). Literals: numbers, 'text' or "text" (~ escapes), true, false.
 //   Names: columns (by name or #n), compute objects (their expression, evaluated on the same row).
@@ -18,6 +21,7 @@ using System.Globalization;
 using System.Linq;
 using System.Text;
 using System.Text.RegularExpressions;
+using static Sybase.PowerBuilder.PBValues;
 using PBDataWindow = Sybase.PowerBuilder.Web.PBDataWindow;
 
 namespace Sybase.PowerBuilder
@@ -38,6 +42,10 @@ namespace Sybase.PowerBuilder
         public object Eval(DWScope s) => eval(s);
         public object Eval(PBDataWindow dw, List<DWRow> rows, int index) => eval(new DWScope(dw, rows, index));
         public static bool IsTrue(object v) => v is bool b && b;
+        /// <summary>An exception of parsing (FormatException) or of evaluating an expression on the values it meets
+        /// (a bad argument, an overflow, a missing argument): the expression fails, as in PowerBuilder.</summary>
+        public static bool Failed(Exception e) =>
+            e is FormatException || e is ArgumentException || e is OverflowException || e is InvalidCastException || e is IndexOutOfRangeException;
 
         /// <summary>Parses an expression of the DataWindow; FormatException when it is not valid.</summary>
         public static DWExpr Parse(string text, PBDataWindow dw)
@@ -51,7 +59,7 @@ namespace Sybase.PowerBuilder
         // ---- values ----
         public static object Val(object o)
         {
-            o = PBValues.Unwrap(o);
+            o = Unwrap(o);
             switch (o)
             {
                 case null: return null;
@@ -62,23 +70,15 @@ namespace Sybase.PowerBuilder
         }
         public static string Str(object v) =>
             v == null ? null : v is double d ? d.ToString("0.##########", CultureInfo.InvariantCulture) : v is bool b ? (b ? "true" : "false")
-            : PBValues.ToPBString(v).Value;
-        static double Num(object v) => v is string s ? (double.TryParse(s.Trim(), NumberStyles.Float, CultureInfo.InvariantCulture, out var d) ? d : 0) : PBValues.ToDouble(v);
+            : ToPBString(v).Value;
         static DateTime? Dt(object v)
         {
             if (v == null) return null;
             if (v is DateTime d) return d;
-            var p = PBValues.ToDateTime(v);
+            var p = ToDateTime(v);
             return p.Null ? (DateTime?)null : p.Value;
         }
-        static object Cmp(object a, object b, Func<int, bool> t)
-        {
-            if (a == null || b == null) return null;
-            int c = a is string || b is string ? string.CompareOrdinal(Str(a), Str(b))
-                : a is DateTime || b is DateTime ? (Dt(a) ?? DateTime.MinValue).CompareTo(Dt(b) ?? DateTime.MinValue)
-                : Num(a).CompareTo(Num(b));
-            return t(c);
-        }
+        static object Cmp(object a, object b, Func<int, bool> t) => a == null || b == null ? null : (object)t(Order(a, b));
         static object Like(object a, object pat)
         {
             if (a == null || pat == null) return null;
@@ -104,12 +104,9 @@ namespace Sybase.PowerBuilder
                     if (char.IsWhiteSpace(c)) { i++; continue; }
                     if (c == '\'' || c == '"')
                     {
-                        var sb = new StringBuilder(); i++;
-                        for (; i < s.Length && s[i] != c; i++)
-                            if (s[i] == '~' && i + 1 < s.Length) { i++; sb.Append(s[i] == 't' ? '\t' : s[i] == 'n' ? '\n' : s[i] == 'r' ? '\r' : s[i]); }
-                            else sb.Append(s[i]);
-                        if (i >= s.Length) throw new FormatException("Unterminated string in: " + s);
-                        i++; toks.Add(sb.ToString()); quoted.Add(true); continue;
+                        toks.Add(DWSyntax.Quoted(s, ref i)); quoted.Add(true);
+                        if (i > s.Length) throw new FormatException("Unterminated string in: " + s);
+                        continue;
                     }
                     int st = i;
                     if (char.IsDigit(c) || c == '.' && i + 1 < s.Length && char.IsDigit(s[i + 1]))
@@ -125,6 +122,7 @@ namespace Sybase.PowerBuilder
             bool Is(string w, int ahead = 0) => at + ahead < toks.Count && !quoted[at + ahead] && string.Equals(toks[at + ahead], w, StringComparison.OrdinalIgnoreCase);
             bool Eat(string w) { if (!Is(w)) return false; at++; return true; }
             void Expect(string w) { if (!Eat(w)) throw new FormatException("Expected " + w + " in the expression"); }
+            string Next() => at < toks.Count ? toks[at++] : throw new FormatException("Expression ends too early");
 
             public Func<DWScope, object> Or()
             {
@@ -185,8 +183,8 @@ namespace Sybase.PowerBuilder
                         var x = a(s); var y = b(s);
                         if (x == null || y == null) return null;
                         if (plus && (x is string || y is string)) return Str(x) + Str(y);
-                        if (x is DateTime dx && !(y is DateTime)) return dx.AddDays(plus ? Num(y) : -Num(y));
-                        return plus ? Num(x) + Num(y) : Num(x) - Num(y);
+                        if (x is DateTime dx && !(y is DateTime)) return dx.AddDays(plus ? ToDouble(y) : -ToDouble(y));
+                        return plus ? ToDouble(x) + ToDouble(y) : ToDouble(x) - ToDouble(y);
                     };
                 }
                 return l;
@@ -197,7 +195,7 @@ namespace Sybase.PowerBuilder
                 while (Is("*") || Is("/"))
                 {
                     bool mul = toks[at++] == "*"; var a = l; var b = Power();
-                    l = s => { var x = a(s); var y = b(s); if (x == null || y == null) return null; return mul ? Num(x) * Num(y) : Num(y) == 0 ? null : (object)(Num(x) / Num(y)); };
+                    l = s => { var x = a(s); var y = b(s); if (x == null || y == null) return null; return mul ? ToDouble(x) * ToDouble(y) : ToDouble(y) == 0 ? null : (object)(ToDouble(x) / ToDouble(y)); };
                 }
                 return l;
             }
@@ -206,20 +204,19 @@ namespace Sybase.PowerBuilder
                 var l = Unary();
                 if (!Eat("^")) return l;
                 var r = Power();
-                return s => { var x = l(s); var y = r(s); return x == null || y == null ? null : (object)Math.Pow(Num(x), Num(y)); };
+                return s => { var x = l(s); var y = r(s); return x == null || y == null ? null : (object)Math.Pow(ToDouble(x), ToDouble(y)); };
             }
             Func<DWScope, object> Unary()
             {
-                if (Eat("-")) { var e = Unary(); return s => { var v = e(s); return v == null ? null : (object)(-Num(v)); }; }
+                if (Eat("-")) { var e = Unary(); return s => { var v = e(s); return v == null ? null : (object)(-ToDouble(v)); }; }
                 if (Eat("+")) return Unary();
                 return Primary();
             }
             Func<DWScope, object> Primary()
             {
-                if (at >= toks.Count) throw new FormatException("Expression ends too early");
-                string t = toks[at];
-                if (quoted[at]) { at++; return s => t; }
-                at++;
+                bool literal = at < toks.Count && quoted[at];
+                string t = Next();
+                if (literal) return s => t;
                 if (t == "(") { var e = Or(); Expect(")"); return e; }
                 if (char.IsDigit(t[0]) || t[0] == '.')
                 {
@@ -257,7 +254,7 @@ namespace Sybase.PowerBuilder
                 if (Aggregates.Contains(f)) return Aggregate(f);
                 if (f == "lookupdisplay")
                 {
-                    string c = toks[at++]; Expect(")");
+                    string c = Next(); Expect(")");
                     if (dw.Column(c) == null) throw new FormatException("Unknown column " + c);
                     return s => s.Dw.LookUpDisplay(c, s.Rows, s.Index);
                 }
@@ -278,7 +275,7 @@ namespace Sybase.PowerBuilder
                 string over = "all"; int level = 0; bool distinct = false;
                 if (Eat("for"))
                 {
-                    if (Eat("group")) { over = "group"; level = int.Parse(toks[at++], CultureInfo.InvariantCulture); }
+                    if (Eat("group")) { over = "group"; if (!int.TryParse(Next(), NumberStyles.None, CultureInfo.InvariantCulture, out level)) throw new FormatException("Expected a group level in the expression"); }
                     else if (Eat("page")) over = "page";
                     else { Expect("all"); }
                 }
@@ -298,8 +295,8 @@ namespace Sybase.PowerBuilder
                     switch (f)
                     {
                         case "count": return (double)l.Count;
-                        case "sum": return l.Count == 0 ? null : (object)l.Sum(Num);
-                        case "avg": return l.Count == 0 ? null : (object)l.Average(Num);
+                        case "sum": return l.Count == 0 ? null : (object)l.Sum(ToDouble);
+                        case "avg": return l.Count == 0 ? null : (object)l.Average(ToDouble);
                         default:
                             if (l.Count == 0) return null;
                             var best = l[0];
@@ -312,33 +309,34 @@ namespace Sybase.PowerBuilder
             {
                 Func<object[], bool> anyNull = v => v.Any(x => x == null);
                 Func<Func<object[], object>, Func<DWScope, object[], object>> strict = g => (s, v) => anyNull(v) ? null : g(v);
+                Func<object, PBLong> L = x => (int)ToDouble(x);
                 switch (f)
                 {
-                    case "isnumber": return (s, v) => v[0] != null && double.TryParse(Str(v[0]).Trim(), NumberStyles.Float, CultureInfo.InvariantCulture, out _);
+                    case "isnumber": return (s, v) => v[0] != null && (bool)PBSystemFunctions.IsNumber(Str(v[0]));
                     case "isdate": return (s, v) => v[0] != null && (v[0] is DateTime || (bool)PBSystemFunctions.IsDate(Str(v[0])));
-                    case "len": return strict(v => (double)Str(v[0]).Length);
-                    case "upper": return strict(v => Str(v[0]).ToUpperInvariant());
-                    case "lower": return strict(v => Str(v[0]).ToLowerInvariant());
-                    case "trim": return strict(v => Str(v[0]).Trim(' '));
-                    case "lefttrim": return strict(v => Str(v[0]).TrimStart(' '));
-                    case "righttrim": return strict(v => Str(v[0]).TrimEnd(' '));
-                    case "left": return strict(v => { var x = Str(v[0]); return x.Substring(0, Math.Max(0, Math.Min(x.Length, (int)Num(v[1])))); });
-                    case "right": return strict(v => { var x = Str(v[0]); int k = Math.Max(0, Math.Min(x.Length, (int)Num(v[1]))); return x.Substring(x.Length - k); });
-                    case "mid": return strict(v => { var x = Str(v[0]); int st = Math.Max(1, (int)Num(v[1])) - 1; if (st >= x.Length) return ""; int k = v.Length > 2 ? (int)Num(v[2]) : x.Length; return x.Substring(st, Math.Max(0, Math.Min(k, x.Length - st))); });
-                    case "pos": return strict(v => { var x = Str(v[0]); int st = v.Length > 2 ? (int)Num(v[2]) - 1 : 0; return st < 0 || st > x.Length ? 0.0 : (double)(x.IndexOf(Str(v[1]), st, StringComparison.Ordinal) + 1); });
-                    case "replace": return strict(v => { var x = Str(v[0]); int st = Math.Max(1, (int)Num(v[1])) - 1; if (st > x.Length) return x + Str(v[3]); return x.Substring(0, st) + Str(v[3]) + x.Substring(Math.Min(x.Length, st + (int)Num(v[2]))); });
-                    case "space": return strict(v => new string(' ', (int)Num(v[0])));
-                    case "fill": return strict(v => { var x = Str(v[0]); int k = (int)Num(v[1]); var sb = new StringBuilder(); while (sb.Length < k && x.Length > 0) sb.Append(x); return sb.ToString().Substring(0, Math.Min(k, sb.Length)); });
+                    case "len": return strict(v => (double)PBSystemFunctions.Len(Str(v[0])).Value);
+                    case "upper": return strict(v => PBSystemFunctions.Upper(Str(v[0])).Value);
+                    case "lower": return strict(v => PBSystemFunctions.Lower(Str(v[0])).Value);
+                    case "trim": return strict(v => PBSystemFunctions.Trim(Str(v[0])).Value);
+                    case "lefttrim": return strict(v => PBSystemFunctions.LeftTrim(Str(v[0])).Value);
+                    case "righttrim": return strict(v => PBSystemFunctions.RightTrim(Str(v[0])).Value);
+                    case "left": return strict(v => PBSystemFunctions.Left(Str(v[0]), L(v[1])).Value);
+                    case "right": return strict(v => PBSystemFunctions.Right(Str(v[0]), L(v[1])).Value);
+                    case "mid": return strict(v => (v.Length > 2 ? PBSystemFunctions.Mid(Str(v[0]), L(v[1]), L(v[2])) : PBSystemFunctions.Mid(Str(v[0]), L(v[1]))).Value);
+                    case "pos": return strict(v => (double)(v.Length > 2 ? PBSystemFunctions.Pos(Str(v[0]), Str(v[1]), L(v[2])) : PBSystemFunctions.Pos(Str(v[0]), Str(v[1]))).Value);
+                    case "replace": return strict(v => PBSystemFunctions.Replace(Str(v[0]), L(v[1]), L(v[2]), Str(v[3])).Value);
+                    case "space": return strict(v => PBSystemFunctions.Space(L(v[0])).Value);
+                    case "fill": return strict(v => { var x = Str(v[0]); int k = (int)ToDouble(v[1]); var sb = new StringBuilder(); while (sb.Length < k && x.Length > 0) sb.Append(x); return sb.ToString().Substring(0, Math.Min(k, sb.Length)); });
                     case "string": return (s, v) => v[0] == null ? null : v.Length > 1 && v[1] != null ? PBSystemFunctions.String(new PBAny(v[0] is double d ? (object)new PBDecimal((decimal)d) : v[0]), Str(v[1])).Value : Str(v[0]);
-                    case "number": case "real": case "dec": return strict(v => Num(v[0]));
-                    case "long": case "integer": return strict(v => Math.Truncate(Num(v[0])));
-                    case "int": return strict(v => Math.Floor(Num(v[0])));
-                    case "abs": return strict(v => Math.Abs(Num(v[0])));
-                    case "sign": return strict(v => (double)Math.Sign(Num(v[0])));
-                    case "ceiling": return strict(v => Math.Ceiling(Num(v[0])));
-                    case "round": return strict(v => Math.Round(Num(v[0]), v.Length > 1 ? (int)Num(v[1]) : 0, MidpointRounding.AwayFromZero));
-                    case "truncate": return strict(v => { double p = Math.Pow(10, v.Length > 1 ? Num(v[1]) : 0); return Math.Truncate(Num(v[0]) * p) / p; });
-                    case "mod": return strict(v => Num(v[1]) == 0 ? null : (object)(Num(v[0]) % Num(v[1])));
+                    case "number": case "real": case "dec": return strict(v => ToDouble(v[0]));
+                    case "long": case "integer": return strict(v => Math.Truncate(ToDouble(v[0])));
+                    case "int": return strict(v => Math.Floor(ToDouble(v[0])));
+                    case "abs": return strict(v => Math.Abs(ToDouble(v[0])));
+                    case "sign": return strict(v => (double)Math.Sign(ToDouble(v[0])));
+                    case "ceiling": return strict(v => Math.Ceiling(ToDouble(v[0])));
+                    case "round": return strict(v => Math.Round(ToDouble(v[0]), v.Length > 1 ? (int)ToDouble(v[1]) : 0, MidpointRounding.AwayFromZero));
+                    case "truncate": return strict(v => { double p = Math.Pow(10, v.Length > 1 ? ToDouble(v[1]) : 0); return Math.Truncate(ToDouble(v[0]) * p) / p; });
+                    case "mod": return strict(v => ToDouble(v[1]) == 0 ? null : (object)PBSystemFunctions.Mod(ToDouble(v[0]), ToDouble(v[1])).Value);
                     case "date": return strict(v => Dt(v[0])?.Date);
                     case "datetime": return strict(v => v.Length > 1 ? Dt(v[0])?.Date + Dt(v[1])?.TimeOfDay : Dt(v[0]));
                     case "time": return strict(v => Dt(v[0]) is DateTime d ? PBDateTime.Base + d.TimeOfDay : (object)null);
@@ -351,7 +349,7 @@ namespace Sybase.PowerBuilder
                     case "minute": return strict(v => (double?)Dt(v[0])?.Minute);
                     case "second": return strict(v => (double?)Dt(v[0])?.Second);
                     case "daysafter": return strict(v => (double?)(Dt(v[1])?.Date - Dt(v[0])?.Date)?.Days);
-                    case "relativedate": return strict(v => Dt(v[0])?.AddDays(Num(v[1])));
+                    case "relativedate": return strict(v => Dt(v[0])?.AddDays(ToDouble(v[1])));
                     case "getrow": return (s, v) => (double)(s.Index + 1);
                     case "currentrow": return (s, v) => (double)(long)s.Dw.GetRow();
                     case "rowcount": return (s, v) => (double)s.Rows.Count;

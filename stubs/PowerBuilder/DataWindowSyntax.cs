@@ -305,12 +305,9 @@ namespace Sybase.PowerBuilder.Web
         }
 
         /// <summary>Makes the DataWindow from a syntax; rows and the DataObject name are dropped.</summary>
-        public PBInt Create(PBString syntax) { return Create(syntax, out _); }
-        public PBInt Create(PBString syntax, ref PBString error) { var r = Create(syntax, out string e); error = e; return r; }
-        PBInt Create(PBString syntax, out string error)
+        public PBInt Create(PBString syntax)
         {
-            error = "";
-            if (syntax.Null || DWSyntax.Parse(syntax.Value).Count == 0) { error = "Syntax error"; return -1; }
+            if (syntax.Null || DWSyntax.Parse(syntax.Value).Count == 0) return -1;
             dataObject = ""; ApplySyntax(syntax.Value); return 1;
         }
 
@@ -324,7 +321,7 @@ namespace Sybase.PowerBuilder.Web
             if (ev.Success)
             {
                 try { return DWExpr.Str(DWExpr.Parse(ev.Groups[2].Value, this).Eval(this, Primary, int.Parse(ev.Groups[3].Value) - 1)) ?? ""; }
-                catch (FormatException) { return "!"; }
+                catch (Exception e) when (DWExpr.Failed(e)) { return "!"; }
             }
             string a = attr.ToLowerInvariant();
             if (a.StartsWith("datawindow."))
@@ -422,7 +419,7 @@ namespace Sybase.PowerBuilder.Web
             var o = dot <= 0 ? null : path.StartsWith("#") ? Column(path.Substring(0, dot)) : FindObject(path.Substring(0, dot));
             if (o == null) return "Line 1 Column 1: unknown object " + path;
             string k = path.Substring(dot + 1).ToLowerInvariant();
-            if (k == "expression") { try { DWExpr.Parse(value, this); } catch (FormatException e) { return e.Message; } }
+            if (k == "expression") { try { DWExpr.Parse(value, this); } catch (Exception e) when (DWExpr.Failed(e)) { return e.Message; } }
             if (k == "type" && o is DWColumn c0) c0.Type = DWColumn.TypeOf(value);
             SetAttr(o, k, value);
             return null;
@@ -482,14 +479,13 @@ namespace Sybase.PowerBuilder.Web
                     {
                         var row = new DWRow(Columns.Count) { Status = DWRowStatus.NotModified };
                         for (int c = 0; c < Columns.Count && c < r.FieldCount; c++) row.Values[c] = PBValues.FromObject(r.GetValue(c), Columns[c].Type);
-                        row.Original = (IPBValue[])row.Values.Clone();
                         rows.Add(row);
                     }
             }
             catch (Exception e) when (e is SqlException || e is InvalidOperationException) { return DbError((e as SqlException)?.Number ?? -1, e.Message, cmd.CommandText); }
             Reset();
             Primary.AddRange(rows);
-            if (FilterExpr() != null) Filter();
+            if (FilterText != null) Filter();
             if (props.ContainsKey("datawindow.table.sort")) Sort();
             if (Primary.Count > 0) { currentRow = 1; Raise("rowfocuschanged", new PBLong(1)); }
             return Primary.Count;

@@ -16,7 +16,8 @@ namespace Sybase.PowerBuilder
     public enum PBFunctionType { Function, LocalFunction, External }
     public enum PBModifier { None, PUBLIC, Private, DefaultAccess }
     public enum VariableTypeKind { Instance, Variables }
-    public enum RuntimeErrorCode { FunctionLoadFailed, BadFunctionSpecified, DivideByZero, NullObjectReference, ArrayBoundsExceeded, ObjectNotFound, EventNotFound }
+    /// <summary>Error.Number is the code + 1.</summary>
+    public enum RuntimeErrorCode { FunctionLoadFailed, BadFunctionSpecified, DivideByZero, ArrayBoundsExceeded = 4, ObjectNotFound }
     public enum PBDataType { String, Int, UInt, Long, ULong, Real, Double, Decimal, Boolean, Date, Time, DateTime, Blob, Any }
 
     public enum PBFontCharSet { ANSI, GB2312 }
@@ -24,24 +25,24 @@ namespace Sybase.PowerBuilder
     public enum PBFontFamily { Swiss, Modern }
     public enum PBBorderStyle { Lowered }
     public enum PBAlignment { Left, Center }
-    public enum PBIcon { Information, StopSign, Exclamation, Question, None }
-    public enum PBButton { OK, OKCancel, YesNo, YesNoCancel, RetryCancel, AbortRetryIgnore }
-    public enum PBRowFocusInd { Off, FOCUSRECT, Hand }
+    public enum PBIcon { Information, StopSign, Question }
+    public enum PBButton { OK, YesNo, YesNoCancel }
+    public enum PBRowFocusInd { FOCUSRECT, Hand }
     public enum PBToolbarAlignment { AlignAtTop, AlignAtBottom, AlignAtLeft, AlignAtRight, Floating }
     public enum PBKeyCode { Enter, Escape, Tab, Backspace, Delete, Up, Down, Left, Right, PageUp, PageDown, Home, End, Space, KeyF1, KeyF2, KeyF3, KeyF4, KeyF5 }
-    public enum PBConvertType { XPixelsToUnits, YPixelsToUnits, XUnitsToPixels, YUnitsToPixels }
+    public enum PBConvertType { XPixelsToUnits, YPixelsToUnits }
     public enum PBDWBuffer { Primary, Delete, Filter }
     public enum PBTrigEvent { Clicked }
     public enum PBSaveAsType { Text, CSV, Excel }
-    public enum PBFileMode { LineMode, StreamMode }
-    public enum PBFileAccess { Read, Write }
-    public enum PBFileLock { LockReadWrite, LockRead, LockWrite, Shared }
-    public enum PBWriteMode { Append, Replace }
+    public enum PBFileMode { LineMode }
+    public enum PBFileAccess { Write }
+    public enum PBFileLock { Shared }
+    public enum PBWriteMode { Append }
     public enum PBMaskDataType { String }
     public enum PBMailLogonOption { NewSession }
-    public enum PBMailReturnCode { Success, Failure, LogonFailure, UserAbort }
+    public enum PBMailReturnCode { Success, LogonFailure, UserAbort }
     public enum PBArrangeTypes { Cascade, Layer, Tile, TileHorizontal, Icons }
-    public enum PBExceptionAction { ExceptionFail, ExceptionIgnore, ExceptionRetry, ExceptionSubstituteReturnValue }
+    public enum PBExceptionAction { }
 
     /// <summary>A PowerScript enumerated value (PBIconValue, PBKeyCodeValue ...): the enum member, comparable with ==.</summary>
     public class PBEnumValue<E> where E : struct
@@ -57,9 +58,9 @@ namespace Sybase.PowerBuilder
     }
     public class PBFontCharSetValue : PBEnumValue<PBFontCharSet> { public PBFontCharSetValue(PBFontCharSet v) : base(v) { } public static implicit operator PBFontCharSetValue(PBFontCharSet v) => new PBFontCharSetValue(v); }
     public class PBFontPitchValue : PBEnumValue<PBFontPitch> { public PBFontPitchValue(PBFontPitch v) : base(v) { } public static implicit operator PBFontPitchValue(PBFontPitch v) => new PBFontPitchValue(v); }
-    public class PBFontFamilyValue : PBEnumValue<PBFontFamily> { public PBFontFamilyValue(PBFontFamily v) : base(v) { } public static implicit operator PBFontFamilyValue(PBFontFamily v) => new PBFontFamilyValue(v); }
+    public class PBFontFamilyValue : PBEnumValue<PBFontFamily> { public PBFontFamilyValue(PBFontFamily v) : base(v) { } }
     public class PBBorderStyleValue : PBEnumValue<PBBorderStyle> { public PBBorderStyleValue(PBBorderStyle v) : base(v) { } public static implicit operator PBBorderStyleValue(PBBorderStyle v) => new PBBorderStyleValue(v); }
-    public class PBAlignmentValue : PBEnumValue<PBAlignment> { public PBAlignmentValue(PBAlignment v) : base(v) { } public static implicit operator PBAlignmentValue(PBAlignment v) => new PBAlignmentValue(v); }
+    public class PBAlignmentValue : PBEnumValue<PBAlignment> { public PBAlignmentValue(PBAlignment v) : base(v) { } }
     public class PBIconValue : PBEnumValue<PBIcon> { public PBIconValue(PBIcon v) : base(v) { } }
     public class PBButtonValue : PBEnumValue<PBButton> { public PBButtonValue(PBButton v) : base(v) { } }
     public class PBRowFocusIndValue : PBEnumValue<PBRowFocusInd> { public PBRowFocusIndValue(PBRowFocusInd v) : base(v) { } }
@@ -82,7 +83,6 @@ namespace Sybase.PowerBuilder
     // Event delegates, named after their signatures.
     public delegate PBLong PBM_EventHandler();
     public delegate PBLong PBM_EventHandler_l(PBLong a);
-    public delegate PBLong PBM_EventHandler_i(PBInt a);
     public delegate PBLong PBM_EventHandler_ll(PBLong a, PBLong b);
     public delegate PBLong PBM_EventHandler_ii(PBInt a, PBInt b);
     public delegate PBLong PBM_EventHandler_uii(PBULong flags, PBInt x, PBInt y);
@@ -92,45 +92,30 @@ namespace Sybase.PowerBuilder
     public delegate PBLong PBM_EventHandler_dwn_error(PBLong code, PBString sqlsyntax, PBString sqlerrtext, PBDWBufferValue buffer, PBLong row);
     public delegate void PBErrorHandler_4s(PBUInt errornumber, PBString errortext, PBString errorwindowmenu, PBString errorobject, PBString errorscript, PBUInt errorline, ref PBExceptionActionValue action, ref PBAny returnvalue);
 
-    // Metadata of the generated classes: kept, read by the runtime only where noted.
+    // Metadata of the generated classes: the runtime reads only the names of [PBEvent] and [PBName]; the
+    // others keep nothing of what they are given.
     [AttributeUsage(AttributeTargets.All, AllowMultiple = true)]
-    public class PBGroupAttribute : Attribute
-    {
-        public string Name, Library, Extra; public PBGroupType GroupType;
-        public PBGroupAttribute(string name, PBGroupType type, string library = null, string extra = null) { Name = name; GroupType = type; Library = library; Extra = extra; }
-    }
+    public class PBGroupAttribute : Attribute { public PBGroupAttribute(string name, PBGroupType type, string library = null, string extra = null) { } }
     /// <summary>Name, value, type triples of a class's initial property values (the generated _init applies them).</summary>
     [AttributeUsage(AttributeTargets.All)]
-    public class PBFieldInfoCollectionAttribute : Attribute
-    {
-        public object[] Fields;
-        public PBFieldInfoCollectionAttribute(params object[] fields) { Fields = fields; }
-    }
+    public class PBFieldInfoCollectionAttribute : Attribute { public PBFieldInfoCollectionAttribute(params object[] fields) { } }
     [AttributeUsage(AttributeTargets.All, AllowMultiple = true)]
     public class PBVariableAttribute : Attribute
     {
-        public VariableTypeKind VariableTypeKind; public string Name, Type, Declaration; public Type PBType; public object InitialValue; public PBModifier Modifier;
+        public VariableTypeKind VariableTypeKind; public string Name, Type; public Type PBType;   // set as named arguments
         public PBVariableAttribute() { }
-        public PBVariableAttribute(VariableTypeKind kind) { VariableTypeKind = kind; }
-        public PBVariableAttribute(VariableTypeKind kind, string name, object a, string scope, object init, object type, string decl)
-            : this(kind, name, a, scope, init, type, PBModifier.None, decl) { }
-        public PBVariableAttribute(string name, object a, string scope, object init, object type, PBModifier modifier, string decl)
-            : this(VariableTypeKind.Instance, name, a, scope, init, type, modifier, decl) { }
-        public PBVariableAttribute(VariableTypeKind kind, string name, object a, string scope, object init, object type, PBModifier modifier, string decl)
-        { VariableTypeKind = kind; Name = name; InitialValue = init; PBType = type as Type; Modifier = modifier; Declaration = decl; }
+        public PBVariableAttribute(VariableTypeKind kind) { }
+        public PBVariableAttribute(VariableTypeKind kind, string name, object a, string scope, object init, object type, string decl) { }
+        public PBVariableAttribute(string name, object a, string scope, object init, object type, PBModifier modifier, string decl) { }
+        public PBVariableAttribute(VariableTypeKind kind, string name, object a, string scope, object init, object type, PBModifier modifier, string decl) { }
     }
     /// <summary>Marks the method of a PowerScript event; TriggerEvent/PostEvent find unhooked events by this name.</summary>
     [AttributeUsage(AttributeTargets.Method)]
     public class PBEventAttribute : Attribute { public string Name; public PBEventAttribute(string name) { Name = name; } }
     [AttributeUsage(AttributeTargets.Method, AllowMultiple = true)]
-    public class PBEventTokenAttribute : Attribute { public PBEventTokens Token; public PBEventTokenAttribute(PBEventTokens token) { Token = token; } }
+    public class PBEventTokenAttribute : Attribute { public PBEventTokenAttribute(PBEventTokens token) { } }
     [AttributeUsage(AttributeTargets.Method)]
-    public class PBFunctionAttribute : Attribute
-    {
-        public string Name, Dll; public string[] Arguments; public PBModifier Modifier; public PBFunctionType FunctionType;
-        public PBFunctionAttribute(string name, string[] arguments, PBModifier modifier, PBFunctionType type, string dll = null)
-        { Name = name; Arguments = arguments; Modifier = modifier; FunctionType = type; Dll = dll; }
-    }
+    public class PBFunctionAttribute : Attribute { public PBFunctionAttribute(string name, string[] arguments, PBModifier modifier, PBFunctionType type, string dll = null) { } }
     [AttributeUsage(AttributeTargets.All)] public class PBNoImplementAttribute : Attribute { }
     [AttributeUsage(AttributeTargets.All)] public class PBNameAttribute : Attribute { public string Name; public PBNameAttribute(string name) { Name = name; } }
     [AttributeUsage(AttributeTargets.Parameter)] public class PBReadOnlyAttribute : Attribute { }

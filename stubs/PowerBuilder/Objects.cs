@@ -77,7 +77,6 @@ namespace Sybase.PowerBuilder
             s.Post(() => { if (!IsDestroyed) TriggerEvent(name, args); });
             return 1;
         }
-        public PBInt PostEvent(PBTrigEventValue e, params object[] args) => PostEvent(e.Value.ToString().ToLowerInvariant(), args);
 
         [PBEvent("create")] public virtual void create() { }
         [PBEvent("destroy")] public virtual void destroy() { }
@@ -109,8 +108,8 @@ namespace Sybase.PowerBuilder
     /// <summary>Base of the classes that hold global functions.</summary>
     public class PBFunction_Object { }
 
-    /// <summary>Argument of a posted method call.</summary>
-    public class PBArgument { public object Value; public PBArgument(object v = null) { Value = v; } }
+    /// <summary>Argument of a posted method call (the program posts its methods without any).</summary>
+    public class PBArgument { }
 
     public class PBStructure : ICloneable
     {
@@ -124,9 +123,6 @@ namespace Sybase.PowerBuilder
         public PBString StringParm { get; set; }
         public PBDouble DoubleParm { get; set; }
         public PBLong LongParm { get; set; }
-        public PBLong WordParm { get; set; }
-        public PBLong ReturnValue { get; set; }
-        public PBBoolean Processed { get; set; }
     }
 
     public class PBError : PBPowerObject
@@ -143,8 +139,6 @@ namespace Sybase.PowerBuilder
     {
         public PBLong ScreenWidth { get; set; } = 1024;
         public PBLong ScreenHeight { get; set; } = 768;
-        public PBInt NumberOfColors { get; set; } = 32767;
-        public PBString OSType { get; set; } = "Windows";
     }
 
     public class PBDynamicDescriptionArea : PBPowerObject { }
@@ -153,9 +147,9 @@ namespace Sybase.PowerBuilder
     /// <summary>Thrown by PBRuntimeError.Throw: a PowerScript runtime error (the session turns it into SystemError).</summary>
     public class PBRuntimeException : Exception
     {
-        public readonly RuntimeErrorCode Code; public readonly object[] Args;
+        public readonly RuntimeErrorCode Code;
         public PBRuntimeException(RuntimeErrorCode code, object[] args)
-            : base(code + (args != null && args.Length > 0 ? ": " + string.Join(", ", args) : "")) { Code = code; Args = args; }
+            : base(code + (args != null && args.Length > 0 ? ": " + string.Join(", ", args) : "")) { Code = code; }
     }
     public static class PBRuntimeError
     {
@@ -170,7 +164,6 @@ namespace Sybase.PowerBuilder
         public static string ApplicationName { get; set; }
         public static PBApplication CurrentApplication => PBSessionBase.Current?.Application;
         public PBString AppName { get; set; }
-        public PBString DisplayName { get; set; }
         public PBBoolean FreeDBLibraries { get; set; }
         public PBString ToolbarPopMenuText { get; set; }
         public PBString ToolbarFrameTitle { get; set; }
@@ -178,7 +171,6 @@ namespace Sybase.PowerBuilder
         public PBBoolean ToolbarUserControl { get; set; } = true;
         public PBBoolean ToolbarTips { get; set; } = true;
         public PBBoolean ToolbarText { get; set; }
-        public PBString MicroHelpDefault { get; set; }
         public virtual PBError Error => null;
         public virtual PBMessage Message => null;
         public virtual void open(PBString commandline) { }
@@ -186,7 +178,6 @@ namespace Sybase.PowerBuilder
         public virtual void InitUnInitedVariables() { }
         /// <summary>Ends the application: Halt(true) runs its close event first.</summary>
         public void Halt(bool close) => throw new PBHaltException(close);
-        public void Halt() => Halt(false);
     }
 
     /// <summary>The mail session hands logon, addressing and sending to the host (IPBHost.Mail).</summary>

@@ -11,10 +11,10 @@
 //           window is closed, or earlier to give up. The host reads the session to do this:
 //           session.Windows (open windows, the active last), PBSession.Controls(window) (its controls,
 //           nested user objects and tab pages included), PBSession.Find(window, "name"), and acts through
-//           session.SetText(control, text) (the text, then its modified event; on a date picker the date, then valuechanged), session.Click(control)
+//           session.SetText(control, text) (the text, then its modified event; on a date picker the date), session.Click(control)
 //           (check boxes toggle, radio buttons check, then clicked), session.Key(target, PBKeyCode),
 //           session.Focus(control) (losefocus of the control that had it, getfocus),
-//           session.PickMenu(window, "m_item" or its text) (selected, then clicked), session.Fire(target, "event", args...)
+//           session.PickMenu(window, "m_item" or its text) (clicked), session.Fire(target, "event", args...)
 //           for any other mapped event, and on a DataWindow dw.UserClick(row, column) / dw.UserEdit(row,
 //           column, text). Exceptions of type PBHaltException must be let through.
 //   void Print(string document, string text)   -> a finished print job (DataWindow Print, PrintOpen..PrintClose).
@@ -28,7 +28,8 @@
 // Message for ...WithParm, raise its open event (then resize), and, unless it is an MDI frame (a
 // PBMDIClient in its Control array) or a sheet, run the host's RunModal until it closes. Close raises
 // closequery (1 keeps the window open), close, then destroy(). Posted events run after the event script
-// that posted them (after each host action and before RunModal).
+// that posted them (after each host action and before RunModal). Timer() only records a window's interval:
+// the host draws nothing and raises no timer events (so the error window's auto-scroll timer does not run).
 using System;
 using System.Collections.Generic;
 using System.Linq;
@@ -123,7 +124,7 @@ namespace Sybase.PowerBuilder
         public void PostMethod(object target, string method, PBArgument[] args)
         {
             var m = target.GetType().GetMethod(method, BindingFlags.Public | BindingFlags.NonPublic | BindingFlags.Instance);
-            if (m != null) posted.Enqueue(() => PBPowerObject.Call(m, target, args.Select(a => a.Value).ToArray()));
+            if (m != null) posted.Enqueue(() => PBPowerObject.Call(m, target, new object[0]));
         }
         /// <summary>Runs the posted events and methods (Yield, and after each event the runtime or the host raises).</summary>
         public void DoEvents() { while (posted.Count > 0) posted.Dequeue()(); }
@@ -136,7 +137,6 @@ namespace Sybase.PowerBuilder
         public void Activate(PBWindow w)
         {
             Windows.Remove(w); Windows.Add(w);
-            if (w.Frame != null) { w.Frame.Sheets.Remove(w); w.Frame.Sheets.Add(w); }
             w.Raise("activate");
         }
         /// <summary>Opens a window of type T into w (or activates w when it is a valid open window).</summary>
@@ -148,7 +148,6 @@ namespace Sybase.PowerBuilder
             win.Frame = frame;
             win.create();
             Windows.Add(win);
-            frame?.Sheets.Add(win);
             var msg = Application?.Message;
             if (msg != null && parm.HasValue)
             {
@@ -174,7 +173,6 @@ namespace Sybase.PowerBuilder
             w.Raise("close");
             var msg = Application?.Message;
             if (msg != null && setReturn != null) setReturn(msg);
-            w.Frame?.Sheets.Remove(w);
             DestroyObject(w);
             return true;
         }
@@ -234,8 +232,8 @@ namespace Sybase.PowerBuilder
         public void SetText(PBGraphicObject c, string text)
         {
             // on a date picker the user picks a date
-            if (c is PBDatePicker dp && DateTime.TryParse(text, out DateTime d)) { dp.Value = d; Fire(c, "valuechanged"); return; }
-            c.GetType().GetProperty("Text")?.SetValue(c, new PBString(text));
+            if (c is PBDatePicker dp && DateTime.TryParse(text, out DateTime d)) { dp.Value = d; return; }
+            if (c is PBTextControl t) t.Text = text;
             Fire(c, "modified");
         }
         public void Click(PBGraphicObject c)
@@ -267,7 +265,6 @@ namespace Sybase.PowerBuilder
         {
             var m = w.MenuID == null ? null : PBMenu.Find(w.MenuID, item);
             if (m == null || !(bool)m.Enabled) return false;
-            Fire(m, "selected");
             Fire(m, "clicked");
             return true;
         }

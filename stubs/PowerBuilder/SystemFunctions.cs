@@ -34,7 +34,6 @@ namespace Sybase.PowerBuilder
         public static PBString Mid(PBString s, PBLong start, PBLong len) => N(s, start, len) ? PBString.NullValue : Sub(s.Value, start.Value, len.Value);
         public static PBString Left(PBString s, PBLong n) => Mid(s, 1, n);
         public static PBString Right(PBString s, PBLong n) => N(s, n) ? PBString.NullValue : Sub(s.Value, Math.Max(1, s.Length - n.Value + 1), n.Value);
-        public static PBString MidA(PBString s, PBLong start) => MidA(s, start, int.MaxValue);
         public static PBString MidA(PBString s, PBLong start, PBLong len)
         {
             if (N(s, start, len)) return PBString.NullValue;
@@ -43,7 +42,6 @@ namespace Sybase.PowerBuilder
             if (st > b.Length || len.Value <= 0) return "";
             return Ansi.GetString(b, (int)st - 1, (int)Math.Min(len.Value, b.Length - st + 1));
         }
-        public static PBString LeftA(PBString s, PBLong n) => MidA(s, 1, n);
         public static PBString RightA(PBString s, PBLong n) => N(s, n) ? PBString.NullValue : MidA(s, Math.Max(1, LenA(s).Value - n.Value + 1), n);
         public static PBLong Pos(PBString s, PBString find) => Pos(s, find, 1);
         public static PBLong Pos(PBString s, PBString find, PBLong start)
@@ -58,8 +56,6 @@ namespace Sybase.PowerBuilder
         public static PBString Upper(PBString s) => s.Null ? s : s.Value.ToUpperInvariant();
         public static PBString Lower(PBString s) => s.Null ? s : s.Value.ToLowerInvariant();
         public static PBString Space(PBLong n) => n.Null ? PBString.NullValue : new string(' ', Math.Max(0, n.Value));
-        public static PBString Fill(PBString s, PBLong n) =>
-            N(s, n) ? PBString.NullValue : s.Length == 0 ? "" : new StringBuilder().Insert(0, s.Value, n.Value / s.Length + 1).ToString(0, Math.Max(0, n.Value));
         public static PBString Replace(PBString s, PBLong start, PBLong n, PBString with)
         {
             if (N(s, start, n, with)) return PBString.NullValue;
@@ -73,7 +69,6 @@ namespace Sybase.PowerBuilder
             object o = PBValues.Unwrap(v);
             return o is string s ? (s.Length > 0 ? s.Substring(0, 1) : "") : ((char)(int)PBValues.ToDouble(o)).ToString();
         }
-        public static PBLong Asc(PBString s) => s.Null ? PBLong.NullValue : s.Length == 0 ? 0 : (int)s.Value[0];
         /// <summary>PowerScript patterns: ^ $ . [ ] * + ? and backslash escapes; other characters are literal.</summary>
         public static PBBoolean Match(PBString s, PBString pattern)
         {
@@ -108,8 +103,6 @@ namespace Sybase.PowerBuilder
         public static PBLong Long(PBAny v) => v.Null ? PBLong.NullValue : new PBLong((long)NumberOf(v));
         public static PBLong Long(PBInt low, PBInt high) => N(low, high) ? PBLong.NullValue : new PBLong((high.Value << 16) | (ushort)low.Value);
         public static PBDouble Double(PBAny v) => v.Null ? PBDouble.NullValue : PBValues.ToDouble(v);
-        public static PBDouble Real(PBAny v) => Double(v);
-        public static PBDecimal Dec(PBAny v) => v.Null ? PBDecimal.NullValue : PBValues.ToDecimal(v);
         /// <summary>Strings convert as far as they are a number (else 0); numbers are truncated.</summary>
         static double NumberOf(PBAny v)
         {
@@ -117,25 +110,19 @@ namespace Sybase.PowerBuilder
             if (o is string s) { var m = Regex.Match(s.Trim(), @"^[+-]?\d+(\.\d*)?"); return m.Success ? Math.Truncate(double.Parse(m.Value, CultureInfo.InvariantCulture)) : 0; }
             return Math.Truncate(PBValues.ToDouble(o));
         }
+        /// <summary>True for the text of a finite number (not NaN or Infinity).</summary>
         public static PBBoolean IsNumber(PBString s) => s.Null ? PBBoolean.NullValue :
-            (PBBoolean)(s.Value.Trim().Length > 0 && double.TryParse(s.Value, NumberStyles.Float, CultureInfo.InvariantCulture, out _));
+            (PBBoolean)(s.Value.Trim().Length > 0 && double.TryParse(s.Value, NumberStyles.Float, CultureInfo.InvariantCulture, out var d) && !double.IsNaN(d) && !double.IsInfinity(d));
         public static PBBoolean IsDate(PBString s) => s.Null ? PBBoolean.NullValue : (PBBoolean)(PBFormat.ParseDateTime(s.Value, out var d) && d.Value.TimeOfDay == TimeSpan.Zero && !PBFormat.IsTimeOnly(s.Value));
         public static PBBoolean IsTime(PBString s) => s.Null ? PBBoolean.NullValue : (PBBoolean)PBFormat.IsTimeOnly(s.Value);
         public static PBBoolean IsNull(PBAny v) => v.Null;
         public static PBBoolean IsValid(object o) => o is PBPowerObject p && !p.IsDestroyed;
         public static PBPowerObject PBCheckNull(PBPowerObject o) => o;
-        public static object PBCheckNull(object o) => o;
         public static object PBClone(object o) => o is ICloneable c ? c.Clone() : o;
-        public static void SetNull<T>(ref T v) where T : IPBValue => v = (T)PBValues.FromObject(null, PBValues.DataTypeOf(typeof(T)));
 
         // ---- numbers ----
         public static PBInt Int(PBDouble d) => d.Null ? PBInt.NullValue : new PBInt((int)Math.Floor(d.Value));
-        public static PBDouble Truncate(PBDouble d, PBInt n) => N(d, n) ? PBDouble.NullValue : Math.Truncate(d.Value * Math.Pow(10, n.Value)) / Math.Pow(10, n.Value);
-        public static PBDecimal Round(PBDecimal d, PBInt n) => N(d, n) ? PBDecimal.NullValue : Math.Round(d.Value, Math.Max(0, (int)n.Value), MidpointRounding.AwayFromZero);
         public static PBDouble Mod(PBDouble a, PBDouble b) { if (!b.Null) Num.DivZero(b.Value); return N(a, b) ? PBDouble.NullValue : a.Value % b.Value; }
-        public static PBDouble Abs(PBDouble d) => d.Null ? d : Math.Abs(d.Value);
-        public static PBLong Max(PBLong a, PBLong b) => N(a, b) ? PBLong.NullValue : Math.Max(a.Value, b.Value);
-        public static PBLong Min(PBLong a, PBLong b) => N(a, b) ? PBLong.NullValue : Math.Min(a.Value, b.Value);
         static Random random = new Random();
         public static PBLong Rand(PBLong n) => n.Null ? PBLong.NullValue : random.Next(1, Math.Max(1, n.Value) + 1);
         public static void Randomize(PBLong seed) => random = seed.Value == 0 ? new Random() : new Random(seed.Value);
@@ -145,66 +132,40 @@ namespace Sybase.PowerBuilder
         public static PBDate Today() => System.DateTime.Today;
         public static PBTime Now() => new PBTime(System.DateTime.Now);
         public static PBDate Date(PBString s) => s.Null ? PBDate.NullValue : PBFormat.ParseDateTime(s.Value, out var d) ? (PBDate)d : new PBDate(1900, 1, 1);
-        public static PBDate Date(PBDateTime d) => (PBDate)d;
-        public static PBDate Date(PBInt y, PBInt m, PBInt d) => N(y, m, d) ? PBDate.NullValue : new PBDate(y.Value, m.Value, d.Value);
         public static PBTime Time(PBString s) => s.Null ? PBTime.NullValue : PBFormat.ParseDateTime(s.Value, out var d) ? (PBTime)d : default;
         public static PBTime Time(PBDateTime d) => (PBTime)d;
         public static PBDateTime DateTime(PBDate d, PBTime t) => new PBDateTime(d, t);
-        public static PBDateTime DateTime(PBDate d) => d;
-        public static PBDate RelativeDate(PBDate d, PBLong n) => N(d, n) ? PBDate.NullValue : new PBDate(d.Value.AddDays(n.Value));
-        public static PBLong DaysAfter(PBDate a, PBDate b) => N(a, b) ? PBLong.NullValue : (int)(b.Value - a.Value).TotalDays;
-        public static PBInt Year(PBDate d) => d.Null ? PBInt.NullValue : d.Value.Year;
-        public static PBInt Month(PBDate d) => d.Null ? PBInt.NullValue : d.Value.Month;
-        public static PBInt Day(PBDate d) => d.Null ? PBInt.NullValue : d.Value.Day;
 
         // ---- arrays ----
         public static PBLong UpperBound(PBArray a) => a == null ? PBLong.NullValue : a.UpperBound;
         public static PBLong UpperBound(PBAny a) => UpperBound(a.Value as PBArray);
-        public static PBLong LowerBound(PBArray a) => a == null ? PBLong.NullValue : a.Lower;
 
-        // ---- files ----
-        class OpenFile { public FileStream Stream; public bool Lines, Write; }
-        static readonly Dictionary<int, OpenFile> files = new Dictionary<int, OpenFile>();
-        public static PBInt FileOpen(PBString name) => FileOpen(name, new PBFileModeValue(PBFileMode.LineMode), new PBFileAccessValue(PBFileAccess.Read), new PBFileLockValue(PBFileLock.LockReadWrite), new PBWriteModeValue(PBWriteMode.Replace));
+        // ---- files: opened in line mode to append lines (the one way the program opens them) ----
+        static readonly Dictionary<int, FileStream> files = new Dictionary<int, FileStream>();
         public static PBInt FileOpen(PBString name, PBFileModeValue mode, PBFileAccessValue access, PBFileLockValue lck, PBWriteModeValue writeMode)
         {
             try
             {
-                bool write = access.Value == PBFileAccess.Write;
-                var fs = !write ? new FileStream(name.Value, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
-                    : new FileStream(name.Value, writeMode.Value == PBWriteMode.Append ? FileMode.Append : FileMode.Create, FileAccess.Write, FileShare.ReadWrite);
+                var fs = new FileStream(name.Value, FileMode.Append, FileAccess.Write, FileShare.ReadWrite);
                 int h = 1; while (files.ContainsKey(h)) h++;
-                files[h] = new OpenFile { Stream = fs, Lines = mode.Value == PBFileMode.LineMode, Write = write };
+                files[h] = fs;
                 return h;
             }
             catch (Exception e) when (e is IOException || e is UnauthorizedAccessException || e is ArgumentException) { return -1; }
         }
-        /// <summary>Writes a string (a line in line mode); returns the bytes written or -1.</summary>
+        /// <summary>Writes a string as a line; returns the bytes written (without the line end) or -1.</summary>
         public static PBInt FileWrite(PBInt handle, PBString s)
         {
-            if (!files.TryGetValue(handle.Value, out var f) || !f.Write || s.Null) return -1;
-            byte[] b = Ansi.GetBytes(s.Value + (f.Lines ? "\r\n" : ""));
-            f.Stream.Write(b, 0, b.Length); f.Stream.Flush();
+            if (!files.TryGetValue(handle.Value, out var f) || s.Null) return -1;
+            byte[] b = Ansi.GetBytes(s.Value + "\r\n");
+            f.Write(b, 0, b.Length); f.Flush();
             return Ansi.GetByteCount(s.Value);
-        }
-        /// <summary>Reads a line (line mode) or the rest of the file; returns the characters read, -100 at the end.</summary>
-        public static PBInt FileRead(PBInt handle, ref PBString s)
-        {
-            if (!files.TryGetValue(handle.Value, out var f) || f.Write) return -1;
-            var bytes = new List<byte>(); int c;
-            while ((c = f.Stream.ReadByte()) >= 0 && !(f.Lines && c == '\n')) bytes.Add((byte)c);
-            if (c < 0 && bytes.Count == 0) return -100;
-            if (f.Lines && bytes.Count > 0 && bytes[bytes.Count - 1] == '\r') bytes.RemoveAt(bytes.Count - 1);
-            s = Ansi.GetString(bytes.ToArray());
-            return s.Length;
         }
         public static PBInt FileClose(PBInt handle)
         {
             if (!files.TryGetValue(handle.Value, out var f)) return -1;
-            f.Stream.Dispose(); files.Remove(handle.Value); return 1;
+            f.Dispose(); files.Remove(handle.Value); return 1;
         }
-        public static PBBoolean FileExists(PBString name) => !name.Null && File.Exists(name.Value);
-        public static PBLong FileLength(PBString name) => FileExists(name) ? (PBLong)new FileInfo(name.Value).Length : -1;
         public static PBBoolean FileDelete(PBString name)
         {
             try { if (!File.Exists(name.Value)) return false; File.Delete(name.Value); return true; }
@@ -216,17 +177,14 @@ namespace Sybase.PowerBuilder
         /// <summary>PowerBuilder units of a pixel count: 32/7 per pixel across, 4 per pixel down.</summary>
         public static PBInt PixelsToUnits(PBInt px, PBConvertTypeValue t) =>
             px.Null ? px : (PBInt)(px.Value * (t.Value == PBConvertType.XPixelsToUnits ? 32.0 / 7 : 4.0));
-        public static PBInt UnitsToPixels(PBInt u, PBConvertTypeValue t) =>
-            u.Null ? u : (PBInt)(u.Value / (t.Value == PBConvertType.XUnitsToPixels ? 32.0 / 7 : 4.0));
         public static PBBoolean KeyDown(PBKeyCodeValue key) => PBSessionBase.Current?.KeyIsDown(key.Value) ?? false;
         public static PBApplication GetApplication() => PBApplication.CurrentApplication;
         public static PBInt MessageBox(PBString title, PBString text) => MessageBox(title, text, new PBIconValue(PBIcon.Information), new PBButtonValue(PBButton.OK), 1);
         public static PBInt MessageBox(PBString title, PBString text, PBIconValue icon) => MessageBox(title, text, icon, new PBButtonValue(PBButton.OK), 1);
-        public static PBInt MessageBox(PBString title, PBString text, PBIconValue icon, PBButtonValue buttons) => MessageBox(title, text, icon, buttons, 1);
         public static PBInt MessageBox(PBString title, PBString text, PBIconValue icon, PBButtonValue buttons, PBInt defaultButton) =>
             PBSessionBase.Host.MessageBox(title.Value ?? "", text.Value ?? "", icon.Value, buttons.Value, defaultButton.Value);
         public static PBInt Close(PBWindow w) => PBSessionBase.Current.CloseWindow(w, null) ? 1 : -1;
-        /// <summary>Sets a window's timer (seconds, 0 stops it); the host fires its Timer event.</summary>
+        /// <summary>Records a window's timer interval (seconds, 0 stops it); nothing raises its Timer event (see Session.cs).</summary>
         public static PBInt Timer(PBDouble seconds) => Timer(seconds, PBSessionBase.Current?.ActiveWindow);
         public static PBInt Timer(PBDouble seconds, PBWindow w) { if (w == null) return -1; w.TimerInterval = seconds.Null ? 0 : seconds.Value; return 1; }
         public static PBInt PopulateError(PBInt number, PBString text)
@@ -242,7 +200,6 @@ namespace Sybase.PowerBuilder
         public static PBLong PrintOpen() => PrintOpen("");
         public static PBLong PrintOpen(PBString name) => PBSessionBase.Current.PrintOpen(name.Value ?? "");
         public static PBInt PrintDataWindow(PBLong job, PBDataWindow dw) => PBSessionBase.Current.PrintAppend(job.Value, dw.PrintText()) ? 1 : -1;
-        public static PBInt Print(PBLong job, PBString text) => PBSessionBase.Current.PrintAppend(job.Value, (text.Value ?? "") + "\n") ? 1 : -1;
         public static PBInt PrintClose(PBLong job) => PBSessionBase.Current.PrintClose(job.Value) ? 1 : -1;
         public static PBInt PrintSetup() => PBSessionBase.Host.PrintSetup() ? 1 : -1;
     }
@@ -314,7 +271,7 @@ namespace Sybase.PowerBuilder
             if (!m.Success) m = compactRe.Match(s);
             if (!m.Success) return false;
             int y = int.Parse(m.Groups[1].Value), mo = int.Parse(m.Groups[2].Value), d = int.Parse(m.Groups[3].Value);
-            if (mo < 1 || mo > 12 || d < 1 || d > System.DateTime.DaysInMonth(y, mo)) return false;
+            if (y < 1 || mo < 1 || mo > 12 || d < 1 || d > System.DateTime.DaysInMonth(y, mo)) return false;
             var t = TimeSpan.Zero;
             if (m.Groups.Count > 4 && m.Groups[4].Value.Trim().Length > 0 && !ParseTime(m.Groups[4].Value, out t)) return false;
             result = new DateTime(y, mo, d) + t;

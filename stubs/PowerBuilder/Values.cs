@@ -1,8 +1,8 @@
 // Stand-in for the PowerBuilder .NET runtime: the PowerScript value types (PBString, PBBoolean, the
 // numbers, dates, PBBlob, PBAny). Every value can be null; operations on null give null, comparisons
-// with null give a null PBBoolean, which is not true. Widening conversions are implicit along
-// int -> PBInt -> PBLong -> PBDecimal -> PBDouble (so mixed arithmetic picks the wider type), narrowing
-// ones explicit; a real assigned to an integer type is rounded, as PowerScript does.
+// with null give a null PBBoolean, which is not true. Widening conversions are implicit (int -> PBInt ->
+// PBLong -> PBDouble, PBUInt -> PBLong, PBDecimal -> PBDouble; so mixed arithmetic picks the wider type),
+// narrowing ones explicit; a real assigned to an integer type is rounded, as PowerScript does.
 using System;
 using System.Globalization;
 
@@ -16,13 +16,11 @@ namespace Sybase.PowerBuilder
         bool v, nul;
         public PBBoolean(bool b) { v = b; nul = false; }
         public PBBoolean(PBBoolean b) { this = b; }
-        public bool Value => v;
         public bool Null => nul;
         object IPBValue.Value => nul ? null : (object)v;
         public static PBBoolean DefaultValue => default;
         public static PBBoolean NullValue => new PBBoolean { nul = true };
         public static readonly PBBoolean True = new PBBoolean(true), False = new PBBoolean(false);
-        public void SetNull() => this = NullValue;
         internal static PBBoolean Of(bool isNull, bool b) => isNull ? NullValue : new PBBoolean(b);
         public static implicit operator PBBoolean(bool b) => new PBBoolean(b);
         public static explicit operator bool(PBBoolean b) => !b.nul && b.v;
@@ -40,7 +38,7 @@ namespace Sybase.PowerBuilder
         public override string ToString() => nul ? null : v ? "true" : "false";
     }
 
-    public struct PBString : IPBValue, IComparable
+    public struct PBString : IPBValue
     {
         string s; bool nul;
         public PBString(string x) { s = x; nul = x == null; }
@@ -54,29 +52,21 @@ namespace Sybase.PowerBuilder
         public static implicit operator PBString(string x) => new PBString(x);
         public static explicit operator string(PBString x) => x.Value;
         public static PBString operator +(PBString a, PBString b) => a.nul || b.nul ? NullValue : new PBString(a.Value + b.Value);
-        static int Cmp(PBString a, PBString b) => string.CompareOrdinal(a.Value, b.Value);
         public static PBBoolean operator ==(PBString a, PBString b) => PBBoolean.Of(a.nul || b.nul, a.Value == b.Value);
         public static PBBoolean operator !=(PBString a, PBString b) => PBBoolean.Of(a.nul || b.nul, a.Value != b.Value);
-        public static PBBoolean operator <(PBString a, PBString b) => PBBoolean.Of(a.nul || b.nul, Cmp(a, b) < 0);
-        public static PBBoolean operator >(PBString a, PBString b) => PBBoolean.Of(a.nul || b.nul, Cmp(a, b) > 0);
-        public static PBBoolean operator <=(PBString a, PBString b) => PBBoolean.Of(a.nul || b.nul, Cmp(a, b) <= 0);
-        public static PBBoolean operator >=(PBString a, PBString b) => PBBoolean.Of(a.nul || b.nul, Cmp(a, b) >= 0);
-        public int CompareTo(object o) => string.CompareOrdinal(Value, o is PBString p ? p.Value : o?.ToString());
         public override bool Equals(object o) => o is PBString p && p.nul == nul && p.Value == Value;
         public override int GetHashCode() => Value?.GetHashCode() ?? 0;
         public override string ToString() => Value;
     }
 
-    /// <summary>Shared arithmetic of the number types: a null operand gives null.</summary>
+    /// <summary>Shared by the number types: rounding to an integer, the divide-by-zero error.</summary>
     static class Num
     {
-        public static bool AnyNull(IPBValue a, IPBValue b) => a.Null || b.Null;
         public static long RoundL(double d) => (long)Math.Round(d, MidpointRounding.AwayFromZero);
-        public static long RoundL(decimal d) => (long)Math.Round(d, MidpointRounding.AwayFromZero);
         public static void DivZero(double d) { if (d == 0) PBRuntimeError.Throw(RuntimeErrorCode.DivideByZero, new object[0]); }
     }
 
-    public struct PBInt : IPBValue, IComparable
+    public struct PBInt : IPBValue
     {
         short v; bool nul;
         public PBInt(int x) { v = unchecked((short)x); nul = false; }
@@ -85,24 +75,17 @@ namespace Sybase.PowerBuilder
         object IPBValue.Value => nul ? null : (object)v;
         public static PBInt DefaultValue => default;
         public static PBInt NullValue => new PBInt { nul = true };
-        public void SetNull() => this = NullValue;
         static PBInt R(bool n, int x) => n ? NullValue : new PBInt(x);
         public static implicit operator PBInt(int x) => new PBInt(x);
         public static explicit operator PBInt(long x) => new PBInt((int)x);
         public static explicit operator PBInt(double x) => new PBInt((int)Num.RoundL(x));
         public static explicit operator PBInt(PBLong x) => R(x.Null, x.Value);
-        public static explicit operator PBInt(PBULong x) => R(x.Null, (int)x.Value);
-        public static explicit operator PBInt(PBUInt x) => R(x.Null, x.Value);
         public static explicit operator PBInt(PBDouble x) => R(x.Null, (int)Num.RoundL(x.Value));
-        public static explicit operator PBInt(PBDecimal x) => R(x.Null, (int)Num.RoundL(x.Value));
         public static explicit operator int(PBInt x) => x.v;
-        public static explicit operator short(PBInt x) => x.v;
         public static explicit operator long(PBInt x) => x.v;
-        public static explicit operator double(PBInt x) => x.v;
         public static PBInt operator +(PBInt a, PBInt b) => R(a.nul || b.nul, a.v + b.v);
         public static PBInt operator -(PBInt a, PBInt b) => R(a.nul || b.nul, a.v - b.v);
         public static PBInt operator *(PBInt a, PBInt b) => R(a.nul || b.nul, a.v * b.v);
-        public static PBInt operator -(PBInt a) => R(a.nul, -a.v);
         public static PBInt operator ++(PBInt a) => R(a.nul, a.v + 1);
         public static PBInt operator --(PBInt a) => R(a.nul, a.v - 1);
         public static PBBoolean operator ==(PBInt a, PBInt b) => PBBoolean.Of(a.nul || b.nul, a.v == b.v);
@@ -111,9 +94,7 @@ namespace Sybase.PowerBuilder
         public static PBBoolean operator >(PBInt a, PBInt b) => PBBoolean.Of(a.nul || b.nul, a.v > b.v);
         public static PBBoolean operator <=(PBInt a, PBInt b) => PBBoolean.Of(a.nul || b.nul, a.v <= b.v);
         public static PBBoolean operator >=(PBInt a, PBInt b) => PBBoolean.Of(a.nul || b.nul, a.v >= b.v);
-        public PBBoolean LT(PBLong b) => (PBLong)this < b; public PBBoolean LE(PBLong b) => (PBLong)this <= b;
-        public PBBoolean GT(PBLong b) => (PBLong)this > b; public PBBoolean GE(PBLong b) => (PBLong)this >= b;
-        public int CompareTo(object o) => ((PBDouble)this).CompareTo(o);
+        public PBBoolean LE(PBLong b) => (PBLong)this <= b; public PBBoolean GT(PBLong b) => (PBLong)this > b;
         public override bool Equals(object o) => o is PBInt p && p.nul == nul && p.v == v;
         public override int GetHashCode() => v;
         public override string ToString() => nul ? null : v.ToString(CultureInfo.InvariantCulture);
@@ -126,24 +107,17 @@ namespace Sybase.PowerBuilder
         public ushort Value => v;
         public bool Null => nul;
         object IPBValue.Value => nul ? null : (object)v;
-        public static PBUInt DefaultValue => default;
         public static PBUInt NullValue => new PBUInt { nul = true };
-        public void SetNull() => this = NullValue;
         static PBUInt R(bool n, long x) => n ? NullValue : new PBUInt((int)x);
         public static explicit operator PBUInt(int x) => new PBUInt(x);
         public static explicit operator PBUInt(PBInt x) => R(x.Null, x.Value);
         public static explicit operator PBUInt(PBLong x) => R(x.Null, x.Value);
-        public static explicit operator PBUInt(PBDouble x) => R(x.Null, Num.RoundL(x.Value));
-        public static explicit operator int(PBUInt x) => x.v;
-        public static explicit operator ushort(PBUInt x) => x.v;
-        public static PBBoolean operator ==(PBUInt a, PBUInt b) => PBBoolean.Of(a.nul || b.nul, a.v == b.v);
-        public static PBBoolean operator !=(PBUInt a, PBUInt b) => PBBoolean.Of(a.nul || b.nul, a.v != b.v);
         public override bool Equals(object o) => o is PBUInt p && p.nul == nul && p.v == v;
         public override int GetHashCode() => v;
         public override string ToString() => nul ? null : v.ToString(CultureInfo.InvariantCulture);
     }
 
-    public struct PBLong : IPBValue, IComparable
+    public struct PBLong : IPBValue
     {
         int v; bool nul;
         public PBLong(int x) { v = x; nul = false; }
@@ -153,7 +127,6 @@ namespace Sybase.PowerBuilder
         object IPBValue.Value => nul ? null : (object)v;
         public static PBLong DefaultValue => default;
         public static PBLong NullValue => new PBLong { nul = true };
-        public void SetNull() => this = NullValue;
         static PBLong R(bool n, long x) => n ? NullValue : new PBLong(x);
         public static implicit operator PBLong(int x) => new PBLong(x);
         public static implicit operator PBLong(PBInt x) => R(x.Null, x.Value);
@@ -162,16 +135,12 @@ namespace Sybase.PowerBuilder
         public static explicit operator PBLong(double x) => new PBLong(Num.RoundL(x));
         public static explicit operator PBLong(PBULong x) => R(x.Null, x.Value);
         public static explicit operator PBLong(PBDouble x) => R(x.Null, Num.RoundL(x.Value));
-        public static explicit operator PBLong(PBDecimal x) => R(x.Null, Num.RoundL(x.Value));
         public static explicit operator int(PBLong x) => x.v;
         public static explicit operator long(PBLong x) => x.v;
-        public static explicit operator double(PBLong x) => x.v;
         public static PBLong operator +(PBLong a, PBLong b) => R(a.nul || b.nul, (long)a.v + b.v);
         public static PBLong operator -(PBLong a, PBLong b) => R(a.nul || b.nul, (long)a.v - b.v);
         public static PBLong operator *(PBLong a, PBLong b) => R(a.nul || b.nul, (long)a.v * b.v);
-        public static PBLong operator -(PBLong a) => R(a.nul, -(long)a.v);
         public static PBLong operator ++(PBLong a) => R(a.nul, a.v + 1L);
-        public static PBLong operator --(PBLong a) => R(a.nul, a.v - 1L);
         public static PBBoolean operator ==(PBLong a, PBLong b) => PBBoolean.Of(a.nul || b.nul, a.v == b.v);
         public static PBBoolean operator !=(PBLong a, PBLong b) => PBBoolean.Of(a.nul || b.nul, a.v != b.v);
         public static PBBoolean operator <(PBLong a, PBLong b) => PBBoolean.Of(a.nul || b.nul, a.v < b.v);
@@ -179,8 +148,7 @@ namespace Sybase.PowerBuilder
         public static PBBoolean operator <=(PBLong a, PBLong b) => PBBoolean.Of(a.nul || b.nul, a.v <= b.v);
         public static PBBoolean operator >=(PBLong a, PBLong b) => PBBoolean.Of(a.nul || b.nul, a.v >= b.v);
         public PBBoolean LT(PBLong b) => this < b; public PBBoolean LE(PBLong b) => this <= b;
-        public PBBoolean GT(PBLong b) => this > b; public PBBoolean GE(PBLong b) => this >= b;
-        public int CompareTo(object o) => ((PBDouble)this).CompareTo(o);
+        public PBBoolean GT(PBLong b) => this > b;
         public override bool Equals(object o) => o is PBLong p && p.nul == nul && p.v == v;
         public override int GetHashCode() => v;
         public override string ToString() => nul ? null : v.ToString(CultureInfo.InvariantCulture);
@@ -195,58 +163,34 @@ namespace Sybase.PowerBuilder
         object IPBValue.Value => nul ? null : (object)v;
         public static PBULong DefaultValue => default;
         public static PBULong NullValue => new PBULong { nul = true };
-        public void SetNull() => this = NullValue;
         static PBULong R(bool n, long x) => n ? NullValue : new PBULong(x);
         public static explicit operator PBULong(long x) => new PBULong(x);
         public static explicit operator PBULong(PBInt x) => R(x.Null, x.Value);
         public static explicit operator PBULong(PBLong x) => R(x.Null, x.Value);
-        public static explicit operator PBULong(PBDouble x) => R(x.Null, Num.RoundL(x.Value));
         public static explicit operator uint(PBULong x) => x.v;
-        public static explicit operator long(PBULong x) => x.v;
-        public static PBBoolean operator ==(PBULong a, PBULong b) => PBBoolean.Of(a.nul || b.nul, a.v == b.v);
-        public static PBBoolean operator !=(PBULong a, PBULong b) => PBBoolean.Of(a.nul || b.nul, a.v != b.v);
         public override bool Equals(object o) => o is PBULong p && p.nul == nul && p.v == v;
         public override int GetHashCode() => (int)v;
         public override string ToString() => nul ? null : v.ToString(CultureInfo.InvariantCulture);
     }
 
-    public struct PBDecimal : IPBValue, IComparable
+    public struct PBDecimal : IPBValue
     {
         decimal v; bool nul;
         public PBDecimal(decimal x) { v = x; nul = false; }
         public decimal Value => v;
         public bool Null => nul;
         object IPBValue.Value => nul ? null : (object)v;
-        public static PBDecimal DefaultValue => default;
         public static PBDecimal NullValue => new PBDecimal { nul = true };
-        public void SetNull() => this = NullValue;
         public void AssignFrom(PBDecimal o) => this = o;
-        static PBDecimal R(bool n, decimal x) => n ? NullValue : new PBDecimal(x);
         public static implicit operator PBDecimal(decimal x) => new PBDecimal(x);
-        public static implicit operator PBDecimal(PBInt x) => R(x.Null, x.Value);
-        public static implicit operator PBDecimal(PBLong x) => R(x.Null, x.Value);
-        public static explicit operator PBDecimal(double x) => new PBDecimal((decimal)x);
-        public static explicit operator PBDecimal(PBDouble x) => R(x.Null, (decimal)x.Value);
-        public static explicit operator decimal(PBDecimal x) => x.v;
-        public static explicit operator double(PBDecimal x) => (double)x.v;
-        public static PBDecimal operator +(PBDecimal a, PBDecimal b) => R(a.nul || b.nul, a.v + b.v);
-        public static PBDecimal operator -(PBDecimal a, PBDecimal b) => R(a.nul || b.nul, a.v - b.v);
-        public static PBDecimal operator *(PBDecimal a, PBDecimal b) => R(a.nul || b.nul, a.v * b.v);
-        public static PBDecimal operator /(PBDecimal a, PBDecimal b) { if (!b.nul) Num.DivZero((double)b.v); return R(a.nul || b.nul, a.nul || b.nul ? 0 : a.v / b.v); }
-        public static PBDecimal operator -(PBDecimal a) => R(a.nul, -a.v);
         public static PBBoolean operator ==(PBDecimal a, PBDecimal b) => PBBoolean.Of(a.nul || b.nul, a.v == b.v);
         public static PBBoolean operator !=(PBDecimal a, PBDecimal b) => PBBoolean.Of(a.nul || b.nul, a.v != b.v);
-        public static PBBoolean operator <(PBDecimal a, PBDecimal b) => PBBoolean.Of(a.nul || b.nul, a.v < b.v);
-        public static PBBoolean operator >(PBDecimal a, PBDecimal b) => PBBoolean.Of(a.nul || b.nul, a.v > b.v);
-        public static PBBoolean operator <=(PBDecimal a, PBDecimal b) => PBBoolean.Of(a.nul || b.nul, a.v <= b.v);
-        public static PBBoolean operator >=(PBDecimal a, PBDecimal b) => PBBoolean.Of(a.nul || b.nul, a.v >= b.v);
-        public int CompareTo(object o) => ((PBDouble)this).CompareTo(o);
         public override bool Equals(object o) => o is PBDecimal p && p.nul == nul && p.v == v;
         public override int GetHashCode() => v.GetHashCode();
         public override string ToString() => nul ? null : v.ToString(CultureInfo.InvariantCulture);
     }
 
-    public struct PBDouble : IPBValue, IComparable
+    public struct PBDouble : IPBValue
     {
         double v; bool nul;
         public PBDouble(double x) { v = x; nul = false; }
@@ -255,35 +199,22 @@ namespace Sybase.PowerBuilder
         object IPBValue.Value => nul ? null : (object)v;
         public static PBDouble DefaultValue => default;
         public static PBDouble NullValue => new PBDouble { nul = true };
-        public void SetNull() => this = NullValue;
         static PBDouble R(bool n, double x) => n ? NullValue : new PBDouble(x);
         public static implicit operator PBDouble(double x) => new PBDouble(x);
         public static implicit operator PBDouble(PBInt x) => R(x.Null, x.Value);
         public static implicit operator PBDouble(PBLong x) => R(x.Null, x.Value);
         public static implicit operator PBDouble(PBDecimal x) => R(x.Null, (double)x.Value);
-        public static implicit operator PBDouble(PBUInt x) => R(x.Null, x.Value);
-        public static implicit operator PBDouble(PBULong x) => R(x.Null, x.Value);
-        public static explicit operator double(PBDouble x) => x.v;
-        public static explicit operator int(PBDouble x) => (int)Num.RoundL(x.v);
-        public static PBDouble operator +(PBDouble a, PBDouble b) => R(a.nul || b.nul, a.v + b.v);
         public static PBDouble operator -(PBDouble a, PBDouble b) => R(a.nul || b.nul, a.v - b.v);
-        public static PBDouble operator *(PBDouble a, PBDouble b) => R(a.nul || b.nul, a.v * b.v);
         public static PBDouble operator /(PBDouble a, PBDouble b) { if (!b.nul) Num.DivZero(b.v); return R(a.nul || b.nul, a.v / b.v); }
-        public static PBDouble operator -(PBDouble a) => R(a.nul, -a.v);
         public static PBBoolean operator ==(PBDouble a, PBDouble b) => PBBoolean.Of(a.nul || b.nul, a.v == b.v);
         public static PBBoolean operator !=(PBDouble a, PBDouble b) => PBBoolean.Of(a.nul || b.nul, a.v != b.v);
-        public static PBBoolean operator <(PBDouble a, PBDouble b) => PBBoolean.Of(a.nul || b.nul, a.v < b.v);
-        public static PBBoolean operator >(PBDouble a, PBDouble b) => PBBoolean.Of(a.nul || b.nul, a.v > b.v);
-        public static PBBoolean operator <=(PBDouble a, PBDouble b) => PBBoolean.Of(a.nul || b.nul, a.v <= b.v);
-        public static PBBoolean operator >=(PBDouble a, PBDouble b) => PBBoolean.Of(a.nul || b.nul, a.v >= b.v);
-        public int CompareTo(object o) => v.CompareTo(PBValues.ToDouble(o));
         public override bool Equals(object o) => o is PBDouble p && p.nul == nul && p.v == v;
         public override int GetHashCode() => v.GetHashCode();
         public override string ToString() => nul ? null : v.ToString("G15", CultureInfo.InvariantCulture);
     }
 
     /// <summary>Date, time and datetime share one shape: a CLR DateTime (default 1900-01-01 00:00:00) and a null flag.</summary>
-    public struct PBDateTime : IPBValue, IComparable
+    public struct PBDateTime : IPBValue
     {
         internal static readonly DateTime Base = new DateTime(1900, 1, 1);
         long t; bool nul;   // ticks after Base, so that default(PBDateTime) is 1900-01-01
@@ -294,23 +225,15 @@ namespace Sybase.PowerBuilder
         object IPBValue.Value => nul ? null : (object)Value;
         public static PBDateTime DefaultValue => default;
         public static PBDateTime NullValue => new PBDateTime { nul = true };
-        public void SetNull() => this = NullValue;
         public static implicit operator PBDateTime(DateTime d) => new PBDateTime(d);
-        public static implicit operator PBDateTime(PBDate d) => d.Null ? NullValue : new PBDateTime(d.Value);
-        public static explicit operator DateTime(PBDateTime d) => d.Value;
-        public static PBBoolean operator ==(PBDateTime a, PBDateTime b) => PBBoolean.Of(a.nul || b.nul, a.t == b.t);
-        public static PBBoolean operator !=(PBDateTime a, PBDateTime b) => PBBoolean.Of(a.nul || b.nul, a.t != b.t);
         public static PBBoolean operator <(PBDateTime a, PBDateTime b) => PBBoolean.Of(a.nul || b.nul, a.t < b.t);
         public static PBBoolean operator >(PBDateTime a, PBDateTime b) => PBBoolean.Of(a.nul || b.nul, a.t > b.t);
-        public static PBBoolean operator <=(PBDateTime a, PBDateTime b) => PBBoolean.Of(a.nul || b.nul, a.t <= b.t);
-        public static PBBoolean operator >=(PBDateTime a, PBDateTime b) => PBBoolean.Of(a.nul || b.nul, a.t >= b.t);
-        public int CompareTo(object o) => o is PBDateTime d ? t.CompareTo(d.t) : 0;
         public override bool Equals(object o) => o is PBDateTime d && d.nul == nul && d.t == t;
         public override int GetHashCode() => t.GetHashCode();
         public override string ToString() => nul ? null : PBFormat.Format(Value, "yyyy-mm-dd hh:mm:ss");
     }
 
-    public struct PBDate : IPBValue, IComparable
+    public struct PBDate : IPBValue
     {
         PBDateTime d;
         public PBDate(DateTime x) { d = new PBDateTime(x.Date); }
@@ -318,24 +241,15 @@ namespace Sybase.PowerBuilder
         public DateTime Value => d.Value;
         public bool Null => d.Null;
         object IPBValue.Value => Null ? null : (object)Value;
-        public static PBDate DefaultValue => default;
         public static PBDate NullValue => new PBDate { d = PBDateTime.NullValue };
-        public void SetNull() => this = NullValue;
         public static implicit operator PBDate(DateTime x) => new PBDate(x);
         public static explicit operator PBDate(PBDateTime x) => x.Null ? NullValue : new PBDate(x.Value);
-        public static PBBoolean operator ==(PBDate a, PBDate b) => a.d == b.d;
-        public static PBBoolean operator !=(PBDate a, PBDate b) => a.d != b.d;
-        public static PBBoolean operator <(PBDate a, PBDate b) => a.d < b.d;
-        public static PBBoolean operator >(PBDate a, PBDate b) => a.d > b.d;
-        public static PBBoolean operator <=(PBDate a, PBDate b) => a.d <= b.d;
-        public static PBBoolean operator >=(PBDate a, PBDate b) => a.d >= b.d;
-        public int CompareTo(object o) => o is PBDate x ? d.CompareTo(x.d) : 0;
         public override bool Equals(object o) => o is PBDate x && d.Equals(x.d);
         public override int GetHashCode() => d.GetHashCode();
         public override string ToString() => Null ? null : PBFormat.Format(Value, "yyyy-mm-dd");
     }
 
-    public struct PBTime : IPBValue, IComparable
+    public struct PBTime : IPBValue
     {
         PBDateTime d;
         public PBTime(TimeSpan x) { d = new PBDateTime(PBDateTime.Base + x); }
@@ -343,17 +257,8 @@ namespace Sybase.PowerBuilder
         public DateTime Value => d.Value;
         public bool Null => d.Null;
         object IPBValue.Value => Null ? null : (object)Value.TimeOfDay;
-        public static PBTime DefaultValue => default;
         public static PBTime NullValue => new PBTime { d = PBDateTime.NullValue };
-        public void SetNull() => this = NullValue;
         public static explicit operator PBTime(PBDateTime x) => x.Null ? NullValue : new PBTime(x.Value);
-        public static PBBoolean operator ==(PBTime a, PBTime b) => a.d == b.d;
-        public static PBBoolean operator !=(PBTime a, PBTime b) => a.d != b.d;
-        public static PBBoolean operator <(PBTime a, PBTime b) => a.d < b.d;
-        public static PBBoolean operator >(PBTime a, PBTime b) => a.d > b.d;
-        public static PBBoolean operator <=(PBTime a, PBTime b) => a.d <= b.d;
-        public static PBBoolean operator >=(PBTime a, PBTime b) => a.d >= b.d;
-        public int CompareTo(object o) => o is PBTime x ? d.CompareTo(x.d) : 0;
         public override bool Equals(object o) => o is PBTime x && d.Equals(x.d);
         public override int GetHashCode() => d.GetHashCode();
         public override string ToString() => Null ? null : PBFormat.Format(Value, "hh:mm:ss");
@@ -367,7 +272,6 @@ namespace Sybase.PowerBuilder
         public bool Null => nul;
         object IPBValue.Value => Value;
         public static PBBlob DefaultValue => default;
-        public void SetNull() => this = new PBBlob(null);
         /// <summary>The blob itself (the length argument -1 means all of it).</summary>
         public PBBlob ToPBBlob(int length) => length < 0 || nul ? this : new PBBlob(System.Linq.Enumerable.ToArray(System.Linq.Enumerable.Take(Value, length)));
         public override string ToString() => nul ? null : PBSystemFunctions.Ansi.GetString(Value);
@@ -381,39 +285,20 @@ namespace Sybase.PowerBuilder
         public object Value => v;
         public bool Null => v == null || (v is IPBValue p && p.Null);
         object IPBValue.Value => v;
-        public static PBAny DefaultValue => default;
-        public void SetNull() => v = null;
         public static implicit operator PBAny(int x) => new PBAny(new PBLong(x));
         public static implicit operator PBAny(string x) => new PBAny(new PBString(x));
         public static implicit operator PBAny(PBString x) => new PBAny(x);
         public static implicit operator PBAny(PBInt x) => new PBAny(x);
         public static implicit operator PBAny(PBLong x) => new PBAny(x);
-        public static implicit operator PBAny(PBUInt x) => new PBAny(x);
-        public static implicit operator PBAny(PBULong x) => new PBAny(x);
         public static implicit operator PBAny(PBDouble x) => new PBAny(x);
-        public static implicit operator PBAny(PBDecimal x) => new PBAny(x);
-        public static implicit operator PBAny(PBBoolean x) => new PBAny(x);
         public static implicit operator PBAny(PBDate x) => new PBAny(x);
         public static implicit operator PBAny(PBTime x) => new PBAny(x);
         public static implicit operator PBAny(PBDateTime x) => new PBAny(x);
-        public static implicit operator PBAny(PBBlob x) => new PBAny(x);
         public static implicit operator PBAny(PBPowerObject x) => new PBAny(x);
         public static implicit operator PBAny(PBArray x) => new PBAny(x);
         public static implicit operator PBString(PBAny a) => PBValues.ToPBString(a.v);
-        public static explicit operator PBInt(PBAny a) => PBValues.IsNull(a.v) ? PBInt.NullValue : (PBInt)PBValues.ToDouble(a.v);
-        public static explicit operator PBUInt(PBAny a) => PBValues.IsNull(a.v) ? PBUInt.NullValue : (PBUInt)(PBLong)PBValues.ToDouble(a.v);
-        public static explicit operator PBLong(PBAny a) => PBValues.IsNull(a.v) ? PBLong.NullValue : (PBLong)PBValues.ToDouble(a.v);
-        public static explicit operator PBULong(PBAny a) => PBValues.IsNull(a.v) ? PBULong.NullValue : (PBULong)(long)PBValues.ToDouble(a.v);
-        public static explicit operator PBDouble(PBAny a) => PBValues.IsNull(a.v) ? PBDouble.NullValue : PBValues.ToDouble(a.v);
-        public static explicit operator PBDecimal(PBAny a) => PBValues.IsNull(a.v) ? PBDecimal.NullValue : PBValues.ToDecimal(a.v);
-        public static explicit operator PBBoolean(PBAny a) => a.v is PBBoolean b ? b : a.v is bool x ? x : PBBoolean.NullValue;
-        public static explicit operator PBDateTime(PBAny a) => PBValues.ToDateTime(a.v);
-        public static explicit operator PBDate(PBAny a) => (PBDate)PBValues.ToDateTime(a.v);
-        public static explicit operator PBTime(PBAny a) => (PBTime)PBValues.ToDateTime(a.v);
-        public static explicit operator PBBlob(PBAny a) => a.v is PBBlob b ? b : new PBBlob(a.v as byte[]);
+        public static explicit operator PBLong(PBAny a) => (PBLong)PBValues.FromObject(a.v, PBDataType.Long);
         public static explicit operator PBArray(PBAny a) => (PBArray)a.v;
-        public static explicit operator PBPowerObject(PBAny a) => (PBPowerObject)a.v;
-        public static explicit operator string(PBAny a) => PBValues.ToPBString(a.v).Value;
         public static PBString operator +(PBAny a, PBString b) => (PBString)a + b;
         public static PBString operator +(PBString a, PBAny b) => a + (PBString)b;
         public static PBBoolean operator ==(PBAny a, PBAny b) => PBValues.Compare(a.v, b.v, c => c == 0);
@@ -429,7 +314,7 @@ namespace Sybase.PowerBuilder
         public override string ToString() => PBValues.ToPBString(v).Value;
     }
 
-    /// <summary>Conversions between CLR values and PB values, used by PBAny, the DataWindow and the SQL layer.</summary>
+    /// <summary>Conversions between CLR values and PB values and their order, used by PBAny, the DataWindow and the SQL layer.</summary>
     public static class PBValues
     {
         public static bool IsNull(object o) => o == null || o is DBNull || (o is IPBValue p && p.Null);
@@ -469,20 +354,21 @@ namespace Sybase.PowerBuilder
             if (o is TimeSpan ts) return PBDateTime.Base + ts;
             return PBFormat.ParseDateTime(o.ToString(), out var r) ? r : PBDateTime.NullValue;
         }
-        /// <summary>Compares two values as PowerScript does: numbers by value, strings ordinally, dates by time; null gives null.</summary>
-        public static PBBoolean Compare(object a, object b, Func<int, bool> test)
+        /// <summary>Compares two values as PowerScript does (Order); null gives null.</summary>
+        public static PBBoolean Compare(object a, object b, Func<int, bool> test) => IsNull(a) || IsNull(b) ? PBBoolean.NullValue : test(Order(a, b));
+        /// <summary>The order of two values that are not null (the one rule of PowerScript comparisons, DataWindow
+        /// expressions and Sort): as text (ordinal) when either is a string, by time when either is a date or time,
+        /// as numbers when both are numbers or booleans; other values are only equal (0) or not (1).</summary>
+        public static int Order(object a, object b)
         {
-            if (IsNull(a) || IsNull(b)) return PBBoolean.NullValue;
             a = Unwrap(a); b = Unwrap(b);
-            int c;
-            if (a is string || b is string) c = string.CompareOrdinal(ToPBString(a).Value, ToPBString(b).Value);
-            else if (a is DateTime || b is DateTime) c = ToDateTime(a).Value.CompareTo(ToDateTime(b).Value);
-            else if (a is bool || b is bool) c = ToDouble(a).CompareTo(ToDouble(b));
-            else if (IsNumber(a) && IsNumber(b)) c = ToDouble(a).CompareTo(ToDouble(b));
-            else c = Equals(a, b) ? 0 : 1;
-            return test(c);
+            if (a is string || b is string) return string.CompareOrdinal(ToPBString(a).Value, ToPBString(b).Value);
+            if (a is DateTime || b is DateTime || a is TimeSpan || b is TimeSpan) return Time(a).CompareTo(Time(b));
+            if (IsNumber(a) && IsNumber(b)) return ToDouble(a).CompareTo(ToDouble(b));
+            return Equals(a, b) ? 0 : 1;
         }
-        static bool IsNumber(object o) => o is short || o is ushort || o is int || o is uint || o is long || o is double || o is decimal || o is float;
+        static DateTime Time(object o) { var d = ToDateTime(o); return d.Null ? DateTime.MinValue : d.Value; }
+        static bool IsNumber(object o) => o is bool || o is short || o is ushort || o is int || o is uint || o is long || o is double || o is decimal || o is float;
         public static PBDataType DataTypeOf(Type t) =>
             t == typeof(PBInt) ? PBDataType.Int : t == typeof(PBUInt) ? PBDataType.UInt : t == typeof(PBLong) ? PBDataType.Long
             : t == typeof(PBULong) ? PBDataType.ULong : t == typeof(PBDouble) ? PBDataType.Double : t == typeof(PBDecimal) ? PBDataType.Decimal

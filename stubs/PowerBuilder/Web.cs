@@ -17,7 +17,6 @@ namespace Sybase.PowerBuilder.Web
         public static PBInt Open<T>(ref T w) where T : PBWindow, new() { S.OpenWindow(ref w, null, null); return 1; }
         public static PBInt OpenWithParm<T>(ref T w, PBAny parm) where T : PBWindow, new() { S.OpenWindow(ref w, parm, null); return 1; }
         public static PBInt OpenSheet<T>(ref T w, PBWindow frame) where T : PBWindow, new() { S.OpenWindow(ref w, null, frame); return 1; }
-        public static PBInt OpenSheetWithParm<T>(ref T w, PBAny parm, PBWindow frame) where T : PBWindow, new() { S.OpenWindow(ref w, parm, frame); return 1; }
         /// <summary>Closes the window and returns a value in Message: a window in PowerObjectParm, a string in
         /// StringParm, a number in DoubleParm (the other two of StringParm/DoubleParm are reset).</summary>
         public static PBInt CloseWithReturn(PBWindow w, PBAny value) => S.CloseWindow(w, m =>
@@ -36,14 +35,10 @@ namespace Sybase.PowerBuilder.Web
             if (r == 1) { path = p; file = f; }
             return r;
         }
-        public static PBInt GetFileSaveName(PBString title, ref PBString path, ref PBString file) => FileName(true, title, ref path, ref file, "", "", "");
         public static PBInt GetFileSaveName(PBString title, ref PBString path, ref PBString file, PBString ext, PBString filter) => FileName(true, title, ref path, ref file, ext, filter, "");
-        public static PBInt GetFileSaveName(PBString title, ref PBString path, ref PBString file, PBString ext, PBString filter, PBString dir) => FileName(true, title, ref path, ref file, ext, filter, dir);
         public static PBInt GetFileSaveName(PBString title, ref PBString path, ref PBString file, PBString ext, PBString filter, PBString dir, PBLong flags) => FileName(true, title, ref path, ref file, ext, filter, dir);
         public static PBInt GetFileSaveName(PBString title, ref PBString path, ref PBString file, PBString ext, PBString filter, PBString dir, PBULong flags) => FileName(true, title, ref path, ref file, ext, filter, dir);
-        public static PBInt GetFileOpenName(PBString title, ref PBString path, ref PBString file) => FileName(false, title, ref path, ref file, "", "", "");
         public static PBInt GetFileOpenName(PBString title, ref PBString path, ref PBString file, PBString ext, PBString filter) => FileName(false, title, ref path, ref file, ext, filter, "");
-        public static PBInt GetFileOpenName(PBString title, ref PBString path, ref PBString file, PBString ext, PBString filter, PBString dir) => FileName(false, title, ref path, ref file, ext, filter, dir);
 
         /// <summary>Runs the posted events.</summary>
         public static PBBoolean Yield() { S.DoEvents(); return false; }

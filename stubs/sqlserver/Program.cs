@@ -5,7 +5,6 @@ using System.Net;
 using System.Net.Sockets;
 using System.Text;
 
-Encoding.RegisterProvider(CodePagesEncodingProvider.Instance);
 int port = int.Parse(Environment.GetEnvironmentVariable("SQLSERVER_PORT") ?? "1433");
 Session.PgHost = Environment.GetEnvironmentVariable("SQLSERVER_PG_HOST") ?? "/var/tmp/sqlserver-stub/run";
 Session.PgPort = Environment.GetEnvironmentVariable("SQLSERVER_PG_PORT") ?? "5432";
@@ -22,22 +21,21 @@ while (true)
     new Thread(() => { using (client) new Session(client.GetStream()).Run(); }) { IsBackground = true }.Start();
 }
 
-// SQL Server Browser (SSRP): CLNT_UCAST_INST 0x04 "SQLEXPRESS" or a listing request 0x02/0x03 get the TCP port.
+// SQL Server Browser (SSRP): CLNT_UCAST_INST 0x04 "SQLEXPRESS" gets the TCP port.
 static void Browser(int port)
 {
     UdpClient udp;
     try { udp = new UdpClient(new IPEndPoint(IPAddress.Any, 1434)); }
     catch (SocketException e) { Console.Error.WriteLine("no SQL Server Browser: " + e.Message); return; }
-    var info = Encoding.ASCII.GetBytes($"ServerName;{Environment.MachineName.ToUpperInvariant()};InstanceName;SQLEXPRESS;IsClustered;No;Version;11.0.2100.60;tcp;{port};;");
+    var info = Encoding.ASCII.GetBytes($"ServerName;{TokenWriter.ServerName.Split('\\')[0]};InstanceName;SQLEXPRESS;IsClustered;No;Version;11.0.2100.60;tcp;{port};;");
     var answer = new byte[] { 5, (byte)info.Length, (byte)(info.Length >> 8) }.Concat(info).ToArray();
     while (true)
     {
         var from = new IPEndPoint(IPAddress.Any, 0);
         byte[] req;
         try { req = udp.Receive(ref from); } catch (SocketException) { continue; }
-        if (req.Length == 0) continue;
-        string instance = req[0] == 4 ? Encoding.ASCII.GetString(req, 1, req.Length - 1).TrimEnd('\0') : null;
-        if (req[0] is 2 or 3 || "SQLEXPRESS".Equals(instance, StringComparison.OrdinalIgnoreCase))
+        if (req.Length > 0 && req[0] == 4
+            && "SQLEXPRESS".Equals(Encoding.ASCII.GetString(req, 1, req.Length - 1).TrimEnd('\0'), StringComparison.OrdinalIgnoreCase))
             udp.Send(answer, answer.Length, from);
     }
 }

@@ -1,6 +1,6 @@
 // Stands in for one SQL Server session: a TDS connection with its login, current database, transaction and
-// its own PostgreSQL session (kept for the life of the connection); runs SQL batches, RPCs (sp_executesql,
-// procedures) and transaction-manager requests, and answers with SQL Server's tokens and error numbers.
+// its own PostgreSQL session (kept for the life of the connection); runs SQL batches, sp_executesql RPCs and
+// transaction-manager requests, and answers with SQL Server's tokens and error numbers.
 using System.Collections.Concurrent;
 using System.Globalization;
 using System.Text;
@@ -87,7 +87,9 @@ sealed class Session
                 cmd.ExecuteNonQuery();
                 Ready.Add(pgName);
             }
-        using (var cmd = new NpgsqlCommand($"SET search_path = {Translator.Ident(user)}, public", c)) cmd.ExecuteNonQuery();
+        using (var cmd = new NpgsqlCommand("SELECT set_config('search_path', quote_ident($1) || ', public', false)", c)
+               { Parameters = { new() { Value = Translator.LowerAscii(user) } } })
+            cmd.ExecuteNonQuery();
         pg?.Dispose();
         pg = c;
         db = name;
@@ -182,48 +184,26 @@ sealed class Session
         if (!db.Equals(loginDb, StringComparison.OrdinalIgnoreCase)) Connect(loginDb);
     }
 
+    // sp_executesql: the statement, the parameters' declarations, the parameters (a command with parameters).
     void Rpc(byte[] data)
     {
         var (proc, ps) = TdsReader.Rpc(data);
+        if (proc != "sp_executesql") throw new TsqlError(2812, 16, 62, $"Could not find stored procedure '{proc}'.");
+        string sql = ps.Count > 0 ? ps[0].Value as string : null;
+        if (sql == null) throw new InvalidOperationException("sp_executesql without a statement");
         var pars = new Dictionary<string, object>(StringComparer.OrdinalIgnoreCase);
-        string sql;
-        if (proc == "sp_executesql")
-        {
-            sql = ps.Count > 0 ? ps[0].Value as string : null;
-            if (sql == null) throw new InvalidOperationException("sp_executesql without a statement");
-            foreach (var (name, value) in ps.Skip(2)) pars[name] = value;
-        }
-        else
-        {
-            var args = new List<string>();
-            for (int i = 0; i < ps.Count; i++)
-            {
-                string name = ps[i].Name == "" ? "@" + (i + 1) : ps[i].Name;
-                pars[name] = ps[i].Value;
-                args.Add(ps[i].Name == "" ? name : name + " = " + name);
-            }
-            if (proc.StartsWith("proc id ")) throw new TsqlError(2812, 16, 62, $"Could not find stored procedure '{proc}'.");   // sp_prepare...
-            sql = "EXEC " + proc + " " + string.Join(", ", args);
-        }
+        foreach (var (name, value) in ps.Skip(2)) pars[name] = value;
         Batch(sql, pars, true);
     }
 
-    // TM_BEGIN_XACT 5, TM_COMMIT_XACT 7, TM_ROLLBACK_XACT 8, TM_SAVE_XACT 9 (SqlTransaction).
+    // TM_BEGIN_XACT 5, TM_COMMIT_XACT 7, TM_ROLLBACK_XACT 8 (SqlTransaction); an error is answered by Run.
     void Transaction(byte[] data)
     {
         int request = BitConverter.ToUInt16(data, TdsReader.SkipAllHeaders(data));
-        try
-        {
-            if (request == 5) Begin();
-            else if (request == 7) Commit();
-            else if (request == 8) Rollback();
-            tw.DoneToken(TokenWriter.Done, 0, 0, 0);
-        }
-        catch (TsqlError e)
-        {
-            tw.Message(e.Number, e.State, e.Class, e.Message, 1);
-            tw.DoneToken(TokenWriter.Done, TokenWriter.Error, 0, 0);
-        }
+        if (request == 5) Begin();
+        else if (request == 7) Commit();
+        else if (request == 8) Rollback();
+        tw.DoneToken(TokenWriter.Done, 0, 0, 0);
     }
 
     void Begin()
@@ -337,8 +317,6 @@ sealed class Session
                 break;
             case "COMMIT": Commit(); break;
             case "ROLLBACK": Rollback(); break;
-            case "DECLARE": case "SAVE":
-                throw new TsqlError(50000, 16, 1, $"The SQL Server stand-in does not run {st.Kind} statements.");
             default:
                 Query(st, pars, done);
                 return;
@@ -353,7 +331,6 @@ sealed class Session
         if (savepoint) Pg("SAVEPOINT tsql_statement");
         try
         {
-            foreach (var pre in tr.Pre) Pg(pre);
             if (tr.KeyOrderOf != null)
             {
                 using var k = new NpgsqlCommand("SELECT string_agg(quote_ident(a.attname), ',' ORDER BY array_position(i.indkey::int2[], a.attnum)) FROM pg_index i " +
@@ -400,8 +377,6 @@ sealed class Session
     {
         null => new NpgsqlParameter { Value = DBNull.Value, NpgsqlDbType = NpgsqlDbType.Unknown },
         string s => new NpgsqlParameter { Value = s, NpgsqlDbType = NpgsqlDbType.Unknown },
-        bool b => new NpgsqlParameter { Value = (short)(b ? 1 : 0) },
-        byte b => new NpgsqlParameter { Value = (short)b },
         DateTime t => new NpgsqlParameter { Value = DateTime.SpecifyKind(t, DateTimeKind.Unspecified), NpgsqlDbType = NpgsqlDbType.Timestamp },
         _ => new NpgsqlParameter { Value = v },
     };

@@ -75,7 +75,6 @@ sealed class TokenWriter
     readonly BinaryWriter w;
     public TokenWriter() { w = new BinaryWriter(m, Encoding.Unicode); }
     public byte[] ToArray() => m.ToArray();
-    public long Length => m.Length;
 
     void BVarChar(string s) { w.Write((byte)s.Length); w.Write(Encoding.Unicode.GetBytes(s)); }
     void UsVarChar(string s) { w.Write((ushort)s.Length); w.Write(Encoding.Unicode.GetBytes(s)); }
@@ -243,7 +242,7 @@ static class TdsReader
         return r.ToArray();
     }
 
-    // RPC request: procedure name (or well-known id) and its parameters (name, value; strings as string).
+    // RPC request: procedure name (or well-known id) and its parameters (name, value).
     public static (string Proc, List<(string Name, object Value)> Params) Rpc(byte[] d)
     {
         int p = SkipAllHeaders(d);
@@ -267,12 +266,14 @@ static class TdsReader
         return (proc, ps);
     }
 
+    // A parameter as Mono's client sends AddWithValue's values: int and long as INTN, double as FLTN, DateTime
+    // as DATETIMN, decimal as NUMERICN, string and DBNull as NVARCHAR.
     static object Value(byte[] d, ref int p)
     {
         byte type = d[p++];
         switch (type)
         {
-            case 0x26: case 0x68: case 0x6D: case 0x6E: case 0x6F:   // INTN BITN FLTN MONEYN DATETIMN
+            case 0x26: case 0x6D: case 0x6F:   // INTN FLTN DATETIMN
             {
                 p++;
                 int len = d[p++];
@@ -280,17 +281,12 @@ static class TdsReader
                 if (len == 0) return null;
                 switch (type)
                 {
-                    case 0x26: return len == 1 ? d[at] : len == 2 ? BitConverter.ToInt16(d, at) : len == 4 ? BitConverter.ToInt32(d, at) : (object)BitConverter.ToInt64(d, at);
-                    case 0x68: return d[at] != 0;
-                    case 0x6D: return len == 4 ? BitConverter.ToSingle(d, at) : (object)BitConverter.ToDouble(d, at);
-                    case 0x6E: return (len == 4 ? BitConverter.ToInt32(d, at) : (long)BitConverter.ToInt32(d, at) << 32 | BitConverter.ToUInt32(d, at + 4)) / 10000m;
-                    default:
-                        return len == 4
-                            ? new DateTime(1900, 1, 1).AddDays(BitConverter.ToUInt16(d, at)).AddMinutes(BitConverter.ToUInt16(d, at + 2))
-                            : new DateTime(1900, 1, 1).AddDays(BitConverter.ToInt32(d, at)).AddMilliseconds(Math.Round(BitConverter.ToUInt32(d, at + 4) / 0.3));
+                    case 0x26: return len == 4 ? BitConverter.ToInt32(d, at) : (object)BitConverter.ToInt64(d, at);
+                    case 0x6D: return BitConverter.ToDouble(d, at);
+                    default: return new DateTime(1900, 1, 1).AddDays(BitConverter.ToInt32(d, at)).AddMilliseconds(Math.Round(BitConverter.ToUInt32(d, at + 4) / 0.3));
                 }
             }
-            case 0x6A: case 0x6C:   // DECIMALN NUMERICN
+            case 0x6C:   // NUMERICN
             {
                 p++;
                 p++; int scale = d[p++];
@@ -301,23 +297,9 @@ static class TdsReader
                 var v = (decimal)n / (decimal)BigInteger.Pow(10, scale);
                 return d[at] == 1 ? v : -v;
             }
-            case 0x28: case 0x2A:   // DATEN DATETIME2N
+            case 0xE7:   // NVARCHAR, nvarchar(max) beyond 4000 characters
             {
-                int scale = type == 0x2A ? d[p++] : 0;
-                int len = d[p++];
-                int at = p; p += len;
-                if (len == 0) return null;
-                int days = d[at + len - 3] | d[at + len - 2] << 8 | d[at + len - 1] << 16;
-                long t = 0;
-                for (int i = len - 4; i >= 0; i--) t = t << 8 | d[at + i];
-                return new DateTime(1, 1, 1).AddDays(days).AddTicks(t * (long)Math.Pow(10, 7 - scale));
-            }
-            case 0xE7: case 0xEF: case 0xA7: case 0xAF: case 0xA5: case 0xAD:   // (N)VARCHAR (N)CHAR VARBINARY BINARY
-            {
-                int max = BitConverter.ToUInt16(d, p); p += 2;
-                byte[] coll = null;
-                if (type != 0xA5 && type != 0xAD) { coll = d[p..(p + 5)]; p += 5; }
-                byte[] raw;
+                int max = BitConverter.ToUInt16(d, p); p += 2 + 5;   // and the collation
                 if (max == 0xFFFF)
                 {
                     ulong total = BitConverter.ToUInt64(d, p); p += 8;
@@ -325,27 +307,14 @@ static class TdsReader
                     var ms = new MemoryStream();
                     for (int n; (n = BitConverter.ToInt32(d, p)) != 0; p += 4 + n) ms.Write(d, p + 4, n);
                     p += 4;
-                    raw = ms.ToArray();
+                    return Encoding.Unicode.GetString(ms.ToArray());
                 }
-                else
-                {
-                    int len = BitConverter.ToUInt16(d, p); p += 2;
-                    if (len == 0xFFFF) return null;
-                    raw = d[p..(p + len)]; p += len;
-                }
-                if (type == 0xA5 || type == 0xAD) return raw;
-                if (type == 0xE7 || type == 0xEF) return Encoding.Unicode.GetString(raw);
-                return CodePage(coll).GetString(raw);
+                int len = BitConverter.ToUInt16(d, p); p += 2;
+                if (len == 0xFFFF) return null;
+                string s = Encoding.Unicode.GetString(d, p, len); p += len;
+                return s;
             }
         }
         throw new NotSupportedException($"parameter type 0x{type:X2}");
-    }
-
-    // The code page of a collation's LCID, for varchar parameters.
-    static Encoding CodePage(byte[] coll)
-    {
-        int lcid = coll[0] | coll[1] << 8 | (coll[2] & 0x0F) << 16;
-        int cp = lcid switch { 0x0411 => 932, 0x0804 => 936, 0x0404 => 950, 0x0412 => 949, _ => 1252 };
-        return Encoding.GetEncoding(cp);
     }
 }

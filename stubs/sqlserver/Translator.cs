@@ -5,29 +5,26 @@
 //   - One PostgreSQL database per SQL Server database, named in lower case (master exists from the start).
 //   - Identifiers: [x] and "x" become "x" with ASCII letters lowered; plain words are left for PostgreSQL to
 //     fold, so names match whatever case they are written in. Owner prefixes are PostgreSQL schemas:
-//     dbo. is public., any other owner (shop.SYSTEMINFO) a schema of that name (CREATE TABLE makes it), and
-//     each session's search_path is "<login name>", public (login shop finds shop.EMP as EMP).
+//     dbo. is public., any other owner (shop.SYSTEMINFO) a schema of that name, and each session's
+//     search_path is "<login name>", public (login shop finds shop.EMP as EMP).
 //   - Result column names are the select list as written: the alias, or the column as written (ID, 有線IP),
 //     or no name for an expression (count(*)), as SQL Server names them; * gives the names as CREATE TABLE
 //     declared them (kept as column comments where they differ from PostgreSQL's lower-case ones).
 // Statements (several in one batch, with or without ;)
 //   USE, SET (NOCOUNT honoured, the rest accepted), CREATE/DROP DATABASE, BEGIN/COMMIT/ROLLBACK TRAN[SACTION]
 //   (and SqlTransaction's requests), SELECT, INSERT (INTO optional), UPDATE, DELETE (FROM optional),
-//   CREATE TABLE (types mapped, trailing comma before ")" dropped, IDENTITY, CLUSTERED, ON [PRIMARY]),
-//   other DDL passed on with the rewrites below.
+//   CREATE TABLE (types mapped, trailing comma before ")" dropped), other DDL passed on with the rewrites below.
 // Expressions
 //   - N'..' -> '..'; the numeral 12. as is; string literals convert to numbers and dates where they meet
 //     them ('1' into an int column, '1900/01/01' or '20200101' against a datetime), as does a string
 //     parameter (sent to PostgreSQL untyped).
-//   - CONVERT(char|varchar|nchar|nvarchar[(n)], x[, style]) and CAST(x AS char...) -> tsql_str(x, style)
-//     cast to char(n)/varchar(n) (n defaults to 30, so char is blank-padded to 30): dates in styles 111
-//     'yyyy/mm/dd', 112, 120... (tsql.sql), numbers as their digits. Other target types: CAST(x AS type).
-//   - count(*) -> int, sum() keeps int as int (tsql_sum), isnull -> coalesce, getdate() -> the time now,
-//     DATEDIFF(day, a, b) -> the days from a's date to b's (date - date).
+//   - CONVERT(char|varchar[(n)], x, 111) -> tsql_str(x, 111) cast to char(n)/varchar(n) (n defaults to 30,
+//     so char is blank-padded to 30): dates as 'yyyy/mm/dd' (tsql.sql), numbers as their digits. Other
+//     target types: CAST(x AS type).
+//   - count(*) -> int, getdate() -> the time now, DATEDIFF(day, a, b) -> the days from a's date to b's.
 //   - x LIKE y -> tsql_fold(x) LIKE tsql_fold(y) ESCAPE '': case-, width- and kana-insensitive as the default
 //     collation Japanese_CI_AS (tsql.sql), with no escape character, as in SQL Server.
-//   - Types: int, bigint, smallint, tinyint, bit (smallint), decimal/numeric(p,s), money, float, real,
-//     char/nchar(n), varchar/nvarchar(n|max), text, ntext, datetime/smalldatetime (timestamp(3)), date.
+//   - Types: int, char(n), varchar(n), datetime (timestamp(3)); other names as written.
 // Stored procedures
 //   EXEC[UTE] proc @a = x, @b = null OUTPUT  ->  SELECT * FROM proc(a => x, b => NULL)
 //   EXEC proc x, y                            ->  SELECT * FROM proc(x, y)
@@ -35,9 +32,7 @@
 //   parameters are named as the T-SQL ones without @, e.g. for ENCR_PASSWD:
 //     CREATE FUNCTION encr_passwd(psw varchar, encrpsw varchar) RETURNS varchar ...
 //   Its result (a value, or the rows of a RETURNS TABLE/SETOF function) is sent as a result set; OUTPUT
-//   parameters are passed in like the others and get nothing back. An RPC call of a procedure
-//   (CommandType.StoredProcedure) is run the same way with its parameters by name.
-//   - + between strings joins them (an operator text + text in tsql.sql).
+//   parameters are passed in like the others and get nothing back.
 // Not supported: DECLARE and variables other than the command's parameters, TOP, LIKE's [ ] character
 // classes, case-insensitive = (comparisons are exact), T-SQL control flow.
 using System.Text;
@@ -50,6 +45,7 @@ sealed class Tok
     public string Text;   // as written
     public string Val;    // identifier or string value
     public int Pos;
+    public int Depth;     // parentheses open around it (a parenthesis itself counts as outside)
     public bool Is(string word) => Kind == K.Word && string.Equals(Text, word, StringComparison.OrdinalIgnoreCase);
     public bool IsIdent => Kind == K.Word || Kind == K.QIdent;
     public override string ToString() => Text;
@@ -70,8 +66,7 @@ sealed class TsqlError : Exception
 
 sealed class Translation
 {
-    public List<string> Pre = new List<string>();   // statements run first (CREATE SCHEMA)
-    public List<string> Post = new List<string>();  // and after (COMMENT ON COLUMN: the declared name)
+    public List<string> Post = new List<string>();  // statements run after (COMMENT ON COLUMN: the declared name)
     public string Sql;
     public List<object> Args = new List<object>();
     public Dictionary<string, string> Names = new Dictionary<string, string>();   // PostgreSQL column name -> SQL Server's
@@ -82,16 +77,18 @@ sealed class Translation
 static class Translator
 {
     static readonly HashSet<string> Starts = new HashSet<string>(StringComparer.OrdinalIgnoreCase)
-    { "SELECT", "INSERT", "UPDATE", "DELETE", "USE", "SET", "CREATE", "DROP", "ALTER", "EXEC", "EXECUTE",
-      "BEGIN", "COMMIT", "ROLLBACK", "SAVE", "DECLARE", "TRUNCATE" };
+    { "SELECT", "INSERT", "UPDATE", "DELETE", "USE", "SET", "CREATE", "DROP", "EXEC", "EXECUTE", "BEGIN", "COMMIT", "ROLLBACK" };
     static readonly HashSet<string> ListEnd = new HashSet<string>(StringComparer.OrdinalIgnoreCase)
     { "FROM", "INTO", "WHERE", "GROUP", "HAVING", "ORDER", "UNION", "EXCEPT", "INTERSECT", "FOR" };
+    // The words that end a LIKE pattern (as do a comma and a closing parenthesis).
+    static readonly HashSet<string> PatternEnd = new HashSet<string>(ListEnd, StringComparer.OrdinalIgnoreCase)
+    { "AND", "OR", "ESCAPE", "THEN", "JOIN", "INNER", "LEFT", "RIGHT", "FULL", "CROSS" };
     static readonly HashSet<string> NotAlias = new HashSet<string>(StringComparer.OrdinalIgnoreCase) { "END", "NULL" };
 
     public static List<Tok> Tokenize(string s)
     {
         var r = new List<Tok>();
-        int i = 0, n = s.Length;
+        int i = 0, n = s.Length, depth = 0;
         while (i < n)
         {
             char c = s[i];
@@ -154,7 +151,9 @@ static class Translator
                 kind = c switch { '(' => K.LParen, ')' => K.RParen, ',' => K.Comma, '.' => K.Dot, ';' => K.Semi, _ => K.Op };
                 if (kind == K.Op && i < n && (s[i] == '=' || s[i] == '>' && c == '<' || (s[i] == '<' || s[i] == '>') && c == '!')) i++;
             }
-            r.Add(new Tok { Kind = kind, Text = s.Substring(st, i - st), Val = val, Pos = st });
+            if (kind == K.RParen) depth--;
+            r.Add(new Tok { Kind = kind, Text = s.Substring(st, i - st), Val = val, Pos = st, Depth = depth });
+            if (kind == K.LParen) depth++;
         }
         return r;
     }
@@ -170,16 +169,13 @@ static class Translator
         var toks = Tokenize(sql);
         var r = new List<Stmt>();
         Stmt cur = null;
-        int depth = 0;
         bool sawSet = false, sawValues = false;
         for (int i = 0; i < toks.Count; i++)
         {
             var t = toks[i];
-            if (t.Kind == K.Semi && depth == 0) { cur = null; continue; }
-            if (t.Kind == K.LParen) depth++;
-            if (t.Kind == K.RParen) depth--;
+            if (t.Kind == K.Semi && t.Depth == 0) { cur = null; continue; }
             bool start = cur == null;
-            if (!start && depth == 0 && t.Kind == K.Word && Starts.Contains(t.Text))
+            if (!start && t.Depth == 0 && t.Kind == K.Word && Starts.Contains(t.Text))
             {
                 var prev = toks[i - 1];
                 string first = cur.T[0].Text.ToUpperInvariant();
@@ -194,9 +190,8 @@ static class Translator
                 cur = new Stmt { Line = 1 + sql.Take(t.Pos).Count(ch => ch == '\n') };
                 r.Add(cur);
                 sawSet = sawValues = false;
-                depth = t.Kind == K.LParen ? 1 : 0;
             }
-            if (depth == 0 && t.Is("VALUES")) sawValues = true;
+            if (t.Depth == 0 && t.Is("VALUES")) sawValues = true;
             cur.T.Add(t);
         }
         foreach (var s in r)
@@ -229,14 +224,9 @@ static class Translator
             }
             x.Emit(i, T.Count);
             // Without ORDER BY, SQL Server gives DISTINCT rows sorted and a table's rows in clustered key order.
-            bool ordered = false, joined = false;
-            for (int j = i, d = 0; select && j < T.Count; j++)
-            {
-                if (T[j].Kind == K.LParen) d++;
-                else if (T[j].Kind == K.RParen) d--;
-                else if (d == 0 && (T[j].Kind == K.Comma || T[j].Is("JOIN"))) joined = true;
-                else if (d == 0 && T[j].Kind == K.Word && ListEnd.Contains(T[j].Text) && !T[j].Is("FROM") && !T[j].Is("WHERE")) ordered = true;
-            }
+            var top = T.Skip(i).Where(t => t.Depth == 0).ToList();
+            bool joined = top.Any(t => t.Kind == K.Comma || t.Is("JOIN"));
+            bool ordered = top.Any(t => t.Kind == K.Word && ListEnd.Contains(t.Text) && !t.Is("FROM") && !t.Is("WHERE"));
             if (select && !ordered && x.Distinct && !x.Star)
                 x.Word("ORDER BY " + string.Join(",", Enumerable.Range(1, x.ItemCount)));
             else if (select && !ordered && !joined && !x.Distinct && !x.Aggregate && i + 1 < T.Count && T[i].Is("FROM") && T[i + 1].IsIdent)
@@ -268,9 +258,8 @@ static class Translator
             int end = T[i - 1].Is("NOT") ? i - 1 : i, j = end - 1;
             if (T[j].Kind == K.RParen)
             {
-                for (int d = 0; j >= 0; j--)
-                    if (T[j].Kind == K.RParen) d++;
-                    else if (T[j].Kind == K.LParen && --d == 0) break;
+                int close = j;
+                do j--; while (j >= 0 && T[j].Depth != T[close].Depth);
                 if (j > 0 && T[j - 1].Kind == K.Word) j--;
             }
             else while (j >= 2 && T[j - 1].Kind == K.Dot && T[j - 2].IsIdent) j -= 2;
@@ -278,11 +267,11 @@ static class Translator
             Out.Insert(end < i ? at[end] : Out.Length, ")");
             Out.Insert(at[j], " tsql_fold(");
             Word("LIKE tsql_fold(");
+            // the pattern: up to a comma, a PatternEnd word or a closing parenthesis as deep as LIKE
             int k = i + 1;
-            if (k + 1 < b && T[k].Kind == K.Word && T[k + 1].Kind == K.LParen) k = Match(k + 1) + 1;
-            else if (k < b && T[k].IsIdent) while (k + 2 < b && T[k + 1].Kind == K.Dot && T[k + 2].IsIdent) k += 2;
-            k = Math.Max(k, i + 2);
-            if (k > b) throw Syntax(T[i].Text);
+            for (int d = T[i].Depth; k < b && T[k].Depth >= d; k++)
+                if (T[k].Depth == d && (T[k].Kind == K.Comma || T[k].Kind == K.Word && PatternEnd.Contains(T[k].Text))) break;
+            if (k == i + 1) throw Syntax(T[i].Text);
             Emit(i + 1, k);
             Out.Append(')');
             if (!(k < b && T[k].Is("ESCAPE"))) Word("ESCAPE ''");
@@ -295,27 +284,21 @@ static class Translator
             Out.Append(s);
         }
 
+        // The parenthesis closing T[open]: the next token as deep as it.
         int Match(int open)
         {
-            for (int i = open, d = 0; i < T.Count; i++)
-            {
-                if (T[i].Kind == K.LParen) d++;
-                else if (T[i].Kind == K.RParen && --d == 0) return i;
-            }
+            for (int i = open + 1; i < T.Count; i++)
+                if (T[i].Depth == T[open].Depth) return i;
             throw Syntax(T[open].Text);
         }
 
-        // Top-level commas of [a, b).
+        // [a, b) cut at its top-level commas.
         List<(int, int)> Items(int a, int b)
         {
             var r = new List<(int, int)>();
             int s = a;
-            for (int i = a, d = 0; i < b; i++)
-            {
-                if (T[i].Kind == K.LParen) d++;
-                else if (T[i].Kind == K.RParen) d--;
-                else if (T[i].Kind == K.Comma && d == 0) { r.Add((s, i)); s = i + 1; }
-            }
+            for (int i = a; i < b; i++)
+                if (T[i].Kind == K.Comma && T[i].Depth == T[a].Depth) { r.Add((s, i)); s = i + 1; }
             r.Add((s, b));
             return r;
         }
@@ -334,38 +317,34 @@ static class Translator
                     case K.Word when owner:
                     case K.QIdent when owner:
                         Word("public"); break;
-                    case K.Word when call && (t.Is("CONVERT") || t.Is("CAST")):
+                    case K.Word when call && t.Is("CONVERT"):
                     {
+                        // CONVERT(type, x[, style]); to char or varchar x as SQL Server writes it, tsql_str(x, style)
                         int close = Match(i + 1);
-                        if (t.Is("CONVERT"))
+                        var args = Items(i + 2, close);
+                        if (args.Count < 2) throw Syntax(")");
+                        int ti = args[0].Item1;
+                        string type = Type(ref ti, true);
+                        Word("CAST(");
+                        if (type.StartsWith("char") || type.StartsWith("varchar"))
                         {
-                            var args = Items(i + 2, close);
-                            if (args.Count < 2) throw Syntax(")");
-                            int ti = args[0].Item1;
-                            Convert(ref ti, args[1].Item1, args[1].Item2, args.Count > 2 ? args[2] : ((int, int)?)null);
+                            Word("tsql_str(");
+                            Emit(args[1].Item1, args[1].Item2);
+                            Out.Append(',');
+                            if (args.Count > 2) Emit(args[2].Item1, args[2].Item2); else Word("0");
+                            Out.Append(')');
                         }
-                        else
-                        {
-                            int asAt = -1;
-                            for (int j = i + 2, d = 0; j < close; j++)
-                            {
-                                if (T[j].Kind == K.LParen) d++;
-                                else if (T[j].Kind == K.RParen) d--;
-                                else if (d == 0 && T[j].Is("AS")) asAt = j;
-                            }
-                            if (asAt < 0) throw Syntax(")");
-                            int ti = asAt + 1;
-                            Convert(ref ti, i + 2, asAt, null);
-                        }
+                        else Emit(args[1].Item1, args[1].Item2);
+                        Word("AS " + type + ")");
                         i = close;
                         break;
                     }
-                    case K.Word when call && (t.Is("COUNT") || t.Is("COUNT_BIG")):
+                    case K.Word when call && t.Is("COUNT"):
                     {
                         int close = Match(i + 1);
                         Word("CAST(count(");
                         Emit(i + 2, close);
-                        Out.Append(t.Is("COUNT") ? ") AS integer)" : ") AS bigint)");
+                        Out.Append(") AS integer)");
                         i = close;
                         break;
                     }
@@ -373,7 +352,7 @@ static class Translator
                     {
                         int close = Match(i + 1);
                         var args = Items(i + 2, close);
-                        if (args.Count != 3 || !(T[args[0].Item1].Is("day") || T[args[0].Item1].Is("dd") || T[args[0].Item1].Is("d"))) throw Syntax(t.Text);
+                        if (args.Count != 3 || !T[args[0].Item1].Is("day")) throw Syntax(t.Text);
                         Word("(CAST(");
                         Emit(args[2].Item1, args[2].Item2);
                         Out.Append(" AS date) - CAST(");
@@ -386,8 +365,6 @@ static class Translator
                         Word("CAST(clock_timestamp() AS timestamp(3))");
                         i = Match(i + 1);
                         break;
-                    case K.Word when call && t.Is("SUM"): Word("tsql_sum"); break;
-                    case K.Word when call && t.Is("ISNULL"): Word("coalesce"); break;
                     case K.Word when t.Is("LIKE"): i = Like(i, b); break;
                     case K.Word: Word(t.Text); break;
                     case K.QIdent: Word(Ident(t.Val)); break;
@@ -409,24 +386,7 @@ static class Translator
             return "$" + n;
         }
 
-        // CONVERT(type, [a, b), style) / CAST([a, b) AS type): the type starts at T[ti].
-        void Convert(ref int ti, int a, int b, (int, int)? style)
-        {
-            string type = Type(ref ti, true);
-            Word("CAST(");
-            if (type.StartsWith("char") || type.StartsWith("varchar") || type == "text")
-            {
-                Word("tsql_str(");
-                Emit(a, b);
-                Out.Append(',');
-                if (style is (int s0, int s1)) Emit(s0, s1); else Word("0");
-                Out.Append(')');
-            }
-            else Emit(a, b);
-            Word("AS " + type + ")");
-        }
-
-        // A T-SQL type at T[i] ([int], varchar(25), [varchar](25), numeric(10,2)...) as PostgreSQL's; i moves past it.
+        // A T-SQL type at T[i] ([int], varchar(25), [varchar](25)...) as PostgreSQL's; i moves past it.
         string Type(ref int i, bool inConvert)
         {
             var t = T[i++];
@@ -441,20 +401,10 @@ static class Translator
             string len = args.Count > 0 ? args[0] : inConvert ? "30" : "1";
             switch (name)
             {
-                case "int": case "integer": return "integer";
-                case "tinyint": case "smallint": case "bit": return "smallint";
-                case "bigint": return "bigint";
-                case "decimal": case "numeric": case "dec":
-                    return "numeric(" + (args.Count > 0 ? string.Join(",", args) : "18,0") + ")";
-                case "money": return "numeric(19,4)";
-                case "smallmoney": return "numeric(10,4)";
-                case "float": return args.Count > 0 && int.Parse(args[0]) <= 24 ? "real" : "double precision";
-                case "real": return "real";
-                case "char": case "nchar": case "character": return "char(" + len + ")";
-                case "varchar": case "nvarchar": return len == "max" ? "text" : "varchar(" + len + ")";
-                case "text": case "ntext": return "text";
-                case "datetime": case "smalldatetime": case "datetime2": return "timestamp(3)";
-                case "date": return "date";
+                case "int": return "integer";
+                case "char": return "char(" + len + ")";
+                case "varchar": return "varchar(" + len + ")";
+                case "datetime": return "timestamp(3)";
                 default: return name;
             }
         }
@@ -466,15 +416,10 @@ static class Translator
             Word("SELECT");
             if (T.Count > 1 && (T[1].Is("DISTINCT") || T[1].Is("ALL"))) { Word(T[1].Text); i = 2; Distinct = T[1].Is("DISTINCT"); }
             int end = i;
-            for (int d = 0; end < T.Count; end++)
-            {
-                if (T[end].Kind == K.LParen) d++;
-                else if (T[end].Kind == K.RParen) d--;
-                else if (d == 0 && T[end].Kind == K.Word && ListEnd.Contains(T[end].Text)) break;
-            }
+            while (end < T.Count && !(T[end].Depth == 0 && T[end].Kind == K.Word && ListEnd.Contains(T[end].Text))) end++;
             bool firstItem = true;
             for (int j = i; j + 1 < end; j++)
-                if (T[j + 1].Kind == K.LParen && new[] { "COUNT", "COUNT_BIG", "SUM", "MAX", "MIN", "AVG" }.Any(T[j].Is)) Aggregate = true;
+                if (T[j + 1].Kind == K.LParen && new[] { "COUNT", "SUM", "MAX", "MIN", "AVG" }.Any(T[j].Is)) Aggregate = true;
             foreach (var (a, b) in Items(i, end))
             {
                 ItemCount++;
@@ -507,19 +452,17 @@ static class Translator
         // EXEC proc @a = x, @b = y OUTPUT -> SELECT * FROM proc(a => x, b => y)
         public void Exec()
         {
-            int i = 1;
-            if (T.Count > 2 && T[1].Kind == K.Var && T[2].Text == "=") i = 3;   // EXEC @status = proc
-            if (i >= T.Count) throw Syntax(T[^1].Text);
+            if (T.Count < 2) throw Syntax(T[^1].Text);
             Word("SELECT * FROM");
-            int n = i + 1;
+            int n = 2;
             while (n + 1 < T.Count && T[n].Kind == K.Dot && T[n + 1].IsIdent) n += 2;
-            Emit(i, n);
+            Emit(1, n);
             Out.Append('(');
             bool first = true;
             foreach (var (a0, b0) in n < T.Count ? Items(n, T.Count) : new List<(int, int)>())
             {
                 int a = a0, b = b0;
-                if (b > a && (T[b - 1].Is("OUTPUT") || T[b - 1].Is("OUT"))) b--;
+                if (b > a && T[b - 1].Is("OUTPUT")) b--;
                 if (a == b) throw Syntax(",");
                 if (!first) Out.Append(',');
                 first = false;
@@ -533,14 +476,11 @@ static class Translator
             Out.Append(')');
         }
 
-        // CREATE TABLE name (column type constraints..., [table constraints], [trailing comma]) [ON [PRIMARY]]
+        // CREATE TABLE name (column type constraints..., [trailing comma])
         public void CreateTable()
         {
             int i = 2;
-            var name = new List<Tok>();
-            while (i < T.Count && (T[i].IsIdent || T[i].Kind == K.Dot)) name.Add(T[i++]);
-            if (name.Count == 3 && !(name[0].Val ?? name[0].Text).Equals("dbo", StringComparison.OrdinalIgnoreCase))
-                Tr.Pre.Add("CREATE SCHEMA IF NOT EXISTS " + Ident(name[0].Val ?? name[0].Text));
+            while (i < T.Count && (T[i].IsIdent || T[i].Kind == K.Dot)) i++;
             if (i >= T.Count || T[i].Kind != K.LParen) throw Syntax(i < T.Count ? T[i].Text : T[^1].Text);
             Word("CREATE TABLE");
             int at = Out.Length;
@@ -555,11 +495,6 @@ static class Translator
                 if (!first) Out.Append(',');
                 first = false;
                 var t = T[a];
-                if (t.Is("CONSTRAINT") || t.Is("PRIMARY") || t.Is("UNIQUE") || t.Is("FOREIGN") || t.Is("CHECK"))
-                {
-                    EmitDdl(a, b);
-                    continue;
-                }
                 Emit(a, a + 1);
                 string col = t.Val ?? t.Text;
                 if (col.Any(char.IsAsciiLetterUpper))
@@ -567,24 +502,9 @@ static class Translator
                 int j = a + 1;
                 if (j >= b) throw Syntax(t.Text);
                 Word(Type(ref j, false));
-                EmitDdl(j, b);
+                Emit(j, b);
             }
             Out.Append(')');
-        }
-
-        void EmitDdl(int a, int b)
-        {
-            for (int i = a; i < b; i++)
-            {
-                if (T[i].Is("CLUSTERED") || T[i].Is("NONCLUSTERED") || T[i].Is("ASC")) continue;
-                if (T[i].Is("IDENTITY"))
-                {
-                    Word("GENERATED BY DEFAULT AS IDENTITY");
-                    if (i + 1 < b && T[i + 1].Kind == K.LParen) i = Match(i + 1);
-                    continue;
-                }
-                Emit(i, i + 1);
-            }
         }
     }
 }

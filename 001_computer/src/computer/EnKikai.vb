@@ -6,8 +6,6 @@ Namespace computer
 ''' </summary>
 Public Class EnKikai
 
-    Private s_jis As System.Text.Encoding = System.Text.Encoding.GetEncoding("Shift_JIS")
-    Dim LenB As Integer
     Dim Kubun As Integer
     ' The codes behind the combo items, index for index; item 0 is blank and stands for code 0.
     Dim MakerID As New List(Of Integer)
@@ -171,16 +169,5 @@ Public Class EnKikai
     Private Sub btnEnd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEnd.Click
         Me.Close()
     End Sub
-
-    Private Function Check_moji(ByVal txt, ByVal max, ByVal ms) As Boolean
-        LenB = s_jis.GetByteCount(txt)
-        If LenB > max Then
-            MessageBox.Show(ms & "の文字数がオーバーしています。")
-            Check_moji = False
-        Else
-            Check_moji = True
-        End If
-
-    End Function
 End Class
 End Namespace

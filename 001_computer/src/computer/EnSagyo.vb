@@ -6,8 +6,6 @@ Namespace computer
 ''' </summary>
 Public Class EnSagyo
 
-    Private s_jis As System.Text.Encoding = System.Text.Encoding.GetEncoding("Shift_JIS")
-    Dim LenB As Integer
     ' The codes behind the combo items, index for index. Item 0 is blank and stands for code 0,
     ' which the left joins of the lists show as an empty cell.
     Dim PCID As New List(Of Integer)
@@ -151,16 +149,5 @@ Public Class EnSagyo
     Private Sub btnEnd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEnd.Click
         Me.Close()
     End Sub
-
-    Private Function Check_moji(ByVal txt, ByVal max, ByVal ms) As Boolean
-        LenB = s_jis.GetByteCount(txt)
-        If LenB > max Then
-            MessageBox.Show(ms & "の文字数がオーバーしています。")
-            Check_moji = False
-        Else
-            Check_moji = True
-        End If
-
-    End Function
 End Class
 End Namespace

@@ -54,6 +54,17 @@ Module Hensu
 
     End Sub
 
+    ''' <summary>Shows "ms の文字数がオーバーしています。" when txt is longer than max Shift_JIS bytes.</summary>
+    Public Function Check_moji(ByVal txt, ByVal max, ByVal ms) As Boolean
+        If System.Text.Encoding.GetEncoding("Shift_JIS").GetByteCount(txt) > max Then
+            MessageBox.Show(ms & "の文字数がオーバーしています。")
+            Check_moji = False
+        Else
+            Check_moji = True
+        End If
+
+    End Function
+
     ''' <summary>Fills a combo with column 1 of the query and ids with column 0, after a blank item.</summary>
     Public Sub MyList(ByVal cmb As ComboBox, ByVal ids As List(Of Integer), ByVal str As String)
         cmb.Items.Clear()

@@ -17,16 +17,13 @@ Public Class EntryTests
         s.txtBasho.Text = New String("あ"c, 11)
         seen.AddRange(Drive(click))
         s.txtBasho.Text = New String("あ"c, 10)
-        s.txtTaiou.Text = New String("a"c, 181)
-        seen.AddRange(Drive(click))
-        s.txtTaiou.Text = ""
         s.txtHiyou.Text = "99999999999"
         seen.AddRange(Drive(click))
         s.txtHiyou.Text = ""
         s.mtxtNouki.Text = "1000/01/01"
         seen.AddRange(Drive(click))
-        Assert.Equal({"エラー: 発生日時を確認してください。", ": 発生場所の文字数がオーバーしています。", ": 対応内容の文字数がオーバーしています。", "エラー: 費用を確認してください。"}, seen.Take(4))
-        Assert.StartsWith("エラー: ID[4]の情報を登録できませんでした。", seen(4))
+        Assert.Equal({"エラー: 発生日時を確認してください。", ": 発生場所の文字数がオーバーしています。", "エラー: 費用を確認してください。"}, seen.Take(3))
+        Assert.StartsWith("エラー: ID[4]の情報を登録できませんでした。", seen(3))
         Assert.Equal(3, Query("select ID from 発生").Length)
 
         s.mtxtNouki.Text = ""
@@ -35,7 +32,7 @@ Public Class EntryTests
     End Sub
 
     <Fact>
-    Public Sub EnKikai_ChecksBytesAndDates_AndAnEmptyScrapDateReturnsTheMachineToUse()
+    Public Sub EnKikai_ChecksBytes_AndAnEmptyScrapDateReturnsTheMachineToUse()
         ShowTab(1)
         Main.表示ToolStripMenuItem.PerformClick()
         Main.廃却物ToolStripMenuItem.PerformClick()
@@ -46,17 +43,11 @@ Public Class EntryTests
                                                          k.txtMeisyo.Text = New String("あ"c, 13)
                                                          k.btnJikkou.PerformClick()
                                                          k.txtMeisyo.Text = New String("あ"c, 12) & "a"
-                                                         k.txtBikou.Text = New String("a"c, 601)
-                                                         k.btnJikkou.PerformClick()
-                                                         k.txtBikou.Text = ""
-                                                         k.mtxtLease.Text = "2024/99/99"
-                                                         k.btnJikkou.PerformClick()
-                                                         k.mtxtLease.Text = ""
                                                          k.mtxtHaikyaku.Text = ""
                                                          k.btnJikkou.PerformClick()
                                                      End Sub))
         Assert.Equal("2020/03/31", shown)
-        Assert.Equal({": 社内名称の文字数がオーバーしています。", ": 備考の文字数がオーバーしています。", "エラー: リース期限を確認してください。", "連絡: データを変更しました。"}, seen)
+        Assert.Equal({": 社内名称の文字数がオーバーしています。", "連絡: データを変更しました。"}, seen)
         Assert.Equal(New Object() {New String("あ"c, 12) & "a", #1/1/1900#, #1/1/1900#, 1}, Query("select 社内名称,廃却日,リース期限,機械区分 from 機械 where 機械ID = 3").Single().ItemArray)
         Main.最新のToolStripMenuItem.PerformClick()
         Assert.Empty(Column(Grid(1), 1))

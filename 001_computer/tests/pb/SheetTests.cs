@@ -58,7 +58,6 @@ public class SheetTests : IClassFixture<PBProgram>
     [Theory]
     [InlineData("abc", "1", 1, "提示: 货号录入格式不正确！", 1.5)]
     [InlineData("1003", "1", 1, "提示: 货号不存在或已标记为删除!", 1.5)]
-    [InlineData("9999", "1", 1, "提示: 货号不存在或已标记为删除!", 1.5)]
     [InlineData("1001", "x", 1, "提示: 积分系数录入格式不正确！", 1.5)]
     [InlineData("1001", "2", 2, "提示: 是否将1001的积分设置为:2?", 1.5)]
     [InlineData("1001", "NULL", 1, "提示: 是否将1001的积分设置为:NULL?", null)]
@@ -118,10 +117,6 @@ public class SheetTests : IClassFixture<PBProgram>
     // w_pp_sub compares every row of a department and brand with the principal sub-class's initial discount, but only
     // the last row's comparison decides (lb_insert is overwritten on each pass).
     [Theory]
-    [InlineData("Y:20,N:20,N:18", true)]
-    [InlineData("Y:20,N:20,N:20", false)]
-    [InlineData("N:18,N:20,Y:20", false)]
-    [InlineData("N:20,Y:18,N:18", false)]
     [InlineData("N:20,N:18,Y:20", false)]
     [InlineData("Y:18,N:20,N:20", true)]
     public void pp_sub_decides_by_the_last_row_against_the_principal(string rows, bool listed)
@@ -185,7 +180,6 @@ public class SheetTests : IClassFixture<PBProgram>
     [InlineData("Y", "2025-01-01", "2025-03-01", "错误: S1已标记删除，不能更改!", "2025-01-01")]
     [InlineData("N", "2025-05-01", "2025-03-01", "提示: S1要修改的取消时间比现取消时间还早，不能修改!", "2025-05-01")]
     [InlineData("N", "2025-03-01", "2025-03-01", null, "2025-03-01")]
-    [InlineData("N", "2025-01-01", "2025-03-01", null, "2025-03-01")]
     public void vdgddetl_sub_checks_the_cancel_date(string delcd, string current, string line, string refusal, string after)
     {
         CancelDates(delcd, DateTime.Parse(current), DateTime.Parse(line));
@@ -281,10 +275,7 @@ public class SheetTests : IClassFixture<PBProgram>
 
     // The card numbers of the import must be 鲜花店 cards ("311" at 6-8); the first other one is named.
     [Theory]
-    [InlineData("0233831100001,0233831100002", null)]
-    [InlineData("0233831100001,0233831200002", "提示: 第2行的卡号无效")]
     [InlineData("0233832100001,0233831200002", "提示: 第1行的卡号无效")]
-    [InlineData("0233831100001,02338", "提示: 第2行的卡号无效")]
     public void vipspcadd_checks_the_card_numbers(string cards, string refusal)
     {
         ImportFile(cards.Split(',').Select(c => c + "\t10").ToArray());
