@@ -78,12 +78,14 @@ public class SheetTests : IClassFixture<PBProgram>
         DateTime now = DateTime.Now;
         Sql("gyfront", "INSERT INTO SUBCLS (SUBCLSNO, SUBCLSNAME, DEPTNO) VALUES ('S1', '水果', '10'), ('S2', '蔬菜', '10')");
         Sql("gyfront", "INSERT INTO SUBCLSVENREF VALUES ('S1', 'V1', 20, 20), ('S2', 'V2', 25, 22)");
-        Sql("gyfront", "INSERT INTO VDISCDETL VALUES ('B1', 'S1', '1', 18, @p0, @p1), ('B2', 'S2', '1', 22, @p2, @p3), ('B3', 'S1', '2', 19, @p4, NULL)",
-            now.AddDays(10), now.AddDays(40), now.AddDays(-30), now.AddDays(-5), now.AddDays(5));
+        Sql("gyfront", "INSERT INTO VDISCDETL VALUES ('B1', 'S1', '1', 18, @p0, @p1), ('B2', 'S2', '1', 22, @p2, @p3), ('B3', 'S1', '2', 19, @p4, NULL), ('B4', 'S2', '2', 21, @p5, NULL)",
+            now.AddDays(10), now.AddDays(40), now.AddDays(-30), now.AddDays(-5), now.AddDays(5), now.AddDays(3));
         var seen = new List<string>();
         Step look = (s, w) => { var d = Sheet<c__dw_subdisc>(s); seen.Add(d.dw_head.DataObject.Value + ":" + string.Join(",", Column(d.dw_head, d.dw_head.Columns[0].Name)) + " " + d.dw_main.DataObject.Value + ":" + string.Join(",", Column(d.dw_main, "billno"))); };
-        RunSheet("m_未生效倒扣率查询", look, Click("rb_4"), look, Click("rb_2"), look, Click("rb_3"), look, Click("rb_1"), look);
-        Assert.Equal(new[] { "dw_vdisc:S1,S1 dw_vdisc_3:B1", "dw_vdisc:S1,S1 dw_vdisc_4:B3", "dw_vdisc_2:S2 dw_vdisc_4:", "dw_vdisc_2:S2 dw_vdisc_3:B2", "dw_vdisc:S1,S1 dw_vdisc_3:B1" }, seen);
+        RunSheet("m_未生效倒扣率查询", look, Click("rb_4"), look, Click("rb_2"), look, Click("rb_3"), look, Click("rb_1"), look,
+            (s, w) => Sheet<c__dw_subdisc>(s).dw_head.UserClick(3, "subclsvenref_subclsno"), look);
+        Assert.Equal(new[] { "dw_vdisc:S1,S1,S2 dw_vdisc_3:B1", "dw_vdisc:S1,S1,S2 dw_vdisc_4:B3", "dw_vdisc_2:S2 dw_vdisc_4:B4", "dw_vdisc_2:S2 dw_vdisc_3:B2",
+            "dw_vdisc:S1,S1,S2 dw_vdisc_3:B1", "dw_vdisc:S1,S1,S2 dw_vdisc_3:B2" }, seen);
     }
 
     // ---- P6 查询次分类初始扣率是否一致 ----
