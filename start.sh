@@ -17,7 +17,7 @@ root=$PWD
 export SQLSERVER_STUB_START="$root/stubs/sqlserver/start.sh"
 bash stubs/sqlserver/start.sh
 mkdir -p work
-build() { dotnet build "$1" -nologo -v q -clp:ErrorsOnly; }
+build() { local out; out=$(dotnet build "$1" -nologo -v q 2>&1) || { echo "$out" >&2; return 1; }; }
 display() {
   if [ -z "${DISPLAY:-}" ]; then
     export DISPLAY=:99

@@ -6,12 +6,11 @@ cd "$(dirname "$0")"
 bash stubs/sqlserver/start.sh || exit 1
 
 passed=0 failed=0
+build() { local out; out=$(dotnet build "$1" -nologo -v q 2>&1) || { echo "$out"; echo "BUILD FAILED: $1"; return 1; }; }
 # The PowerBuilder program's console host has no tests of its own: it must build.
-dotnet build stubs/pbhost/pbhost.csproj -nologo -v q -clp:ErrorsOnly || { echo "BUILD FAILED: stubs/pbhost"; failed=1; }
+build stubs/pbhost/pbhost.csproj || failed=1
 for proj in 002_part/tests/part.Tests.vbproj 001_computer/tests/notes/computer.Tests.vbproj 001_computer/tests/pb/PBWebApp.Tests.csproj; do
-  if ! dotnet build "$proj" -nologo -v q -clp:ErrorsOnly; then
-    echo "BUILD FAILED: $proj"; failed=$((failed + 1)); continue
-  fi
+  build "$proj" || { failed=$((failed + 1)); continue; }
   runner=$(ls -d ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48)
   dir=$(dirname "$proj")/bin/Debug/net48
   name=$(basename "$proj" | sed -E 's/\.(vb|cs)proj$//')
