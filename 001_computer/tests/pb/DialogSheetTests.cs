@@ -124,6 +124,8 @@ public class DialogSheetTests : IClassFixture<PBProgram>
     [Fact]
     public void main_previews_pages_zooms_and_prints_the_demo_database()
     {
+        for (int n = 1; n <= 120; n++)
+            Sql("demo", "INSERT INTO employee VALUES (@p0, @p1, @p2, @p3, @p4)", n, "Employee " + n, 100 + n % 5 * 100, 2000 + n * 37.5m, new DateTime(1990, 1, 1).AddDays(n * 61));
         var seen = new List<string>();
         Step page = (s, w) => seen.Add(((PBEditMask)PBSession.Find(s.ActiveWindow, "em_page")).Text.Value);
         var host = program.Run(LogIn().Append((s, w) => Web.Open<c__w_main>(ref App.w_main)).Concat(new Step[]
