@@ -95,15 +95,12 @@ public partial class c__w_pp_sub : c__w_basewin_base2
                     ls_ppv = new PBString("N");
                 }
             }
+            lb_insert = new PBBoolean(false);
             for (li_filter_row = new PBInt(1); li_filter_row <= (PBInt)dw_head.RowCount(); li_filter_row += (PBInt)(short)1)
             {
                 if ((PBDouble)dw_head.GetItemDecimal(li_filter_row, new PBString("subclsvenref_initdiscount")) != ldc_dis)
                 {
                     lb_insert = new PBBoolean(true);
-                }
-                else
-                {
-                    lb_insert = new PBBoolean(false);
                 }
             }
             if (lb_insert == new PBBoolean(true))

@@ -15,7 +15,8 @@
 //         ... retrieve="SELECT ... :arg ..." arguments=(("arg", string|number|date|datetime|stringlist|numberlist) ...)
 //         sort="col A, col2 D" filter="expr")
 //       The SELECT's columns fill the table's columns in order. Its retrieval arguments are written :name and
-//       become parameters; a list argument (an array) becomes a parameter list, as in IN (:arr). A column's
+//       become parameters; a list argument (an array) becomes a parameter list, as in IN (:arr). Those that a
+//       Retrieve leaves out are asked of the host (IPBHost.RetrieveArgument: the Retrieve prompt). A column's
 //       dbname defaults to the select item at its position when that is a plain table.column.
 //   group(level=1 by=("col" ...))  groups, for "for group n" aggregates (rows of a group are adjacent rows
 //                               with equal by-values, as after a sort)
@@ -435,12 +436,14 @@ namespace Sybase.PowerBuilder.Web
         public PBInt SetTransObject(PBTransaction t) { Transaction = t; return 1; }
 
         /// <summary>Replaces the rows with those of the SELECT, the arguments bound to its :names (arrays as lists);
-        /// then the filter and sort apply and row 1 gets the focus. Returns the rows, -1 on an error (dberror).</summary>
+        /// the arguments the call leaves out are asked of the user (the Retrieve prompt, through the host).
+        /// Then the filter and sort apply and row 1 gets the focus. Returns the rows, -1 on an error (dberror).</summary>
         public PBLong Retrieve(params PBAny[] args)
         {
             var t = Transaction;
             string sql = GetSQLSelect().Value;
             if (t == null || t.Connection == null) return DbError(-1, "Transaction not connected", sql);
+            var values = Arguments.Select((a, n) => n < args.Length ? args[n].Value : Prompted(a.name, a.type)).ToList();
             var cmd = new SqlCommand { Connection = t.Connection, Transaction = t.Tx };
             var text = new StringBuilder();
             char q = '\0';
@@ -455,8 +458,8 @@ namespace Sybase.PowerBuilder.Web
                     int n = Arguments.FindIndex(a => a.name.Equals(m.Value, StringComparison.OrdinalIgnoreCase));
                     if (n >= 0)
                     {
-                        object v = n < args.Length ? args[n].Value : null;
-                        var list = PBValues.Unwrap(v) is PBArray arr ? arr.Cast<object>().Select(PBValues.Unwrap).ToList() : null;
+                        object v = values[n];
+                        var list = PBValues.Unwrap(v) is PBArray arr ? arr.Cast<object>().Select(PBValues.Unwrap).ToList() : v as List<object>;
                         var names = new List<string>();
                         foreach (var x in list ?? new List<object> { PBValues.Unwrap(v) })
                         {
@@ -489,6 +492,15 @@ namespace Sybase.PowerBuilder.Web
             if (props.ContainsKey("datawindow.table.sort")) Sort();
             if (Primary.Count > 0) { currentRow = 1; Raise("rowfocuschanged", new PBLong(1)); }
             return Primary.Count;
+        }
+        /// <summary>The user's answer for a retrieval argument, of the argument's type (a list: its values).</summary>
+        static object Prompted(string name, string type)
+        {
+            string text = PBSessionBase.Host.RetrieveArgument(name, type);
+            if (text == null) return null;
+            bool list = type.EndsWith("list", StringComparison.OrdinalIgnoreCase);
+            var t = DWColumn.TypeOf(list ? type.Substring(0, type.Length - 4) : type);
+            return list ? text.Split(',').Select(x => PBValues.FromObject(x.Trim(), t).Value).ToList() : PBValues.FromObject(text, t).Value;
         }
         PBLong DbError(int code, string text, string sql)
         {

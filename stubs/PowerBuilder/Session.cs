@@ -43,6 +43,9 @@ namespace Sybase.PowerBuilder.Web
     {
         int MessageBox(string title, string text, PBIcon icon, PBButton buttons, int defaultButton);
         int GetFileName(bool save, string title, ref string path, ref string file, string ext, string filter, string dir);
+        /// <summary>The Retrieve prompt: the value of a retrieval argument that a Retrieve leaves out (a list's
+        /// values separated by commas); null for none.</summary>
+        string RetrieveArgument(string name, string type);
         void RunModal(PBWindow window);
         void Print(string document, string text);
         bool PrintSetup();
@@ -57,6 +60,7 @@ namespace Sybase.PowerBuilder.Web
             return defaultButton;
         }
         public int GetFileName(bool save, string title, ref string path, ref string file, string ext, string filter, string dir) => 0;
+        public string RetrieveArgument(string name, string type) => null;
         public void RunModal(PBWindow window) { }
         public void Print(string document, string text) { }
         public bool PrintSetup() => false;

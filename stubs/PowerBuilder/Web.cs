@@ -28,16 +28,19 @@ namespace Sybase.PowerBuilder.Web
             m.DoubleParm = str ? PBDouble.DefaultValue : (PBDouble)PBValues.ToDouble(v);
         }) ? 1 : -1;
 
-        static PBInt FileName(bool save, PBString title, ref PBString path, ref PBString file, PBString ext, PBString filter, PBString dir)
+        /// <summary>As Windows' file dialog: once a file is chosen, its folder becomes the current directory,
+        /// unless the flags hold 8 (OFN_NOCHANGEDIR).</summary>
+        static PBInt FileName(bool save, PBString title, ref PBString path, ref PBString file, PBString ext, PBString filter, PBString dir, long flags = 0)
         {
             string p = path.Value ?? "", f = file.Value ?? "";
             int r = PBSessionBase.Host.GetFileName(save, title.Value, ref p, ref f, ext.Value, filter.Value, dir.Value);
             if (r == 1) { path = p; file = f; }
+            if (r == 1 && (flags & 8) == 0) Environment.CurrentDirectory = System.IO.Path.GetDirectoryName(System.IO.Path.GetFullPath(p));
             return r;
         }
         public static PBInt GetFileSaveName(PBString title, ref PBString path, ref PBString file, PBString ext, PBString filter) => FileName(true, title, ref path, ref file, ext, filter, "");
-        public static PBInt GetFileSaveName(PBString title, ref PBString path, ref PBString file, PBString ext, PBString filter, PBString dir, PBLong flags) => FileName(true, title, ref path, ref file, ext, filter, dir);
-        public static PBInt GetFileSaveName(PBString title, ref PBString path, ref PBString file, PBString ext, PBString filter, PBString dir, PBULong flags) => FileName(true, title, ref path, ref file, ext, filter, dir);
+        public static PBInt GetFileSaveName(PBString title, ref PBString path, ref PBString file, PBString ext, PBString filter, PBString dir, PBLong flags) => FileName(true, title, ref path, ref file, ext, filter, dir, flags.Value);
+        public static PBInt GetFileSaveName(PBString title, ref PBString path, ref PBString file, PBString ext, PBString filter, PBString dir, PBULong flags) => FileName(true, title, ref path, ref file, ext, filter, dir, flags.Value);
         public static PBInt GetFileOpenName(PBString title, ref PBString path, ref PBString file, PBString ext, PBString filter) => FileName(false, title, ref path, ref file, ext, filter, "");
 
         /// <summary>Runs the posted events.</summary>

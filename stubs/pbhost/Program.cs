@@ -12,7 +12,8 @@
 //   show                everything again, all rows and the menus   quit
 // NAME is a control's name (sle_1) in the active window, else in the other open windows.
 // Dialogs read their answer the same way (quit ends there too): "answer N" (or N; empty = the default) for a message box, "file PATH"
-// or "cancel" for a file dialog, "ok" or "cancel" for the printer setup, "to ADDR[,ADDR]" for mail addresses.
+// or "cancel" for a file dialog, "ok" or "cancel" for the printer setup, "to ADDR[,ADDR]" for mail addresses, "arg VALUE"
+// (or VALUE; empty = none; a list's values separated by commas) for each retrieval argument that a Retrieve leaves out.
 // Printing and sent mail become text files in the folder of the setting "outbox" (pbhost.exe.config).
 using System;
 using System.Collections.Generic;
@@ -191,6 +192,12 @@ class Host : IPBHost
         path = Path.GetFullPath(Regex.Replace(line, @"^file\s+", ""));
         file = Path.GetFileName(path);
         return 1;
+    }
+    public string RetrieveArgument(string name, string type)
+    {
+        Out.WriteLine($"[Retrieve argument] {name} ({type})");
+        string line = Ask("arg VALUE");
+        return string.IsNullOrEmpty(line) ? null : Regex.Replace(line, @"^arg\s+", "");
     }
     public bool PrintSetup()
     {

@@ -48,7 +48,9 @@ public sealed class PBProgram : IDisposable
         mend?.Invoke(PBSQL.ConnectionStrings);
         var host = new ScriptedHost(steps);
         PBSessionBase.Host = host;
-        new PBWebApp._Default().Run();
+        string folder = Environment.CurrentDirectory;   // a file dialog makes the chosen file's folder current
+        try { new PBWebApp._Default().Run(); }
+        finally { Environment.CurrentDirectory = folder; }
         return host;
     }
 
@@ -91,12 +93,13 @@ public sealed class PBProgram : IDisposable
 
 /// <summary>The user of a test: RunModal plays the steps, one at a time, while the window is open; when none is left
 /// it gives up (the run ends). Message boxes get the Answers (else their default), file dialogs the Files (null:
-/// cancel); what was shown, printed and mailed is written down.</summary>
+/// cancel), the Retrieve prompt the Arguments (by "name type"; else none); what was shown, printed and mailed is written down.</summary>
 public sealed class ScriptedHost : IPBHost
 {
     public readonly Queue<Step> Steps;
     public readonly Queue<int> Answers = new Queue<int>();
     public readonly Queue<string> Files = new Queue<string>();
+    public readonly Dictionary<string, string> Arguments = new Dictionary<string, string>();
     public readonly List<string> Shown = new List<string>(), Printed = new List<string>(), Mailed = new List<string>();
     /// <summary>The classes of the open windows (c__ left off) when the steps ran out; null if they never did.</summary>
     public List<string> OpenAtEnd;
@@ -123,6 +126,7 @@ public sealed class ScriptedHost : IPBHost
         path = f; file = Path.GetFileName(f);
         return 1;
     }
+    public string RetrieveArgument(string name, string type) => Arguments.TryGetValue(name + " " + type, out var v) ? v : null;
     public void Print(string document, string text) => Printed.Add(document + "\n" + text);
     public bool PrintSetup() => true;
     public PBMailReturnCode Mail(string action, PBMailMessage message)

@@ -116,17 +116,15 @@ public class SheetTests : IClassFixture<PBProgram>
         Assert.DoesNotContain("C1", xml);
     }
 
-    // w_pp_sub compares every row of a department and brand with the principal sub-class's initial discount, but only
-    // the last row's comparison decides (lb_insert is overwritten on each pass).
-    [Theory]
-    [InlineData("N:20,N:18,Y:20", false)]
-    [InlineData("Y:18,N:20,N:20", true)]
-    public void pp_sub_decides_by_the_last_row_against_the_principal(string rows, bool listed)
+    // A department and brand is listed when any of its rows differs from the principal sub-class's initial discount,
+    // not only its last row.
+    [Fact]
+    public void pp_sub_lists_a_brand_whose_middle_row_differs()
     {
-        SubclassesOfBrand("10", "B1", rows.Split(',').Select((r, i) => ("A" + i, r.Split(':')[0], decimal.Parse(r.Split(':')[1]))).ToArray());
-        long count = -1;
-        RunSheet("m_查询次分类初始扣率是否一致", (s, w) => count = (long)Sheet<c__w_pp_sub>(s).dw_main.RowCount());
-        Assert.Equal(listed ? 3 : 0, count);
+        SubclassesOfBrand("10", "B1", ("S006", "Y", 90), ("S007", "N", 88), ("S008", "N", 90));
+        List<string> listed = null;
+        RunSheet("m_查询次分类初始扣率是否一致", (s, w) => listed = Column(Sheet<c__w_pp_sub>(s).dw_main, "subcls_subclsno"));
+        Assert.Equal(new[] { "S006", "S007", "S008" }, listed);
     }
 
     // ---- P7 次分类有效期报警 ----
@@ -207,7 +205,7 @@ public class SheetTests : IClassFixture<PBProgram>
             ("0233831100003", "M", "13900000001", "001", 150), ("0233831100004", "M", "0571888", "001", 200),
             ("0233831100005", "M", "12000000000", "001", 200), ("0233831100006", "M", "13900000006", "001", 50), ("0233831100007", "W", "13900000007", "005", 500));
         Members("lgback", ("0233831200001", "W", "13800000001", "002", 300));
-        string file = "tabtest" + Guid.NewGuid().ToString("N") + ".xls";
+        string file = Path.Combine(Path.GetTempPath(), "tabtest" + Guid.NewGuid().ToString("N") + ".xls");
         List<string> drawn = null;
         var host = RunSheet("m_会员号码提取", Type("sle_1", "001,002"), Type("sle_2", "100"), Type("ddlb_1", "全部"), Click("rb_3"),
             Date("dp_1", new DateTime(2009, 6, 1)), Date("dp_2", new DateTime(2009, 6, 30)), Click("cb_1"),
@@ -252,6 +250,27 @@ public class SheetTests : IClassFixture<PBProgram>
         Assert.Equal(new[] { "0233831100001 001\t1300\t1\t1\t100", "0233831100001 002\t300\t0\t0\t0", "0233831100002 001\t2500\t1\t2\t200" }, printed.Skip(2));
     }
 
+    // 查询 retrieves with no arguments: the user is asked for each one of the DataObject, and the conditions apply too.
+    [Fact]
+    public void single_vipcardno_query_asks_for_the_retrieval_arguments()
+    {
+        Sql("gyfront", "INSERT INTO VIPCARD VALUES ('0233831100001', '王', 'M', NULL), ('0233831100002', '李', 'W', NULL)");
+        Sql("gyfront", "INSERT INTO VIPCONSHIST VALUES ('0233831100001', 20090601, '001', 600), ('0233831100002', 20090602, '002', 700), " +
+            "('0233831100002', 20090603, '001', 800), ('0233831100001', 20090701, '001', 300), ('0233831100001', 20090604, '002', 500), ('0233831100001', 20090605, '003', 900)");
+        List<string> depts = null;
+        RunSheet("m_会员单柜累计送分", (s, w) =>
+        {
+            Host.Arguments["al_begin number"] = "20090601"; Host.Arguments["al_end number"] = "20090630"; Host.Arguments["as_dept stringlist"] = "001,003";
+        }, Menu("m_query"), (s, w) =>
+        {
+            var q = Assert.IsType<works.c__uw_query>(s.ActiveWindow);
+            q.dw_seek.UserEdit(1, "colname", "vipcard_vipname");
+            q.dw_seek.UserEdit(1, "fieldvalue", "王");
+            s.Click(q.cb_ok);
+        }, (s, w) => depts = Column(Sheet<c__w_single_vipcardno>(s).dw_main, "vipconshist_deptno"));
+        Assert.Equal(new[] { "001", "003" }, depts);
+    }
+
     // ---- P11 w_vipspcadd (opened by nothing: its own open) ----
     static Step OpenVipspcadd => (s, w) => Web.Open<computer.c__w_vipspcadd>(ref App.w_vipspcadd);
     static void ImportFile(params string[] lines) => File.WriteAllLines("c:\\aa.txt", lines, Sybase.PowerBuilder.PBSystemFunctions.Ansi);
@@ -292,11 +311,11 @@ public class SheetTests : IClassFixture<PBProgram>
     {
         Sql("gyback", "INSERT INTO VIPCARD VALUES ('0233831100001', '王', 'M', NULL), ('0233831100002', '李', 'W', NULL), ('0233831100003', '赵', 'W', NULL)");
         Sql("gyback", "INSERT INTO VIPSCORE VALUES ('0233831100001', 20080105, 10), ('0233831100001', 20081231, 5.5), ('0233831100001', 20090101, 100), ('0233831100002', 20080601, 7), ('0233831100003', 20070601, 9)");
-        string file = "wtest" + Guid.NewGuid().ToString("N") + ".xls";
+        string file = Path.Combine(Path.GetTempPath(), "wtest" + Guid.NewGuid().ToString("N") + ".xls");
         List<string> scores = null;
         program.Run(LogIn().Concat(new Step[] { (s, w) => Web.Open<c__w_test>(ref App.w_test), Click("cb_1"),
             (s, w) => { var d = App.w_test.dw_1; scores = Enumerable.Range(1, (int)d.RowCount()).Select(r => d.GetItemString(r, "vipcard_vipcardno").Value + "=" + d.GetItemNumber(r, "xhscore").Value).ToList(); },
-            SaveTo(Path.Combine(Path.GetTempPath(), file)), Click("cb_2") }));
+            SaveTo(file), Click("cb_2") }));
         Assert.Equal(new[] { "0233831100001=15.5", "0233831100002=7" }, scores);
         string xml = File.ReadAllText(file);
         File.Delete(file);
