@@ -4,7 +4,8 @@
 #   ./start.sh notes   the computer notes 管理者のノート (001_computer, main form kihon)
 #   ./start.sh pb      the computer department system 电脑部应用系统 (PowerBuilder program, console host)
 # The setup and the computer notes share the working folder ./work (computerDB.xml). The window shows
-# on $DISPLAY; without one, an Xvfb is started on :99 (take a look with `DISPLAY=:99 import -window root x.png`).
+# on $DISPLAY; without one, an Xvfb is started on :99 (take a look with `DISPLAY=:99 import -window root x.png`);
+# fonts.conf draws the fonts their forms name (MS UI Gothic, ＭＳ ゴシック) with the IPA Gothic fonts.
 # pb creates its databases gyfront, gyback, lgfront, lgback, demo on first start (stubs/pbhost/db.sh) and
 # reads the user's actions from the terminal (syntax at the top of stubs/pbhost/Program.cs).
 set -e
@@ -19,6 +20,7 @@ bash stubs/sqlserver/start.sh
 mkdir -p work
 build() { local out; out=$(dotnet build "$1" -nologo -v q 2>&1) || { echo "$out" >&2; return 1; }; }
 display() {
+  export FONTCONFIG_FILE="$root/fonts.conf"   # the forms' Japanese fonts, drawn with the IPA Gothic fonts
   if [ -z "${DISPLAY:-}" ]; then
     export DISPLAY=:99
     if [ ! -S /tmp/.X11-unix/X99 ]; then

@@ -90,8 +90,8 @@ Public Class KikaiKensaku
     End Sub
 
     Private Sub btnEnd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEnd.Click
-        Dispose()
         Close()
+        Dispose()
     End Sub
 
     Private Sub dgvKikaiKensaku_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgvKikaiKensaku.DoubleClick

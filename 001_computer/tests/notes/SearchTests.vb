@@ -46,7 +46,7 @@ Public Class SearchTests
                                                    k.btnKensaku.PerformClick()
                                                    found = Column(k.dgvKikaiKensaku, 1)
                                                    DoubleClick(k.dgvKikaiKensaku, 1)
-                                                   k.Close()
+                                                   k.btnEnd.PerformClick()
                                                End Sub),
               [Step](Of computer.EnKikai)(Sub(f)
                                               shown.AddRange({f.lblDai.Text, f.lblBun.Text, f.btnJikkou.Text, f.txtMeisyo.Text, f.txtLease.Text, f.mtxtLease.Text, CStr(f.cmbTantou.SelectedItem)})
@@ -54,6 +54,8 @@ Public Class SearchTests
                                           End Sub))
         Assert.Equal({"PC-01", "PR-01"}, found)
         Assert.Equal({"プリンタ情報", "機械情報を変更してください。", "変更", "PR-01", "リース社", "2026/03/31", "佐藤花子"}, shown)
+        ' 閉じる gives kihon back: its menu takes clicks again.
+        Assert.True(Main.表示ToolStripMenuItem.Enabled)
     End Sub
 
     <Fact>
@@ -87,6 +89,8 @@ Public Class SearchTests
         ShowTab(1)
         Main.新規作成ToolStripMenuItem.PerformClick()
         Dim k As computer.EnKikai = Open(Of computer.EnKikai)()
+        ' 閉じる gives EnKikai back: its search button works again below.
+        Drive(Sub() k.btnTantoKensaku.PerformClick(), [Step](Of computer.UserKensaku)(Sub(u) u.btnEnd.PerformClick()))
         For Each pair In {Tuple.Create(s.btnRenrakuKensaku, s.cmbRenraku), Tuple.Create(k.btnTantoKensaku, k.cmbTantou)}
             Drive(Sub() pair.Item1.PerformClick(), [Step](Of computer.UserKensaku)(Sub(u)
                                                                                     u.txtSimei.Text = "佐藤"
