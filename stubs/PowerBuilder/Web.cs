@@ -34,8 +34,11 @@ namespace Sybase.PowerBuilder.Web
         {
             string p = path.Value ?? "", f = file.Value ?? "";
             int r = PBSessionBase.Host.GetFileName(save, title.Value, ref p, ref f, ext.Value, filter.Value, dir.Value);
-            if (r == 1) { path = p; file = f; }
-            if (r == 1 && (flags & 8) == 0) Environment.CurrentDirectory = System.IO.Path.GetDirectoryName(System.IO.Path.GetFullPath(p));
+            if (r == 1)
+            {
+                path = p; file = f;
+                if ((flags & 8) == 0) Environment.CurrentDirectory = System.IO.Path.GetDirectoryName(System.IO.Path.GetFullPath(p));
+            }
             return r;
         }
         public static PBInt GetFileSaveName(PBString title, ref PBString path, ref PBString file, PBString ext, PBString filter) => FileName(true, title, ref path, ref file, ext, filter, "");
