@@ -3,6 +3,11 @@
 # Needs a display (a real one or Xvfb: xvfb-run -a ./test.sh), Mono and the PostgreSQL 15 binaries.
 set -u
 cd "$(dirname "$0")"
+# The tests get a SQL Server stand-in store of their own; the programs' one (start.sh) is stopped first,
+# as both listen on the same ports, and this one is stopped at the end.
+env -u SQLSERVER_STUB_DATA bash stubs/sqlserver/stop.sh
+export SQLSERVER_STUB_DATA=/var/tmp/sqlserver-stub-tests
+trap 'bash stubs/sqlserver/stop.sh' EXIT
 bash stubs/sqlserver/start.sh || exit 1
 
 passed=0 failed=0
