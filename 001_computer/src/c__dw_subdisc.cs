@@ -104,7 +104,7 @@ public partial class c__dw_subdisc : c__w_basewin_base2
 		this.gb_2.X = li_Offset;
 		this.gb_2.Y = this.gb_1.Y + this.gb_1.Height + li_Offset + 8;
 		this.gb_2.Width = this.st_title.Width;
-		this.gb_2.Height = this.WorkSpaceHeight() - this.dw_main.Y - li_Offset;
+		this.gb_2.Height = this.WorkSpaceHeight() - this.gb_2.Y - li_Offset;
 		this.rb_3.X = this.gb_2.X + li_Offset * 2;
 		this.rb_3.Y = this.gb_2.Y + li_Offset * 5;
 		this.rb_4.X = this.rb_3.X + this.rb_1.Width + li_Offset;

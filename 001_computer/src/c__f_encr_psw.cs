@@ -22,7 +22,7 @@ public  class c__f_encr_psw : PBFunction_Object
         else
             sp.InputVars = new IPBValue[] { psw };
         PBSQL.Execute( PBSession.CurrentSession.rtthis, sp );
-        while ( c__computer.GetCurrentApplication().front.SQLCode == (PBLong)100 )
+        while ( c__computer.GetCurrentApplication().front.SQLCode == (PBLong)0 )
         {
             l_values = new IPBValue[] { l_return };
             PBSQL.Fetch( PBSession.CurrentSession.rtthis, sp, new DBStatement( new DBOutputVarInfo[] { new DBOutputVarInfo( false ) }, DBFetchDirection.Next ), new PBDataType[] { PBDataType.String }, l_values );

@@ -71,6 +71,7 @@ public partial class c__w_pp_sub : c__w_basewin_base2
         PBBoolean lb_insert = new PBBoolean(false);
         base.ue_refresh();
         dw_head.Retrieve();
+        dw_main.Reset();
         lds_supplier_ref = (Sybase.PowerBuilder.Web.PBDataStore)CreateInstance(typeof(Sybase.PowerBuilder.Web.PBDataStore));
         lds_supplier_ref.DataObject = new PBString("dw_pp_sub_1");
         lds_supplier_ref.SetTransObject(global::c__computer.GetCurrentApplication().front);
@@ -82,6 +83,7 @@ public partial class c__w_pp_sub : c__w_basewin_base2
             ls_filter = new PBString("subcls_deptno ='") + ls_menu_id + new PBString("' and  hqcflppda_brd_id ='") + ls_brd_idlist + new PBString("'");
             dw_head.SetFilter(ls_filter);
             dw_head.Filter();
+            ldc_dis = PBDouble.NullValue;
             for (li_filter_row = new PBInt(1); li_filter_row <= (PBInt)dw_head.RowCount(); li_filter_row += (PBInt)(short)1)
             {
                 if (dw_head.GetItemString(li_filter_row, new PBString("subcls_pflag")) == new PBString("Y"))
@@ -111,6 +113,7 @@ public partial class c__w_pp_sub : c__w_basewin_base2
             dw_head.Filter();
 
         }
+        PBSession.CurrentSession.DestroyObject(lds_supplier_ref);
     }
 
     [PBEvent("ue_saveas")]

@@ -547,6 +547,7 @@ public partial class c__w_tabtest : PBWindow {
 			rownum = ((c__w_tabtest)this.Parent).dw_hm.RowCount();
 			if(rownum.LT( ll_get )){
 				Sybase.PowerBuilder.Web.PBSystemFunctions.MessageBox(new PBString("提示"), new PBString("抽取的号码数小于要导出的号码数！"));
+				this.Enabled = new PBBoolean(true);
 				return new PBLong(0);
 			}
 			((c__w_tabtest)this.Parent).dw_exp.SetTransObject(((c__computer)c__computer.GetCurrentApplication()).sqlca);
@@ -580,8 +581,7 @@ public partial class c__w_tabtest : PBWindow {
 			li_rtn = Sybase.PowerBuilder.Web.PBSystemFunctions.GetFileSaveName(new PBString("保存文件"),ref pathname,ref filename,new PBString("XLS"),new PBString("All Files (*.xls),*.xls"),new PBString("d:\\"),new PBLong(32770));
 
 			if(li_rtn==new PBInt(1)){
-				((c__w_tabtest)this.Parent).dw_exp.SaveAs(filename,new PBSaveAsTypeValue(PBSaveAsType.Excel),new PBBoolean(false));
-				((c__w_tabtest)this.Parent).dw_exp.SaveAs();
+				((c__w_tabtest)this.Parent).dw_exp.SaveAs(pathname,new PBSaveAsTypeValue(PBSaveAsType.Excel),new PBBoolean(false));
 			}
 			((c__w_tabtest)this.Parent).st_mess.Text = new PBString("");
 			((c__w_tabtest)this.Parent).hpb_1.Visible = new PBBoolean(false);
@@ -1307,7 +1307,7 @@ public partial class c__w_tabtest : PBWindow {
 				((c__w_tabtest)this.Parent).hpb_1.MinPosition=(PBUInt)new PBInt(0);
 				((c__w_tabtest)this.Parent).hpb_1.Position=(PBUInt)new PBInt(0);
 				((c__w_tabtest)this.Parent).hpb_1.SetStep = new PBInt(1);
-				for(ll_count = new PBInt(1);ll_count.LE(((c__w_tabtest)this.Parent).dw_hm.RowCount());ll_count+=1){
+				for(ll_count = new PBInt(1);ll_count.LT(((c__w_tabtest)this.Parent).dw_hm.RowCount());ll_count+=1){
 					Sybase.PowerBuilder.Web.PBSystemFunctions.Yield();
 					((c__w_tabtest)this.Parent).hpb_1.MaxPosition=(PBUInt)((c__w_tabtest)this.Parent).dw_hm.RowCount();
 					((c__w_tabtest)this.Parent).hpb_1.Position=(PBUInt)ll_count;

@@ -98,6 +98,11 @@ public partial class c__w_vdgddetl_sub : c__w_basewin_base
                 selectInto,
                 new PBDataType[] { PBDataType.DateTime, PBDataType.String, PBDataType.String },
                 c__computer.GetCurrentApplication().front);
+            if ((bool)(c__computer.GetCurrentApplication().front.SQLCode != new PBLong(0)))
+            {
+                Sybase.PowerBuilder.Web.PBSystemFunctions.MessageBox(new PBString("错误"), subclsNo + new PBString("查询失败，不能更改!") + c__computer.GetCurrentApplication().front.SQLErrText);
+                continue;
+            }
             currentCancelDate = (PBDateTime)selectInto[0];
             inUse = (PBString)selectInto[1];
             delCd = (PBString)selectInto[2];

@@ -156,12 +156,16 @@ namespace computer
                     else
                     {
                         Sybase.PowerBuilder.DB.PBSQL.Update(((PBSessionBase)Sybase.PowerBuilder.Web.PBSession.CurrentSession).rtthis,new Sybase.PowerBuilder.DB.DBStatement(new string[]{"update SPCVIPSCORE    SET NORSCORE = NORSCORE + ","    WHERE (SPCVIPSCORE.VIPCARDNO = ",")   AND (SPCVIPSCORE.VIPSETNO ='03')   AND (SPCVIPSCORE.WORKDATE = ",")   "},new IPBValue[]{ld_score,ls_msg,ll_CurDate}),new IPBValue[]{ld_score,ls_msg,ll_CurDate},c__computer.GetCurrentApplication().front);
-                        if ((bool)(c__computer.GetCurrentApplication().front.SQLCode!=(PBLong)0))
-                        {
-                            break;
-                        }
+                    }
+                    if ((bool)(c__computer.GetCurrentApplication().front.SQLCode!=(PBLong)0))
+                    {
+                        break;
                     }
                     Sybase.PowerBuilder.DB.PBSQL.Insert(((PBSessionBase)Sybase.PowerBuilder.Web.PBSession.CurrentSession).rtthis,new Sybase.PowerBuilder.DB.DBStatement(new string[]{"insert INTO VIPSPCLOG    (VIPCARDNO,   WORKDATE,   ADDSCORE,   REASONNAME,   OPRTNAME,   OPRTDATE)   VALUES (   ",",   ",",   ",",   ",",   ",",   getdate ())   "},new IPBValue[]{ls_msg,ll_CurDate,ld_score,((c__w_vipspcadd)Parent).sle_1.Text,((c__w_vipspcadd)Parent).sle_2.Text}),new IPBValue[]{ls_msg,ll_CurDate,ld_score,((c__w_vipspcadd)Parent).sle_1.Text,((c__w_vipspcadd)Parent).sle_2.Text},c__computer.GetCurrentApplication().front);
+                    if ((bool)(c__computer.GetCurrentApplication().front.SQLCode!=(PBLong)0))
+                    {
+                        break;
+                    }
                     Sybase.PowerBuilder.DB.PBSQL.Update(((PBSessionBase)Sybase.PowerBuilder.Web.PBSession.CurrentSession).rtthis,new Sybase.PowerBuilder.DB.DBStatement(new string[]{"update NORMVIPSCORE    SET SCORE = SCORE + ","    WHERE NORMVIPSCORE.VIPCARDNO = ","    "},new IPBValue[]{ld_score,ls_msg}),new IPBValue[]{ld_score,ls_msg},c__computer.GetCurrentApplication().front);
                     if ((bool)(c__computer.GetCurrentApplication().front.SQLCode==(PBLong)0))
                     {
@@ -169,8 +173,14 @@ namespace computer
                     }
                     else
                     {
-                        Sybase.PowerBuilder.DB.PBSQL.Rollback(((PBSessionBase)Sybase.PowerBuilder.Web.PBSession.CurrentSession).rtthis,c__computer.GetCurrentApplication().front);
+                        break;
                     }
+                }
+                if ((bool)(li <= (PBInt)((c__w_vipspcadd)Parent).dw_1.RowCount()))
+                {
+                    Sybase.PowerBuilder.Web.PBSystemFunctions.MessageBox((PBString)"错误",(PBString)"第"+Sybase.PowerBuilder.PBSystemFunctions.String((PBAny)li)+(PBString)"行加分失败:"+c__computer.GetCurrentApplication().front.SQLErrText,new PBIconValue(PBIcon.StopSign));
+                    Sybase.PowerBuilder.DB.PBSQL.Rollback(((PBSessionBase)Sybase.PowerBuilder.Web.PBSession.CurrentSession).rtthis,c__computer.GetCurrentApplication().front);
+                    return (PBLong)(0);
                 }
                 Sybase.PowerBuilder.Web.PBSystemFunctions.MessageBox((PBString)"提示",(PBString)"加分完成!");
                 Sybase.PowerBuilder.Web.PBSystemFunctions.FileDelete((PBString)"c:\\aa.txt");

@@ -88,6 +88,15 @@ public class SheetTests : IClassFixture<PBProgram>
             "dw_vdisc:S1,S1,S2 dw_vdisc_3:B1", "dw_vdisc:S1,S1,S2 dw_vdisc_3:B2" }, seen);
     }
 
+    // The lower group box ends inside the window when it opens.
+    [Fact]
+    public void subdisc_fits_the_lower_box_into_the_window()
+    {
+        c__dw_subdisc d = null;
+        RunSheet("m_未生效倒扣率查询", (s, w) => d = Sheet<c__dw_subdisc>(s));
+        Assert.InRange(d.gb_2.Y.Value + d.gb_2.Height.Value, d.gb_2.Y.Value, d.WorkSpaceHeight().Value);
+    }
+
     // ---- P6 查询次分类初始扣率是否一致 ----
     static void SubclassesOfBrand(string dept, string brand, params (string no, string pflag, decimal init)[] subs)
     {
@@ -125,6 +134,18 @@ public class SheetTests : IClassFixture<PBProgram>
         List<string> listed = null;
         RunSheet("m_查询次分类初始扣率是否一致", (s, w) => listed = Column(Sheet<c__w_pp_sub>(s).dw_main, "subcls_subclsno"));
         Assert.Equal(new[] { "S006", "S007", "S008" }, listed);
+    }
+
+    // A brand without a principal sub-class is not compared with another brand's principal; a refresh lists afresh.
+    [Fact]
+    public void pp_sub_compares_each_brand_with_its_own_principal_and_refreshes()
+    {
+        SubclassesOfBrand("10", "B1", ("A1", "Y", 20), ("A2", "N", 18));
+        SubclassesOfBrand("20", "B2", ("C1", "N", 15), ("C2", "N", 15));
+        var listed = new List<string>();
+        Step look = (s, w) => listed.Add(string.Join(",", Column(Sheet<c__w_pp_sub>(s).dw_main, "subcls_subclsno")));
+        RunSheet("m_查询次分类初始扣率是否一致", look, Menu("m_refresh"), look);
+        Assert.Equal(new[] { "A1,A2", "A1,A2" }, listed);
     }
 
     // ---- P7 次分类有效期报警 ----
@@ -217,6 +238,20 @@ public class SheetTests : IClassFixture<PBProgram>
         Assert.Empty(host.Shown);
     }
 
+    // The export asks for its file once.
+    [Fact]
+    public void tabtest_export_asks_for_one_file()
+    {
+        Members("gyback", ("0233831100001", "M", "13900000001", "001", 200));
+        string file = Path.Combine(Path.GetTempPath(), "tabtest" + Guid.NewGuid().ToString("N") + ".xls");
+        var host = RunSheet("m_会员号码提取", Type("sle_1", "001"), Type("sle_2", "100"), Type("ddlb_1", "全部"), Click("rb_3"),
+            Date("dp_1", new DateTime(2009, 6, 1)), Date("dp_2", new DateTime(2009, 6, 30)), Click("cb_1"), Type("sle_3", "1"), SaveTo(file), SaveTo(file + "2"), Click("cb_2"));
+        Assert.True(File.Exists(file));
+        File.Delete(file);
+        File.Delete(file + "2");
+        Assert.Equal(new[] { file + "2" }, host.Files);
+    }
+
     // "所有部门" appends ",001" ... ",099" to the department list (after what is there: an empty list gets a leading
     // comma, so the first department is ""), and unticked clears it; the list is split at the commas for the retrieval.
     [Theory]
@@ -292,6 +327,27 @@ public class SheetTests : IClassFixture<PBProgram>
         Assert.Equal(25m, Sql("gyfront", "SELECT NORSCORE FROM SPCVIPSCORE WHERE VIPCARDNO = '0233831100002'"));
         Assert.Equal(2, Sql("gyfront", "SELECT count(*) FROM VIPSPCLOG WHERE REASONNAME = '促销加赠积分' AND OPRTNAME = '张三'"));
         Assert.False(File.Exists("c:\\aa.txt"));
+    }
+
+    // A failed statement of a card (the score update, the score or log insert) rolls that card back, stops and keeps the file.
+    [Theory]
+    [InlineData(9999999999.0, "促销加赠积分")]
+    [InlineData(0.0, "促销加赠积分促销加赠积分促销加赠积分促销加赠积分促销加赠积分促销加赠积分促销加赠积分")]
+    public void vipspcadd_a_failed_card_is_rolled_back_and_shown(double score, string reason)
+    {
+        Sql("gyfront", "INSERT INTO WKDATEDEF VALUES (20090615)");
+        Sql("gyfront", "INSERT INTO NORMVIPSCORE VALUES ('0233831100001', 100), ('0233831100002', 0)");
+        Sql("gyfront", "INSERT INTO SPCVIPSCORE VALUES ('0233831100001', '03', 20090615, 0, @p0, 0)", (decimal)score);
+        ImportFile("0233831100001\t50", "0233831100002\t20");
+        var host = program.Run(LogIn().Concat(new[] { OpenVipspcadd, Click("cb_1"), Type("sle_1", reason), Type("sle_2", "张三"), Answer(1), Click("cb_2") }));
+        bool kept = File.Exists("c:\\aa.txt");
+        File.Delete("c:\\aa.txt");
+        Assert.StartsWith("错误: 第1行加分失败:", host.Shown.Last());
+        Assert.True(kept);
+        Assert.Equal(100m, Sql("gyfront", "SELECT SCORE FROM NORMVIPSCORE WHERE VIPCARDNO = '0233831100001'"));
+        Assert.Equal((decimal)score, Sql("gyfront", "SELECT NORSCORE FROM SPCVIPSCORE WHERE VIPCARDNO = '0233831100001'"));
+        Assert.Equal(0, Sql("gyfront", "SELECT count(*) FROM VIPSPCLOG"));
+        Assert.Equal(0m, Sql("gyfront", "SELECT SCORE FROM NORMVIPSCORE WHERE VIPCARDNO = '0233831100002'"));
     }
 
     // The card numbers of the import must be 鲜花店 cards ("311" at 6-8); the first other one is named.
