@@ -161,7 +161,7 @@ public partial class c__w_single_vipcardno : c__w_basewin_base
 			}
 			v = v + (short) 1;
 		}
-		if ((bool) !PBSystemFunctions.IsNumber(sle_2.Text) || (bool) (PBSystemFunctions.Double(sle_2.Text) == new PBDouble(0)))
+		if ((bool) !PBSystemFunctions.IsNumber(sle_2.Text))
 		{
 			Sybase.PowerBuilder.Web.PBSystemFunctions.MessageBox(new PBString("提示"), new PBString("请输入正确的累计参数！"));
 		}
