@@ -134,7 +134,7 @@ public partial class c__vu_filtercol : Sybase.PowerBuilder.Web.PBDataWindow {
             }
             la_coltype = this.Object[new PBString("coltype"), new PBUInt(1), lla_row, PBBoolean.True];
             if (new PBBoolean((la_coltype == new PBString("char")))){
-                ls_filStr = (PBString)(ls_filStr + new PBString("\'") + this.Object[new PBString("coldata"), new PBUInt(1), lla_row, PBBoolean.True]);
+                ls_filStr = (PBString)(ls_filStr + new PBString("\'") + Sybase.PowerBuilder.PBSystemFunctions.Upper((PBString)this.Object[new PBString("coldata"), new PBUInt(1), lla_row, PBBoolean.True]));
                 if (new PBBoolean((ls_operator == new PBString("like")))){
                     ls_filStr = ls_filStr + new PBString("%\' ");
                 }

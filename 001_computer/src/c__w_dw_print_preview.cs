@@ -518,6 +518,7 @@ public partial class c__w_dw_print_preview : PBWindow {
 			((PBExtObject)(object)la_print.Value)[new PBString("copies")] = (PBAny)((c__w_dw_print_preview)Parent).ii_print_copies;
 			li_print_mode = ((c__w_dw_print_preview)Parent).ii_print_mode;
 			if (((bool)(li_print_mode == new PBInt(1)))){
+		((c__w_dw_print_preview)Parent).dw_print.Modify(new PBString(" datawindow.print.page.range = ''"));
 			}
 			else if (((bool)(li_print_mode == new PBInt(2)))){
 		la_print = ((PBExtObject)((c__w_dw_print_preview)Parent).dw_print.Object)[new PBString("datawindow"), PBBoolean.False];
@@ -729,7 +730,7 @@ public partial class c__w_dw_print_preview : PBWindow {
 	{
 		PBInt li_page;
 		ii_pagecount = PBSystemFunctions.Integer((PBAny)dw_print.Describe(new PBString("evaluate('pagecount()',1)")));
-		li_page = PBSystemFunctions.Integer((PBAny)dw_print.Describe(new PBString("evaluate('page()',1)")));
+		li_page = PBSystemFunctions.Integer((PBAny)dw_print.Describe(new PBString("evaluate('page()',") + PBSystemFunctions.String((PBAny)dw_print.GetRow()) + new PBString(")")));
 		em_page.Text = PBSystemFunctions.String((PBAny)li_page) + new PBString("/") + PBSystemFunctions.String((PBAny)ii_pagecount);
 	}
 

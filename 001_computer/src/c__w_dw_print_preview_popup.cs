@@ -51,7 +51,7 @@ public partial class c__w_dw_print_preview_popup : PBWindow
 		PBInt li_nowpage = PBInt.DefaultValue;
 
 		ii_pagecount = PBSystemFunctions.Integer((PBAny) (dw_print.Describe(new PBString("evaluate('pagecount()',1)"))));
-		li_nowpage = PBSystemFunctions.Integer((PBAny) (dw_print.Describe(new PBString("evaluate('page()',1)"))));
+		li_nowpage = PBSystemFunctions.Integer((PBAny) (dw_print.Describe(new PBString("evaluate('page()',") + PBSystemFunctions.String((PBAny) dw_print.GetRow()) + new PBString(")"))));
 		em_page.Text = PBSystemFunctions.String((PBAny) li_nowpage) + new PBString("/") + PBSystemFunctions.String((PBAny) ii_pagecount);
 	}
 
@@ -791,6 +791,14 @@ public partial class c__w_dw_print_preview_popup : PBWindow
 				 {
 					((c__w_dw_print_preview_popup) this.Parent).dw_print.Modify(new PBString(" datawindow.print.page.range = '") + ls_page + new PBString("'"));
 				}
+			}
+			else if ((bool) (((c__w_dw_print_preview_popup) this.Parent).ii_print_mode == new PBInt(2)))
+			 {
+				((c__w_dw_print_preview_popup) this.Parent).dw_print.Modify(new PBString(" datawindow.print.page.range = '") + ((c__w_dw_print_preview_popup) this.Parent).is_print_range + new PBString("'"));
+			}
+			else
+			 {
+				((c__w_dw_print_preview_popup) this.Parent).dw_print.Modify(new PBString(" datawindow.print.page.range = ''"));
 			}
 			return new PBLong(0);
 		}

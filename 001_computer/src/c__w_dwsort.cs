@@ -107,7 +107,7 @@ public partial class c__w_dwsort : PBWindow
 		rowcount = ((Sybase.PowerBuilder.PBDataStore)ds_colpro).RowCount();
 		if (rowcount <= new PBInt(0))
 		{
-
+			PBSession.CurrentSession.DestroyObject(ds_colpro);
 			return new PBLong(0);
 		}
 
@@ -120,7 +120,7 @@ public partial class c__w_dwsort : PBWindow
 			((PBExtObject)dw_1.Object)[new PBString("colcname"),new PBUInt((ushort)1),new PBUnboundedLongArray((PBAny)rownum)] = ((PBExtObject)((Sybase.PowerBuilder.PBDataStore)ds_colpro).Object)[new PBString("colcname"),new PBUInt((ushort)1),new PBUnboundedLongArray((PBAny)rownum),true];
 			rownum = rownum + new PBInt(1);
 		}
-
+		PBSession.CurrentSession.DestroyObject(ds_colpro);
 		return new PBLong(0);
 	}
 

@@ -708,6 +708,8 @@ public partial class c__w_filter : PBWindow
 						ue_storevalue(GetRow());
 					}
 			}
+			else
+				return 0;
 			return 2;
 		}
 

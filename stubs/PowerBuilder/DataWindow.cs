@@ -293,8 +293,6 @@ namespace Sybase.PowerBuilder.Web
             return 1;
         }
         public PBInt SetRowFocusIndicator(PBRowFocusIndValue how) => 1;
-        /// <summary>In print preview (datawindow.print.preview=yes), where page() is the page of the current row.</summary>
-        public bool InPreview => props.TryGetValue("datawindow.print.preview", out var p) && p.Equals("yes", StringComparison.OrdinalIgnoreCase);
 
         // ---- code tables and child DataWindows ----
         public PBInt SetValue(PBAny col, PBInt index, PBString value)

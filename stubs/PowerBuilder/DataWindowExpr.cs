@@ -10,8 +10,8 @@
 //   Functions: if, isnull, isnumber, isdate, len, upper, lower, trim, lefttrim, righttrim, left, right, mid, pos,
 //   replace, space, fill, string(x[, format]), number, real, dec, long, integer, int, abs, round, truncate, ceiling,
 //   mod, sign, date, datetime, time, today, now, year, month, day, hour, minute, second, daysafter, relativedate,
-//   getrow, currentrow, rowcount, page, pagecount (DWExpr.RowsPerPage rows a page; in print preview page() is the
-//   current row's page), describe, lookupdisplay(col);
+//   getrow, currentrow, rowcount, page, pagecount (DWExpr.RowsPerPage rows a page; page() is the page of the row
+//   evaluated), describe, lookupdisplay(col);
 //   aggregates sum, count, avg, max, min, first, last (x [for group n | for all | for page] [distinct]).
 // Values are CLR values: string, double, DateTime (dates at midnight, times on 1900-01-01), bool, null.
 // Null follows SQL: arithmetic and comparisons with null give null, which is not true.
@@ -353,7 +353,7 @@ namespace Sybase.PowerBuilder
                     case "getrow": return (s, v) => (double)(s.Index + 1);
                     case "currentrow": return (s, v) => (double)(long)s.Dw.GetRow();
                     case "rowcount": return (s, v) => (double)s.Rows.Count;
-                    case "page": return (s, v) => (double)((s.Dw.InPreview && s.Dw.GetRow() > 0 ? (int)s.Dw.GetRow() - 1 : s.Index) / RowsPerPage + 1);
+                    case "page": return (s, v) => (double)(s.Index / RowsPerPage + 1);
                     case "pagecount": return (s, v) => (double)Math.Max(1, (s.Rows.Count + RowsPerPage - 1) / RowsPerPage);
                     case "describe": return (s, v) => v[0] == null ? null : s.Dw.Describe(Str(v[0])).Value;
                 }

@@ -194,6 +194,7 @@ mle_1.Text = dw_2.of_getfilstr();
 		l_nrows = l_dds.RowCount();
 		if ((bool)(l_nrows <= (PBLong)new PBInt(0))) 
 		{
+			PBSession.CurrentSession.DestroyObject(l_dds);
 			return new PBLong(0);
 		}
 		for (l_i = (PBLong)new PBInt(1); (bool)(l_i <= l_nrows); l_i += (PBLong)1) 
@@ -202,6 +203,7 @@ mle_1.Text = dw_2.of_getfilstr();
 			dw_1.Object["colname", (PBUInt)1, new PBUnboundedLongArray(l_i)] = l_dds.Object["colname", (PBUInt)1, new PBUnboundedLongArray(l_i), PBBoolean.True];
 			dw_1.Object["colcname", (PBUInt)1, new PBUnboundedLongArray(l_i)] = l_dds.Object["colcname", (PBUInt)1, new PBUnboundedLongArray(l_i), PBBoolean.True];
 		}
+		PBSession.CurrentSession.DestroyObject(l_dds);
 		return new PBLong(0);	
 }
 
@@ -408,7 +410,7 @@ OnInitialUpdate();}
 	///<para><paramref name="xpos"></paramref></para>
 	///<para><paramref name="ypos"></paramref></para>
 	///</summary>
-	[PBEvent("ue_mouseup"), PBEventToken(PBEventTokens.mousemove)]
+	[PBEvent("ue_mouseup"), PBEventToken(PBEventTokens.pbm_lbuttonup)]
 	public virtual PBLong ue_mouseup(PBULong flags, PBInt xpos, PBInt ypos) 
 	{
 		((c__w_dwfilter)this.Parent).wf_select();

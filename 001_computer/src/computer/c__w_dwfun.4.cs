@@ -18,6 +18,7 @@ namespace computer {
 				if (((c__w_dwfun)this.Parent).il_page == 1) {
 					if (((c__w_dwfun)this.Parent).dw_sortc.RowCount() <= 0) {
 						Sybase.PowerBuilder.Web.PBSystemFunctions.Close((c__w_dwfun)this.Parent);
+						return 0;
 					}
 					for (ll_count = 1; ll_count <= ((c__w_dwfun)this.Parent).dw_sortc.RowCount(); ll_count++) {
 						if (((c__w_dwfun)this.Parent).dw_sortc.Object[("sort"), 1, ll_count, PBBoolean.True] == 1) {

@@ -208,6 +208,45 @@ public class DialogTests
         Assert.Equal(expected.StartsWith("((") ? new[] { "提示: 括号不正确，请注意检查过滤语句" } : new string[0], ((ScriptedHost)PBSessionBase.Host).Shown);
     }
 
+    // vu_filtercol compares upper(col) of a char column with the value upper-cased too, so any case matches.
+    [Fact]
+    public void filter_of_vu_filtercol_matches_text_in_any_case()
+    {
+        string text = null;
+        var demo = Demo((s, w) => Active<c__w_demo_filter>(s).dw_1.SetItem(2, "name", "Lee Wang"), PBProgram.Click("cb_1"), (s, w) =>
+        {
+            var f = Active<computer.c__w_dwfilter>(s);
+            Pick(f.dw_1, "name");
+            f.dw_2.UserEdit(1, "coldata", "Lee Wang");
+            text = f.mle_1.Text.Value;
+            s.Click(f.cb_1);
+        });
+        Assert.Equal("( upper(name) = 'LEE WANG' )", text);
+        Assert.Equal("2", Ids(demo.dw_1));
+    }
+
+    // Both print previews print the pages chosen in 打印参数: all pages after the current page had been chosen,
+    // the popup a page range. The page indicator shows the current row's page.
+    [Fact]
+    public void print_previews_print_the_pages_chosen_in_the_options()
+    {
+        var pages = new System.Collections.Generic.List<string>();
+        Step page = (s, w) => pages.Add(((PBEditMask)PBSession.Find(s.ActiveWindow, "em_page")).Text.Value);
+        Step[] option(string mode, string range) => new Step[] { PBProgram.Click("cb_option"), PBProgram.Click(mode), PBProgram.Type("sle_page_range", range), PBProgram.Click("cb_1") };
+        var host = Start(new Step[] { PBProgram.Click("cb_last"), page }.Concat(option("rb_curr", "")).Concat(option("rb_all", "")).Append(PBProgram.Click("cb_print")).ToArray());
+        var dw = new PBDataWindow { DataObject = "d_demodw" };
+        for (int i = 1; i <= 120; i++) dw.SetItem(dw.InsertRow(0), "id", i.ToString());
+        Assert.True((bool)c__gf_dw_printpreview.gf_dw_printpreview(dw));
+        foreach (var step in new Step[] { PBProgram.Click("cb_next"), page }.Concat(option("rb_range", "2")).Append(PBProgram.Click("cb_print")).Append(PBProgram.Click("cb_exit"))) host.Steps.Enqueue(step);
+        c__gf_dw_printpreview_popup.gf_dw_printpreview_popup(dw);
+        Assert.Equal(new[] { "3/3", "2/3" }, pages);
+        Assert.Equal(new[] { "1-120 120", "51-100 50" }, host.Printed.Select(p =>
+        {
+            var ids = p.Split('\n').Where(l => System.Text.RegularExpressions.Regex.IsMatch(l, @"^\d+\t")).Select(l => l.Split('\t')[0]).ToList();
+            return ids.First() + "-" + ids.Last() + " " + ids.Count;
+        }));
+    }
+
     // P15: w_demo_filter's 排序 (w_dwsort): the columns moved to the right make "col A,col D,..." (清空 moves them back).
     [Fact]
     public void sort_string_of_w_dwsort()

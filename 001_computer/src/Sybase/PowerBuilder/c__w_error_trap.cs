@@ -334,6 +334,8 @@ public partial class c__w_error_trap : PBWindow {
 			if (returnCode != new PBMailReturnCodeValue(PBMailReturnCode.Success))
 			{
 				PBSystemFunctions.MessageBox(new PBString(@"邮件地址"), new PBString(@"邮件地址出错!"));
+				lpb_sessmail_send.MailLogoff();
+				__session.DestroyObject(lpb_sessmail_send);
 				return new PBLong(0);
 			}
 			//信件正文
@@ -344,6 +346,8 @@ public partial class c__w_error_trap : PBWindow {
 			{
 				// Send unsuccessful, inform user
 				PBSystemFunctions.MessageBox(new PBString(@"邮件发送"), new PBString(@"邮件发送失败!"));
+				lpb_sessmail_send.MailLogoff();
+				__session.DestroyObject(lpb_sessmail_send);
 				return new PBLong(0);
 			}
 			
