@@ -225,22 +225,23 @@ public class DialogTests
         Assert.Equal("2", Ids(demo.dw_1));
     }
 
-    // Both print previews print the pages chosen in 打印参数: all pages after the current page had been chosen,
-    // the popup a page range. The page indicator shows the current row's page.
+    // Both print previews print the pages chosen in 打印参数: the response preview all pages after its current page
+    // had been chosen, the popup a page range. Their page indicator shows the current row's page.
     [Fact]
     public void print_previews_print_the_pages_chosen_in_the_options()
     {
         var pages = new System.Collections.Generic.List<string>();
         Step page = (s, w) => pages.Add(((PBEditMask)PBSession.Find(s.ActiveWindow, "em_page")).Text.Value);
-        Step[] option(string mode, string range) => new Step[] { PBProgram.Click("cb_option"), PBProgram.Click(mode), PBProgram.Type("sle_page_range", range), PBProgram.Click("cb_1") };
-        var host = Start(new Step[] { PBProgram.Click("cb_last"), page }.Concat(option("rb_curr", "")).Concat(option("rb_all", "")).Append(PBProgram.Click("cb_print")).ToArray());
+        Step[] option(string mode, string range) => new[] { PBProgram.Click("cb_option"), PBProgram.Click(mode), PBProgram.Type("sle_page_range", range), PBProgram.Click("cb_1") };
+        var host = Start(new[] { PBProgram.Click("cb_last"), page }.Concat(option("rb_curr", "")).Concat(option("rb_all", ""))
+            .Concat(new[] { PBProgram.Click("cb_print"), PBProgram.Click("cb_next"), page }).Concat(option("rb_range", "2"))
+            .Concat(new[] { PBProgram.Click("cb_print"), PBProgram.Click("cb_exit") }).ToArray());
         var dw = new PBDataWindow { DataObject = "d_demodw" };
         for (int i = 1; i <= 120; i++) dw.SetItem(dw.InsertRow(0), "id", i.ToString());
         Assert.True((bool)c__gf_dw_printpreview.gf_dw_printpreview(dw));
-        foreach (var step in new Step[] { PBProgram.Click("cb_next"), page }.Concat(option("rb_range", "2")).Append(PBProgram.Click("cb_print")).Append(PBProgram.Click("cb_exit"))) host.Steps.Enqueue(step);
         c__gf_dw_printpreview_popup.gf_dw_printpreview_popup(dw);
         Assert.Equal(new[] { "3/3", "2/3" }, pages);
-        Assert.Equal(new[] { "1-120 120", "51-100 50" }, host.Printed.Select(p =>
+        Assert.Equal(new[] { "1-120 120", "51-100 50" }, host.Printed.Select(p =>   // first-last id printed, rows
         {
             var ids = p.Split('\n').Where(l => System.Text.RegularExpressions.Regex.IsMatch(l, @"^\d+\t")).Select(l => l.Split('\t')[0]).ToList();
             return ids.First() + "-" + ids.Last() + " " + ids.Count;
