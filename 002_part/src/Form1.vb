@@ -240,7 +240,7 @@ Public Class Form1
         Dim st As String
         'ファイル書き込みなので、System.IO名前空間のStreamWriterを使用
         ' 第2引数については追記をする場合はTrue、上書きの場合はFalseを設定
-        Dim sr As New System.IO.StreamWriter("computerDB.xml", True, System.Text.Encoding.GetEncoding("Shift-JIS"))
+        Dim sr As New System.IO.StreamWriter("computerDB.xml", False, System.Text.Encoding.GetEncoding("Shift-JIS"))
 
         'XMLヘッダ
         st = "<?xml version=""1.0"" standalone=""yes""?>" & vbCrLf

@@ -65,7 +65,7 @@ Public Class EnUser
                 Dim Max_ID As Integer
 
                 If txtShainNo.Text <> "" Then
-                    ShainNo = txtShainNo.Text
+                    If Check_suji(txtShainNo, "社員番号", ShainNo) = False Then Exit Sub
                 End If
                 UserID = txtUserID.Text
                 Shimei = txtShimei.Text
@@ -188,7 +188,7 @@ Public Class EnUser
                 cmd.Parameters.AddWithValue("@Kana", Trim(txtKana.Text))
                 cmd.Parameters.AddWithValue("@PassWord", txtPass.Text)
                 cmd.Parameters.AddWithValue("@Mail", txtMail.Text)
-                cmd.Parameters.AddWithValue("@MailPass", txtMPass.Text)
+                cmd.Parameters.AddWithValue("@MailPass", ds.Tables("保存").Rows(CmbID.SelectedIndex).Item(7))
                 cmd.Parameters.AddWithValue("@Jotai", Jotai)
                 cmd.Parameters.AddWithValue("@ID", Val(Microsoft.VisualBasic.Left(CmbID.Text, InStr(1, CmbID.Text, ".", CompareMethod.Text))))
 

@@ -49,6 +49,7 @@ Public Class Henkou
                     cmd.ExecuteNonQuery()
                 Catch ex As Exception
                     MessageBox.Show("種別内容を変更できませんでした。" & vbCrLf & ex.Message, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    cn.Close()
                     Exit Sub
                 End Try
 
@@ -91,6 +92,7 @@ Public Class Henkou
                     cmd.ExecuteNonQuery()
                 Catch ex As Exception
                     MessageBox.Show("事象内容を変更できませんでした。" & vbCrLf & ex.Message, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    cn.Close()
                     Exit Sub
                 End Try
 
@@ -125,6 +127,7 @@ Public Class Henkou
                     cmd.ExecuteNonQuery()
                 Catch ex As Exception
                     MessageBox.Show("メーカー名を変更できませんでした。" & vbCrLf & ex.Message, "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    cn.Close()
                     Exit Sub
                 End Try
 

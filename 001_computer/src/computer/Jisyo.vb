@@ -88,9 +88,8 @@ Public Class Jisyo
             Dim cmd As New SqlClient.SqlCommand
             cmd.Connection = cn
             cmd.CommandText = "INSERT INTO 事象区分 (事象区分,事象内容)values (" & jkubun & ",@naiyo)"
-            ' The untrimmed input is stored, while the length and similarity checks used the
-            ' trimmed text.
-            cmd.Parameters.AddWithValue("@naiyo", stgJBun)
+            ' The trimmed input is stored, as the length and similarity checks used it.
+            cmd.Parameters.AddWithValue("@naiyo", Trim(stgJBun))
 
             'コマンドの実行
             cn.Open()
@@ -122,7 +121,7 @@ Public Class Jisyo
             Dim cmd As New SqlClient.SqlCommand
             cmd.Connection = cn
             cmd.CommandText = "INSERT INTO 事象区分 (事象区分,事象内容)values (" & jkubun & ",@naiyo)"
-            cmd.Parameters.AddWithValue("@naiyo", stgJBun)
+            cmd.Parameters.AddWithValue("@naiyo", Trim(stgJBun))
 
             'コマンドの実行
             cn.Open()
@@ -143,8 +142,9 @@ Public Class Jisyo
     Private Sub btnSakujo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSakujo.Click
         Dim i As Integer
         Sakujo.CmbSakujo.Items.Clear()
-        ' Lists whatever the last sql() call left in ds.Tables("保存"), which is the category list
-        ' only when MyJKubun ran last.
+        ' The category list is read again first: a refused or declined registration leaves other
+        ' rows in ds.Tables("保存").
+        MyJKubun()
         For i = 0 To ds.Tables("保存").Rows.Count - 1
             Sakujo.CmbSakujo.Items.Add(ds.Tables("保存").Rows(i).Item(0) & "." & ds.Tables("保存").Rows(i).Item(1))
         Next
@@ -159,6 +159,7 @@ Public Class Jisyo
     Private Sub btnHenkou_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHenkou.Click
         Dim i As Integer
         Henkou.CmbHenkou.Items.Clear()
+        MyJKubun()
         For i = 0 To ds.Tables("保存").Rows.Count - 1
             Henkou.CmbHenkou.Items.Add(ds.Tables("保存").Rows(i).Item(0) & "." & ds.Tables("保存").Rows(i).Item(1))
         Next

@@ -57,7 +57,7 @@ Public Class KikaiKensaku
                 SQLSTR = SQLSTR & " and "
             End If
             ' Location is a partial match; the other filters must match exactly.
-            SQLSTR = SQLSTR & " 機械.設置場所 like '%" & Replace(txtSettibasyo.Text, "'", "''") & "%'"
+            SQLSTR = SQLSTR & " 機械.設置場所 like '%" & Replace(Trim(txtSettibasyo.Text), "'", "''") & "%'"
         End If
 
         SQLSTR = SQLSTR & " order by 機械.機械ID"
@@ -95,8 +95,8 @@ Public Class KikaiKensaku
     End Sub
 
     Private Sub dgvKikaiKensaku_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgvKikaiKensaku.DoubleClick
-        ' A double-click on the last grid row does nothing.
-        If dgvKikaiKensaku.CurrentCell.RowIndex + 1 = dgvKikaiKensaku.RowCount Then
+        ' A double-click with no current cell, or on the last grid row, does nothing.
+        If dgvKikaiKensaku.CurrentCell Is Nothing OrElse dgvKikaiKensaku.CurrentCell.RowIndex + 1 = dgvKikaiKensaku.RowCount Then
             Exit Sub
         End If
         Gyou = CInt(dgvKikaiKensaku(0, dgvKikaiKensaku.CurrentCell.RowIndex).Value)

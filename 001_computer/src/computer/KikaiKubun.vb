@@ -131,7 +131,9 @@ Public Class KikaiKubun
         Dim i As Integer
 
         Sakujo.CmbSakujo.Items.Clear()
-        ' The list comes from whatever the last sql call loaded into 保存.
+        ' The category list is read again first: a refused or declined registration leaves other
+        ' rows in 保存.
+        Call MyKKubun()
         For i = 0 To ds.Tables("保存").Rows.Count - 1
             Sakujo.CmbSakujo.Items.Add(ds.Tables("保存").Rows(i).Item(0) & "." & ds.Tables("保存").Rows(i).Item(1))
         Next
@@ -152,6 +154,7 @@ Public Class KikaiKubun
         Dim i As Integer
 
         Henkou.CmbHenkou.Items.Clear()
+        Call MyKKubun()
         For i = 0 To ds.Tables("保存").Rows.Count - 1
             Henkou.CmbHenkou.Items.Add(ds.Tables("保存").Rows(i).Item(0) & "." & ds.Tables("保存").Rows(i).Item(1))
         Next

@@ -66,8 +66,8 @@ Public Class Maker
             ksql1.Connection = cn
             ksql1.CommandText = "INSERT INTO メーカー (メーカーコード,メーカー名)values (@code,@name)"
             ksql1.Parameters.AddWithValue("@code", atai)
-            ' The name is stored as typed. Trimming applies only to the checks.
-            ksql1.Parameters.AddWithValue("@name", makerMei)
+            ' The name is stored trimmed, as the checks saw it.
+            ksql1.Parameters.AddWithValue("@name", Trim(makerMei))
             cn.Open()   ' 接続オブジェクトを開く       
             Try
                 Call ksql1.ExecuteNonQuery()
@@ -93,7 +93,7 @@ Public Class Maker
             ksql1.Connection = cn
             ksql1.CommandText = "INSERT INTO メーカー (メーカーコード,メーカー名)values (@code,@name)"
             ksql1.Parameters.AddWithValue("@code", atai)
-            ksql1.Parameters.AddWithValue("@name", makerMei)
+            ksql1.Parameters.AddWithValue("@name", Trim(makerMei))
             cn.Open()   ' 接続オブジェクトを開く       
             Try
                 Call ksql1.ExecuteNonQuery()
@@ -109,7 +109,9 @@ Public Class Maker
     Private Sub btnSakujo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSakujo.Click
         Sakujo.CmbSakujo.Items.Clear()
         Dim i As Integer
-        ' The list is built from whatever 保存 holds at this moment.
+        ' The maker list is read again first: a refused or declined registration leaves other rows
+        ' in 保存.
+        MyMaker()
         For i = 0 To ds.Tables("保存").Rows.Count - 1
             Sakujo.CmbSakujo.Items.Add(ds.Tables("保存").Rows(i).Item(0) & "." & ds.Tables("保存").Rows(i).Item(1)) 'CmbSakujo
         Next i
@@ -122,6 +124,7 @@ Public Class Maker
     Private Sub btnHenkou_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHenkou.Click
         Henkou.CmbHenkou.Items.Clear()
         Dim i As Integer
+        MyMaker()
         For i = 0 To ds.Tables("保存").Rows.Count - 1
             Henkou.CmbHenkou.Items.Add(ds.Tables("保存").Rows(i).Item(0) & "." & ds.Tables("保存").Rows(i).Item(1)) 'CmbHenkou
         Next i

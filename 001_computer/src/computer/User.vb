@@ -49,6 +49,7 @@ Public Class User
         EnUser.txtMail.ReadOnly = False
         EnUser.txtMPass.ReadOnly = False
         EnUser.txtShainNo.Focus()
+        EnUser.lblBun.Visible = True
         EnUser.lblBun.Enabled = True
         EnUser.lblBun.Text = "社員情報を登録してください。"
         EnUser.RadioZai.Enabled = True
@@ -65,6 +66,8 @@ Public Class User
     Private Sub btnSakujo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSakujo.Click
         EnUser.Text = "ユーザマスタ削除"
         EnUser.lblSelect.Text = "削除するIDを選択してください。"
+        EnUser.lblSelect.Visible = True
+        EnUser.btnTantoKensaku.Visible = False
         EnUser.lblBun.Visible = False
         EnUser.txtShainNo.ReadOnly = True
         EnUser.txtShimei.ReadOnly = True
@@ -80,8 +83,8 @@ Public Class User
         ' Cleared first so repeated opens do not add the rows again.
         EnUser.CmbID.Items.Clear()
         i = 0
-        ' Reads the 保存 table loaded by MyUser, so the list matches the grid only while no other
-        ' query has refilled it.
+        ' The user list is read again first: a refused registration leaves its count in 保存.
+        MyUser()
         For i = 0 To Hensu.ds.Tables("保存").Rows.Count - 1
             ' Each entry is the ID and the name joined by a dot, so ID 12 reads "12." followed by
             ' the name.
@@ -99,11 +102,13 @@ Public Class User
         EnUser.Text = "ユーザマスタ変更"
         EnUser.lblSelect.Text = "変更するIDを選択してください。"
         EnUser.lblSelect.Visible = True
+        EnUser.lblBun.Visible = True
         EnUser.lblBun.Enabled = True
         EnUser.lblBun.Text = "社員情報を変更してください。"
         EnUser.btnTantoKensaku.Visible = True
         EnUser.CmbID.Items.Clear()
         i = 0
+        MyUser()
         For i = 0 To Hensu.ds.Tables("保存").Rows.Count - 1
             EnUser.CmbID.Items.Add(Hensu.ds.Tables("保存").Rows(i).Item(0) & "." & Hensu.ds.Tables("保存").Rows(i).Item(3))
         Next

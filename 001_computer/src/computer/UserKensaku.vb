@@ -112,8 +112,9 @@ Public Class UserKensaku
 
     Private Sub dgvUser_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles dgvUser.DoubleClick
 
-        ' KensakuMei picks the screen that receives the row. Any other value does nothing and
-        ' leaves this window open.
+        ' KensakuMei picks the screen that receives the row. Any other value, or no current cell,
+        ' does nothing and leaves this window open.
+        If dgvUser.CurrentCell Is Nothing Then Exit Sub
         Select Case KensakuMei
             Case "Kikai"
                 ' Column 4 is 氏名, so the combo must hold that exact string for the selection to

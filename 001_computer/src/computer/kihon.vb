@@ -392,7 +392,7 @@ Public Class kihon
                 End If
             Else
                 ' An empty result is still bound, so the grid shows no rows instead of stale ones.
-                dgvSagyo.DataSource = ds.Tables("保存")
+                If dgvsagyosw = True Then dgvSagyo.DataSource = ds.Tables("保存")
             End If
 
             全表示ToolStripMenuItem.Text = "未解決"
@@ -434,7 +434,7 @@ Public Class kihon
                     dgvSagyo.DataSource = ds.Tables("保存")
                 End If
             Else
-                dgvSagyo.DataSource = ds.Tables("保存")
+                If dgvsagyosw = True Then dgvSagyo.DataSource = ds.Tables("保存")
             End If
 
             全表示ToolStripMenuItem.Text = "全表示"
@@ -817,8 +817,9 @@ Public Class kihon
                 dgvKikai(i - 1).Width = Size.Width - 15
                 dgvKikai(i - 1).Height = Size.Height - 85
 
-                ' Column 8 (備考) takes the remaining width. At width 1000 it gets 170.
-                dgvKikai(i - 1).Columns(8).Width = Size.Width - 830
+                ' Column 8 (備考) takes the remaining width. At width 1000 it gets 170. A grid not
+                ' yet placed on its page has no columns.
+                If dgvkikaisw(i - 1) = True Then dgvKikai(i - 1).Columns(8).Width = Size.Width - 830
 
             Next
 

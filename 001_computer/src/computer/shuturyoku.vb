@@ -7,6 +7,7 @@ Public Class shuturyoku
         Dim bkpath As String
         Dim wrk As DateTime
         Dim strsv As String
+        Dim fld As String
 
         ' A blank mask reads as this string. Any other text must parse as a date, or the export
         ' stops before the button is disabled.
@@ -33,9 +34,9 @@ Public Class shuturyoku
         st = 0
         ed = 0
         SQLSTR = ""
-        SQLSTR = "select 発生.ID,convert(char,発生.発生日時,111) 発生日時,発生.発生場所"
+        SQLSTR = "select 発生.ID,convert(char(10),発生.発生日時,111) 発生日時,発生.発生場所"
         SQLSTR &= ",発生.機械ID,機械.社内名称, 発生.事象内容,発生.""連絡者コード"",連絡者.氏名,発生.""担当者コード"",担当者.氏名, "
-        SQLSTR &= "発生.対応内容,convert(char,発生.解決日時,111) 解決日時,発生.作業時間,発生.費用,convert(char,発生.納期,111) 納期"
+        SQLSTR &= "発生.対応内容,convert(char(10),発生.解決日時,111) 解決日時,発生.作業時間,発生.費用,convert(char(10),発生.納期,111) 納期"
         SQLSTR &= " from (((発生 Left JOIN   機械  ON  機械.機械ID = 発生.機械ID)"
         SQLSTR &= " left  join  ユーザ as 連絡者 on  発生.連絡者コード = 連絡者.ID)"
         SQLSTR &= " left  join  ユーザ as 担当者 on 発生.担当者コード = 担当者.ID)"
@@ -104,7 +105,10 @@ Public Class shuturyoku
             ' Column 0 and columns 1 to 14 match the fifteen selected columns and the fifteen
             ' header names.
             For i = 1 To 14
-                strsv &= "," & ds.Tables("保存").Rows(stti).Item(i)
+                ' A field holding a comma, a quote or a line break is quoted, its quotes doubled.
+                fld = ds.Tables("保存").Rows(stti).Item(i) & ""
+                If fld.IndexOfAny(("," & """" & vbCrLf).ToCharArray()) >= 0 Then fld = """" & fld.Replace("""", """""") & """"
+                strsv &= "," & fld
             Next
             ssd.WriteLine(strsv)
         Next

@@ -162,4 +162,20 @@ Public Class KihonTests
         Assert.Equal({1185, 615, 370}, {Grid(3).Width, Grid(3).Height, Grid(3).Columns(8).Width})
     End Sub
 
+    <Fact>
+    Public Sub C2_C17_EmptyTablesAtStart_ShowAllRefreshAndResize()
+        Main.Dispose()
+        Exec("delete from 発生 delete from 機械", "computer")
+        Dim k As computer.kihon = CType(StartMainForm(GetType(computer.kihon).Assembly), computer.kihon)
+        k.全表示ToolStripMenuItem.PerformClick()
+        k.全表示ToolStripMenuItem.PerformClick()
+        Assert.Equal("全表示", k.全表示ToolStripMenuItem.Text)
+        k.tbc.SelectedIndex = 1
+        Application.DoEvents()
+        k.最新のToolStripMenuItem.PerformClick()
+        k.Size = New Drawing.Size(1200, 700)
+        Application.DoEvents()
+        Assert.Equal(370, k.tbc.TabPages(1).Controls.OfType(Of DataGridView)().Single().Columns(8).Width)
+    End Sub
+
 End Class

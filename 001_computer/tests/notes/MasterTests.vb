@@ -49,15 +49,11 @@ Public Class MasterTests
                                                       For i As Integer = 1 To 3
                                                           u.btnTouroku.PerformClick()
                                                       Next
+                                                      ' 変更 and 削除 list the users right after the refused registration.
+                                                      u.btnHenkou.PerformClick()
+                                                      u.btnSakujo.PerformClick()
                                                       u.Close()
                                                   End Sub))
-        ' The refused registration leaves its count in the list that 変更 and 削除 read: open again.
-        seen.AddRange(Drive(Sub() Main.ユーザマスタToolStripMenuItem.PerformClick(), enUser,
-                            [Step](Of computer.User)(Sub(u)
-                                                         u.btnHenkou.PerformClick()
-                                                         u.btnSakujo.PerformClick()
-                                                         u.Close()
-                                                     End Sub)))
         Assert.Equal({"", "", "退職者"}, states)
         Assert.Equal({": 氏名の文字数がオーバーしています。", "エラー: 試用版につき、" & vbCrLf & "登録は５件までとなっております。", "連絡: データを変更しました。",
                       "削除確認: 社員番号「105」 氏名「高橋三郎」を削除しますが、よろしいでしょうか？", "確認: 削除しました。"}, seen)
@@ -70,10 +66,10 @@ Public Class MasterTests
     <InlineData("事象マスタToolStripMenuItem", "事象区分", "事象内容", 20, "異常連絡２")>
     Public Sub C12_C14_Masters_RegisterWithChecksAndTrialLimit_ChangeAndDelete(ByVal menu As String, ByVal table As String, ByVal name As String, ByVal limit As Integer, ByVal similar As String)
         Dim menuItem As ToolStripMenuItem = CType(GetType(computer.kihon).GetProperty(menu, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(Main), ToolStripMenuItem)
-        ' A refused registration leaves its count in the list that 変更 and 削除 read, so they come
-        ' after the master is opened again.
+        ' 変更 and 削除 come right after the refused registration, and 変更 again after a similar name is declined.
         Dim shown As String = Nothing
-        Dim clicks As New Queue(Of String())({New String() {"BtnTouroku", "BtnTouroku", "BtnTouroku", "BtnTouroku"}, New String() {"btnHenkou", "btnSakujo"}})
+        Dim listed As String() = Nothing
+        Dim clicks As New Queue(Of String())({New String() {"BtnTouroku", "BtnTouroku", "BtnTouroku", "BtnTouroku", "btnHenkou", "btnSakujo"}, New String() {"BtnTouroku", "btnHenkou"}})
         Dim master As Action(Of Form) = Sub(f)
                                             If Not f.Controls.ContainsKey("btnHenkou") Then Return
                                             For Each b In clicks.Dequeue()
@@ -81,8 +77,7 @@ Public Class MasterTests
                                             Next
                                             f.Close()
                                         End Sub
-        Dim seen = Drive(Sub() menuItem.PerformClick(), Typing(New String("あ"c, limit \ 2 + 1), similar, "テスト", "予備"), master)
-        seen.AddRange(Drive(Sub() menuItem.PerformClick(), master,
+        Dim seen = Drive(Sub() menuItem.PerformClick(), Typing(New String("あ"c, limit \ 2 + 1), similar, "テスト", "予備"), master,
                          [Step](Of computer.Henkou)(Sub(h)
                                                         h.CmbHenkou.SelectedItem = Item(h.CmbHenkou, "4")
                                                         shown = h.txtNaiyo.Text
@@ -92,7 +87,12 @@ Public Class MasterTests
                          [Step](Of computer.Sakujo)(Sub(d)
                                                         d.CmbSakujo.SelectedItem = Item(d.CmbSakujo, "5")
                                                         d.btnSakujo.PerformClick()
-                                                    End Sub)))
+                                                    End Sub))
+        Drive(Sub() menuItem.PerformClick(), DialogResult.No, Typing(similar), master,
+              [Step](Of computer.Henkou)(Sub(h)
+                                             listed = h.CmbHenkou.Items.Cast(Of Object)().Select(Function(x) CStr(x)).ToArray()
+                                             h.Close()
+                                         End Sub))
         Assert.Equal(": " & name & "の文字数がオーバーしています。", seen(0))
         Assert.StartsWith("確認: ", seen(1))
         Assert.EndsWith("が登録されていますが、よろしいでしょうか？", seen(1))
@@ -102,6 +102,7 @@ Public Class MasterTests
         Assert.Equal({"1", "2", "3", "4"}, rows.Select(Function(r) CStr(r(0))))
         Assert.Equal(similar, shown)
         Assert.Equal("変更後", rows(3)(1))
+        Assert.Equal(rows.Select(Function(r) r(0) & "." & r(1)), listed)
     End Sub
 
     <Fact>
@@ -118,6 +119,7 @@ Public Class MasterTests
         Dim seen = Drive(Sub() s.btnshuturyoku.PerformClick())
         s.MtxtHi1.Text = "2024/04/01"
         s.MtxtHi2.Text = "2024/04/30"
+        Exec("update 発生 set 対応内容 = '補充,""A4""' where ID = 2", "computer")
         Dim file As String = Path.Combine(Path.GetTempPath(), "notes-" & Guid.NewGuid().ToString("N") & ".csv")
         seen.AddRange(Drive(Sub() s.btnshuturyoku.PerformClick(), SavingAs(file)))
         Assert.Equal({"エラー: 発生日時を確認してください。", "エクスポート: 保存しました"}, seen)
@@ -129,6 +131,7 @@ Public Class MasterTests
         Assert.Equal(3, lines.Length)
         Assert.Equal({"1", "2024/04/01", "1F", "1", "PC-01", "Excelが起動しない", "2", "佐藤花子", "1", "山田太郎"}, lines(1).Split(","c).Take(10).Select(Function(v) v.Trim()))
         Assert.StartsWith("2,2024/04/05", lines(2))
+        Assert.Contains(",""補充,""""A4"""""",", lines(2))
         IO.File.Delete(file)
     End Sub
 

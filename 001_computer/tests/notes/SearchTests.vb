@@ -42,6 +42,8 @@ Public Class SearchTests
         Dim shown As New List(Of String)
         Drive(Sub() Main.機械検索ToolStripMenuItem.PerformClick(),
               [Step](Of computer.KikaiKensaku)(Sub(k)
+                                                   ' Before a search the grid has no current cell: a double-click does nothing.
+                                                   GetType(Control).GetMethod("OnDoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(k.dgvKikaiKensaku, {EventArgs.Empty})
                                                    k.txtSettibasyo.Text = "F"
                                                    k.btnKensaku.PerformClick()
                                                    found = Column(k.dgvKikaiKensaku, 1)
@@ -65,6 +67,7 @@ Public Class SearchTests
         Dim lists As New List(Of String())
         Dim seen = Drive(Sub() s.btnTantoKensaku.PerformClick(),
                          [Step](Of computer.UserKensaku)(Sub(u)
+                                                             GetType(Control).GetMethod("OnDoubleClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(u.dgvUser, {EventArgs.Empty})
                                                              u.txtBan.Text = "103"
                                                              u.txtBan2.Text = "101"
                                                              u.btnKensaku.PerformClick()
