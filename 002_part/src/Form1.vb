@@ -21,10 +21,6 @@ Public Class Form1
 
     Private Sub btnTable_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTable.Click
 
-        'SQLServer関連
-        Dim ds As New DataSet
-        Dim con As New System.Data.SqlClient.SqlConnection
-
         'ホストのコンピューター名を取得する
         Dim name As String = System.Net.Dns.GetHostName
 
@@ -240,7 +236,7 @@ Public Class Form1
         Dim st As String
         'ファイル書き込みなので、System.IO名前空間のStreamWriterを使用
         ' 第2引数については追記をする場合はTrue、上書きの場合はFalseを設定
-        Dim sr As New System.IO.StreamWriter("computerDB.xml", False, System.Text.Encoding.GetEncoding("Shift-JIS"))
+        Dim sw As New System.IO.StreamWriter("computerDB.xml", False, System.Text.Encoding.GetEncoding("Shift-JIS"))
 
         'XMLヘッダ
         st = "<?xml version=""1.0"" standalone=""yes""?>" & vbCrLf
@@ -254,9 +250,9 @@ Public Class Form1
 
         st = st & "</DB>"
 
-        sr.Write(st)
+        sw.Write(st)
         'クローズ
-        sr.Close()
+        sw.Close()
 
         'データ設定が完了しました
         MessageBox.Show("データ設定が完了しました！", "初期設定", MessageBoxButtons.OK)
