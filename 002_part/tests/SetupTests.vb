@@ -1,7 +1,7 @@
 Imports System.Data.SqlClient
 Imports System.IO
 
-''' <summary>The setup program's jobs S1-S3, through Form1 as My.Application starts it.</summary>
+''' <summary>The setup program's jobs, through Form1 as My.Application starts it.</summary>
 Public Class SetupTests
     Implements IDisposable
 
@@ -30,14 +30,14 @@ Public Class SetupTests
     End Function
 
     <Fact>
-    Public Sub S1_StartShowsTheSetupWindowWithTwoButtons()
+    Public Sub StartShowsTheSetupWindowWithTwoButtons()
         Assert.Equal("初期設定", form.Text)
         Dim buttons = form.Controls.OfType(Of Button)().Select(Function(b) b.Text).OrderBy(Function(t) t).ToList()
         Assert.Equal({"SQLServerインストール", "データ設定"}, buttons)
     End Sub
 
     <Fact>
-    Public Sub S2_InstallStartsTheInstallerFromTheWorkingFolder_WhichBringsUpSQLEXPRESS()
+    Public Sub InstallStartsTheInstallerFromTheWorkingFolder_WhichBringsUpSQLEXPRESS()
         Dim stubs As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs/sqlserver"))
         Environment.SetEnvironmentVariable("SQLSERVER_STUB_START", Path.Combine(stubs, "start.sh"))
         Process.Start("bash", Path.Combine(stubs, "stop.sh")).WaitForExit()
@@ -59,7 +59,7 @@ Public Class SetupTests
     End Sub
 
     <Fact>
-    Public Sub S3_DataSetupCreatesTheDatabaseAndComputerDBxml_AndFailsTheSecondTime()
+    Public Sub DataSetupCreatesTheDatabaseAndComputerDBxml_AndFailsTheSecondTime()
         Try
             Query("drop database computer")
         Catch ex As SqlException
