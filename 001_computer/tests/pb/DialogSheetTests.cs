@@ -8,7 +8,7 @@ using static PBProgram;
 using Web = Sybase.PowerBuilder.Web.PBSystemFunctions;
 using Step = System.Action<Sybase.PowerBuilder.Web.PBSession, Sybase.PowerBuilder.Web.PBWindow>;
 
-// P13-P16, P18, P20: the dialogs as the logged-in user opens them from a sheet's menu, w_main's buttons, f_error_trap.
+// The dialogs as the logged-in user opens them from a sheet's menu, w_main's buttons, f_error_trap.
 public class DialogSheetTests : IClassFixture<PBProgram>
 {
     readonly PBProgram program;
@@ -26,7 +26,7 @@ public class DialogSheetTests : IClassFixture<PBProgram>
     ScriptedHost Goods(params Step[] steps) => program.Run(LogIn().Append(Menu("m_单品积分系数修正")).Concat(steps));
     static Step OnGoods(Action<c__dw_goods_vipscore> a) => (s, w) => a((c__dw_goods_vipscore)s.Windows.First(x => x is c__dw_goods_vipscore));
 
-    // P13: 条件查询 (m_query): the conditions become a WHERE, ANDed with the sheet's own and spliced in before its
+    // 条件查询 (m_query): the conditions become a WHERE, ANDed with the sheet's own and spliced in before its
     // ORDER BY; dw_main is retrieved with it and keeps its old SELECT.
     [Fact]
     public void query_retrieves_the_sheet_with_the_conditions()
@@ -47,7 +47,7 @@ public class DialogSheetTests : IClassFixture<PBProgram>
         Assert.Equal(old, sql);
     }
 
-    // P14: 过滤 (m_filter) on a w_basewin_base2 sheet opens w_filter on its list (w_subcls_date: dw_head).
+    // 过滤 (m_filter) on a w_basewin_base2 sheet opens w_filter on its list (w_subcls_date: dw_head).
     [Fact]
     public void filter_of_a_base2_sheet_filters_its_list()
     {
@@ -66,7 +66,7 @@ public class DialogSheetTests : IClassFixture<PBProgram>
         Assert.Equal("S2,S3", rows);
     }
 
-    // P14, P15: on a w_basewin_base sheet 过滤 opens w_dwfilter, 排序 w_dwsort (gf_filsort); gf_filsort "find" opens
+    // On a w_basewin_base sheet 过滤 opens w_dwfilter, 排序 w_dwsort (gf_filsort); gf_filsort "find" opens
     // w_dwfind, whose 查找 selects the next row that meets the condition.
     [Fact]
     public void filter_sort_and_find_of_a_base_sheet()
@@ -102,7 +102,7 @@ public class DialogSheetTests : IClassFixture<PBProgram>
         Assert.Equal(new[] { "1004,1002,1001,1003", "1004,1002,1001", "1:1", "3:3", "1:1" }, seen);
     }
 
-    // P16: 打印 (m_print) opens the print preview on the sheet's rows; 打印 prints them and closes it.
+    // 打印 (m_print) opens the print preview on the sheet's rows; 打印 prints them and closes it.
     [Fact]
     public void print_of_a_sheet_previews_and_prints_its_rows()
     {
@@ -119,7 +119,7 @@ public class DialogSheetTests : IClassFixture<PBProgram>
         Assert.Contains("1004\t香蕉\t2.50", printed);
     }
 
-    // P16, P20: w_main on the ODBC demo database; its response preview pages, zooms, shows rulers, zooms the font,
+    // w_main on the ODBC demo database; its response preview pages, zooms, shows rulers, zooms the font,
     // takes print options from w_print_setup and prints them; the popup preview pages and prints and stays open.
     [Fact]
     public void main_previews_pages_zooms_and_prints_the_demo_database()
@@ -153,7 +153,7 @@ public class DialogSheetTests : IClassFixture<PBProgram>
         Assert.Equal(120, host.Printed[1].Split('\n').Count(l => l.Contains("\tEmployee ")));
     }
 
-    // P18: 关闭 on the error window closes the database connection and ends the program.
+    // 关闭 on the error window closes the database connection and ends the program.
     [Fact]
     public void error_trap_exit_ends_the_program()
     {

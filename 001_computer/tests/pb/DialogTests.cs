@@ -33,7 +33,7 @@ public class DialogTests
     internal static void Pick(PBDataWindow list, string col) =>
         list.UserClick(Enumerable.Range(1, (int)list.RowCount()).First(r => list.GetItemString(r, "colname").Value == col), "colcname");
 
-    // P17: m_window's toolbar item opens w_toolbars on the frame; its buttons set the frame's toolbar and the application's.
+    // m_window's toolbar item opens w_toolbars on the frame; its buttons set the frame's toolbar and the application's.
     [Fact]
     public void toolbar_dialog_sets_alignment_visibility_tips_and_text()
     {
@@ -93,7 +93,7 @@ public class DialogTests
         Assert.Equal(-1.0, App.message.DoubleParm.Value);
     }
 
-    // P19: f_dw_dberror's messages by database error code (1 = handled), f_pipeline_error's by pipeline error number.
+    // f_dw_dberror's messages by database error code (1 = handled), f_pipeline_error's by pipeline error number.
     [Fact]
     public void dberror_and_pipeline_error_messages()
     {
@@ -108,7 +108,7 @@ public class DialogTests
             "数据管道错误: 目标表已经存在!  错误号: -3 .", "数据管道错误: 目标数据库是只读的!  错误号: -18 ." }, host.Shown);
     }
 
-    // P19: uf_setcurrow marks the current row with "->" in a new column rowno; uf_setcurrow_noarrow only colours it.
+    // uf_setcurrow marks the current row with "->" in a new column rowno; uf_setcurrow_noarrow only colours it.
     [Fact]
     public void setcurrow_marks_the_current_row()
     {
@@ -248,7 +248,7 @@ public class DialogTests
         }));
     }
 
-    // P15: w_demo_filter's 排序 (w_dwsort): the columns moved to the right make "col A,col D,..." (清空 moves them back).
+    // w_demo_filter's 排序 (w_dwsort): the columns moved to the right make "col A,col D,..." (清空 moves them back).
     [Fact]
     public void sort_string_of_w_dwsort()
     {
@@ -266,7 +266,7 @@ public class DialogTests
         Assert.Equal("8,6,5,2,9,4,7,1,10,3", Ids(demo.dw_1));
     }
 
-    // P15: F3 in w_demo_filter's DataWindow opens w_dwfun: its filter, find and sort pages work on that DataWindow
+    // F3 in w_demo_filter's DataWindow opens w_dwfun: its filter, find and sort pages work on that DataWindow
     // (each page acts once it has been selected: il_page is set by the tab's selectionchanged).
     [Fact]
     public void dwfun_filters_finds_and_sorts_from_F3()
@@ -299,7 +299,7 @@ public class DialogTests
         Assert.False((bool)Web.IsValid(App.w_dwfun));
     }
 
-    // P18: f_error_trap opens the error window on a failed transaction: its details, err_info.txt, print, e-mail,
+    // f_error_trap opens the error window on a failed transaction: its details, err_info.txt, print, e-mail,
     // app_ini.txt (double-click), 继续.
     [Fact]
     public void error_trap_writes_err_info_and_prints_mails_and_continues()

@@ -6,7 +6,7 @@ using Xunit;
 using static PBProgram;
 using Step = System.Action<Sybase.PowerBuilder.Web.PBSession, Sybase.PowerBuilder.Web.PBWindow>;
 
-// P1-P3: the start, the login w_logo1 and the frame's menu, through the program as the host starts it.
+// The start, the login w_logo1 and the frame's menu, through the program as the host starts it.
 public class LoginTests : IClassFixture<PBProgram>
 {
     readonly PBProgram program;
@@ -14,7 +14,7 @@ public class LoginTests : IClassFixture<PBProgram>
     static c__computer App => c__computer.GetCurrentApplication();
     const string Unreachable = "Data Source=127.0.0.1,9;Connect Timeout=3;User ID={LogID};Password={LogPass}";
 
-    // P1: front, back, lgfront, lgback connect (SYSTEMINFO password through the CurveParser stand-in); w_logo1 shows version and name.
+    // front, back, lgfront, lgback connect (SYSTEMINFO password through the CurveParser stand-in); w_logo1 shows version and name.
     [Fact]
     public void start_connects_the_four_servers_and_opens_the_login()
     {
@@ -29,7 +29,7 @@ public class LoginTests : IClassFixture<PBProgram>
         Assert.Empty(host.Shown);
     }
 
-    // P1: front unreachable: its message with the error text, then Halt (no window opens).
+    // front unreachable: its message with the error text, then Halt (no window opens).
     [Fact]
     public void front_unreachable_shows_the_error_and_halts()
     {
@@ -39,7 +39,7 @@ public class LoginTests : IClassFixture<PBProgram>
         Assert.Null(host.OpenAtEnd);
     }
 
-    // P1: lgfront unreachable: two messages, then the login opens all the same.
+    // lgfront unreachable: two messages, then the login opens all the same.
     [Fact]
     public void lgfront_unreachable_tells_and_goes_on()
     {
@@ -50,7 +50,7 @@ public class LoginTests : IClassFixture<PBProgram>
         Assert.Equal(new[] { "w_logo1" }, host.OpenAtEnd);
     }
 
-    // P2: 确定 with the password of a department-168 user opens the frame and closes the login.
+    // 确定 with the password of a department-168 user opens the frame and closes the login.
     [Fact]
     public void login_opens_the_frame_and_closes_the_login()
     {
@@ -59,7 +59,7 @@ public class LoginTests : IClassFixture<PBProgram>
         Assert.Equal(new[] { "w_main_base" }, host.OpenAtEnd);
     }
 
-    // P2: a wrong password: the warning, focus back on the user name, the login stays.
+    // A wrong password: the warning, focus back on the user name, the login stays.
     [Fact]
     public void wrong_password_warns_and_stays()
     {
@@ -68,7 +68,7 @@ public class LoginTests : IClassFixture<PBProgram>
         Assert.Equal(new[] { "w_logo1" }, host.OpenAtEnd);
     }
 
-    // P2: a user of another department is refused.
+    // A user of another department is refused.
     [Fact]
     public void other_department_is_refused()
     {
@@ -77,7 +77,7 @@ public class LoginTests : IClassFixture<PBProgram>
         Assert.Equal(new[] { "w_logo1" }, host.OpenAtEnd);
     }
 
-    // P2: 取消 closes the login, and with it the application.
+    // 取消 closes the login, and with it the application.
     [Fact]
     public void cancel_closes_the_login()
     {
@@ -86,7 +86,7 @@ public class LoginTests : IClassFixture<PBProgram>
         Assert.Null(host.OpenAtEnd);
     }
 
-    // P2: Enter in the user name moves to the password; Enter there logs in.
+    // Enter in the user name moves to the password; Enter there logs in.
     [Fact]
     public void enter_moves_to_the_password_then_logs_in()
     {
@@ -96,7 +96,7 @@ public class LoginTests : IClassFixture<PBProgram>
         Assert.Equal(new[] { "w_main_base" }, host.OpenAtEnd);
     }
 
-    // P3: the frame's menu opens each sheet, the toolbar dialog; m_exit closes the active sheet, m_quit the frame.
+    // The frame's menu opens each sheet, the toolbar dialog; m_exit closes the active sheet, m_quit the frame.
     [Fact]
     public void the_menu_reaches_the_sheets_and_quits()
     {

@@ -6,7 +6,7 @@ using Xunit;
 // The program's own functions, run on the runtime stand-in.
 public class DbPassTests
 {
-    // P1: SYSTEMINFO.LOGPASS is 3-digit groups plus one last character; each group + key (all 0) mod 256.
+    // SYSTEMINFO.LOGPASS is 3-digit groups plus one last character; each group + key (all 0) mod 256.
     [Theory]
     [InlineData("256300255Q", "000044255Q")]
     [InlineData("12345", "1235")]
@@ -19,7 +19,7 @@ public class DbPassTests
 
 public class FrameMenuTests
 {
-    // P3: the frame w_main_base builds its menu m_gift_main, which the sheets reach as app.m_gift_main.
+    // The frame w_main_base builds its menu m_gift_main, which the sheets reach as app.m_gift_main.
     static c__computer OpenFrame()
     {
         PBSession.CreateSession(typeof(c__computer));

@@ -9,7 +9,7 @@ using Web = Sybase.PowerBuilder.Web.PBSystemFunctions;
 using static PBProgram;
 using Step = System.Action<Sybase.PowerBuilder.Web.PBSession, Sybase.PowerBuilder.Web.PBWindow>;
 
-// P4-P12: the sheets of the frame's menu (or their own open), on rows put into the servers' test databases.
+// The sheets of the frame's menu (or their own open), on rows put into the servers' test databases.
 public class SheetTests : IClassFixture<PBProgram>
 {
     readonly PBProgram program;
@@ -34,7 +34,7 @@ public class SheetTests : IClassFixture<PBProgram>
     /// <summary>Opens a sheet from the frame's menu, then runs the checks on it.</summary>
     ScriptedHost RunSheet(string menuItem, params Step[] steps) => program.Run(LogIn().Append(Menu(menuItem)).Concat(steps));
 
-    // ---- P4 单品积分系数修正 ----
+    // ---- 单品积分系数修正 ----
     static void Goods()
     {
         Sql("gyfront", "INSERT INTO GOODS (GDNO, GDNAME, SUBCLSNO, DELCD, VIPSCORE) VALUES ('1001', '苹果', 'S1', 'N', 1.5), ('1002', '梨', 'S1', 'N', NULL), ('1003', '桃', 'S2', 'Y', 2)");
@@ -71,7 +71,7 @@ public class SheetTests : IClassFixture<PBProgram>
         Assert.Equal(after, v is DBNull ? null : (double?)(double)(decimal)v);
     }
 
-    // ---- P5 未生效倒扣率查询 ----
+    // ---- 未生效倒扣率查询 ----
     [Fact]
     public void subdisc_radio_buttons_switch_the_lists_and_the_row_shows_its_changes()
     {
@@ -97,7 +97,7 @@ public class SheetTests : IClassFixture<PBProgram>
         Assert.InRange(d.gb_2.Y.Value + d.gb_2.Height.Value, d.gb_2.Y.Value, d.WorkSpaceHeight().Value);
     }
 
-    // ---- P6 查询次分类初始扣率是否一致 ----
+    // ---- 查询次分类初始扣率是否一致 ----
     static void SubclassesOfBrand(string dept, string brand, params (string no, string pflag, decimal init)[] subs)
     {
         foreach (var x in subs)
@@ -148,7 +148,7 @@ public class SheetTests : IClassFixture<PBProgram>
         Assert.Equal(new[] { "A1,A2", "A1,A2" }, listed);
     }
 
-    // ---- P7 次分类有效期报警 ----
+    // ---- 次分类有效期报警 ----
     [Fact]
     public void subcls_date_warns_of_sub_classes_ending_within_15_days_with_their_goods_exports_and_filters()
     {
@@ -174,7 +174,7 @@ public class SheetTests : IClassFixture<PBProgram>
         Assert.Equal(new[] { "subclsno\tsubclsname\tdeptno\tcanceldate", "S1\t水果\t\t" + today.AddDays(5).ToString("yyyy-MM-dd") + " 00:00:00" }, lines.Take(2));
     }
 
-    // ---- P8 次分类有效时间设置 (opened by nothing: its own open, as a sheet) ----
+    // ---- 次分类有效时间设置 (opened by nothing: its own open, as a sheet) ----
     static Step OpenVdgddetl => (s, w) => Web.OpenSheet<c__w_vdgddetl_sub>(ref App.w_vdgddetl_sub, App.w_main_base);
     static void CancelDates(string delcd, DateTime current, DateTime line)
     {
@@ -209,7 +209,7 @@ public class SheetTests : IClassFixture<PBProgram>
         Assert.Equal(DateTime.Parse(after), Sql("gyfront", "SELECT CANCELDATE FROM SUBCLS WHERE SUBCLSNO = 'S1'"));
     }
 
-    // ---- P9 会员号码提取 ----
+    // ---- 会员号码提取 ----
     static void Members(string server, params (string card, string sex, string tel, string dept, decimal mny)[] rows)
     {
         foreach (var r in rows)
@@ -265,7 +265,7 @@ public class SheetTests : IClassFixture<PBProgram>
         Assert.Equal("", texts[1]);
     }
 
-    // ---- P10 会员单柜累计送分 ----
+    // ---- 会员单柜累计送分 ----
     [Fact]
     public void single_vipcardno_gives_points_per_counter_hides_details_exports_and_prints()
     {
@@ -306,7 +306,7 @@ public class SheetTests : IClassFixture<PBProgram>
         Assert.Equal(new[] { "001", "003" }, depts);
     }
 
-    // ---- P11 w_vipspcadd (opened by nothing: its own open) ----
+    // ---- w_vipspcadd (opened by nothing: its own open) ----
     static Step OpenVipspcadd => (s, w) => Web.Open<computer.c__w_vipspcadd>(ref App.w_vipspcadd);
     static void ImportFile(params string[] lines) => File.WriteAllLines("c:\\aa.txt", lines, Sybase.PowerBuilder.PBSystemFunctions.Ansi);
 
@@ -361,7 +361,7 @@ public class SheetTests : IClassFixture<PBProgram>
         Assert.Equal(new[] { refusal }.Where(x => x != null), host.Shown);
     }
 
-    // ---- P12 w_test (opened by nothing: its own open) ----
+    // ---- w_test (opened by nothing: its own open) ----
     [Fact]
     public void w_test_sums_2008_points_per_card_and_exports()
     {
