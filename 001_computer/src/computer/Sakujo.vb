@@ -9,7 +9,6 @@ Public Class Sakujo
     End Sub
 
     Private Sub btnSakujo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSakujo.Click
-        Dim kai As Integer = 0
         Select Case mastasw
             Case "機械区分マスタ"
                 Dim cmd As SqlCommand
