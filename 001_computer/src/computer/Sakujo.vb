@@ -12,8 +12,8 @@ Public Class Sakujo
         Select Case mastasw
             Case "機械区分マスタ"
                 Dim cmd As SqlCommand
-                Dim a1 As DialogResult = MessageBox.Show("「" & CmbSakujo.SelectedItem & "」を削除しますが、よろしいでしょうか？", "削除確認", MessageBoxButtons.YesNo, MessageBoxIcon.Question) ' OkとCanselを取得
-                If a1 = System.Windows.Forms.DialogResult.Yes Then
+                Dim result As DialogResult = MessageBox.Show("「" & CmbSakujo.SelectedItem & "」を削除しますが、よろしいでしょうか？", "削除確認", MessageBoxButtons.YesNo, MessageBoxIcon.Question) ' OkとCanselを取得
+                If result = System.Windows.Forms.DialogResult.Yes Then
                     cmd = New SqlCommand
                     cmd.Connection = cn
                     cmd.CommandText = "delete from 機械区分 where 機械区分=" & Microsoft.VisualBasic.Left(CmbSakujo.Text, InStr(1, CmbSakujo.Text, ".", CompareMethod.Text))
@@ -38,8 +38,8 @@ Public Class Sakujo
                 Close()
             Case "事象区分マスタ"
                 Dim cmd As SqlCommand
-                Dim a1 As DialogResult = MessageBox.Show("「" & CmbSakujo.SelectedItem & "」を削除しますが、よろしいでしょうか？", "削除確認", MessageBoxButtons.YesNo, MessageBoxIcon.Question) ' OkとCanselを取得
-                If a1 = System.Windows.Forms.DialogResult.Yes Then
+                Dim result As DialogResult = MessageBox.Show("「" & CmbSakujo.SelectedItem & "」を削除しますが、よろしいでしょうか？", "削除確認", MessageBoxButtons.YesNo, MessageBoxIcon.Question) ' OkとCanselを取得
+                If result = System.Windows.Forms.DialogResult.Yes Then
                     cmd = New SqlCommand
                     cmd.Connection = cn
                     cmd.CommandText = "delete from 事象区分 where 事象区分=" & Microsoft.VisualBasic.Left(CmbSakujo.Text, InStr(1, CmbSakujo.Text, ".", CompareMethod.Text))
@@ -64,8 +64,8 @@ Public Class Sakujo
                 Close()
             Case "メーカーマスタ"
                 Dim cmd As SqlCommand
-                Dim a1 As DialogResult = MessageBox.Show("「" & CmbSakujo.SelectedItem & "」を削除しますが、よろしいでしょうか？", "削除確認", MessageBoxButtons.YesNo, MessageBoxIcon.Question) ' OkとCanselを取得
-                If a1 = System.Windows.Forms.DialogResult.Yes Then
+                Dim result As DialogResult = MessageBox.Show("「" & CmbSakujo.SelectedItem & "」を削除しますが、よろしいでしょうか？", "削除確認", MessageBoxButtons.YesNo, MessageBoxIcon.Question) ' OkとCanselを取得
+                If result = System.Windows.Forms.DialogResult.Yes Then
                     cmd = New SqlCommand
                     cmd.Connection = cn
                     cmd.CommandText = "delete from メーカー where メーカーコード=" & Microsoft.VisualBasic.Left(CmbSakujo.Text, InStr(1, CmbSakujo.Text, ".", CompareMethod.Text))
