@@ -195,10 +195,7 @@ Public Class kihon
             End If
 
 
-            Dim target As Integer
-
-            target = dgvSagyo.CurrentCell.RowIndex
-            z = CType(target.ToString, Integer)
+            z = CType(dgvSagyo.CurrentCell.RowIndex.ToString, Integer)
 
 
             ' The shared fields are cleared at the top and filled from the selected row before the
