@@ -35,9 +35,7 @@ Public Class Jisyo
             Exit Sub
         End If
 
-        Dim returu As Boolean = Check_moji(Trim(stgJBun), 20, "事象内容")
-
-        If returu = False Then
+        If Check_moji(Trim(stgJBun), 20, "事象内容") = False Then
             Exit Sub
         End If
 
