@@ -241,7 +241,7 @@ Public Class EnUser
 
     End Sub
 
-    Private Sub CmbID_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmbID.SelectedIndexChanged
+    Private Sub CmbID_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmbID.SelectedIndexChanged
 
         txtShainNo.Text = ""
         txtUserID.Text = ""

@@ -8,7 +8,7 @@ Public Class Henkou
         txtNaiyo.Text = ""
     End Sub
 
-    Private Sub CmbHenkou_TextChanged(sender As System.Object, e As System.EventArgs) Handles CmbHenkou.SelectedIndexChanged
+    Private Sub CmbHenkou_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles CmbHenkou.SelectedIndexChanged
         ' Shows the part after the first "." of the entry. For example, "12.Lathe" gives Len 8 −
         ' InStr 3 = 5 characters, which is "Lathe". Without a "." InStr is 0, so the whole text is
         ' copied.
