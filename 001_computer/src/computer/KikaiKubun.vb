@@ -28,24 +28,24 @@ Public Class KikaiKubun
             End If
         End If
 
-        Dim tid As String
-        Dim iid As Integer
-        Dim sa As String
-        tid = ""
-        sa = ""
+        Dim head As String
+        Dim i As Integer
+        Dim similar As String
+        head = ""
+        similar = ""
         ' Similar names are those containing the first three characters of the new name, or the
         ' whole name if shorter. Quotes are doubled to keep the LIKE literal intact.
-        tid = Microsoft.VisualBasic.Left(Trim(Naiyo), 3)
-        Call sql("select 機械区分,種別内容 from 機械区分 where 種別内容 like '%" & tid.Replace("'", "''") & "%'")
+        head = Microsoft.VisualBasic.Left(Trim(Naiyo), 3)
+        Call sql("select 機械区分,種別内容 from 機械区分 where 種別内容 like '%" & head.Replace("'", "''") & "%'")
 
         If ds.Tables("保存").Rows.Count > 0 Then
-            For iid = 0 To ds.Tables("保存").Rows.Count - 1
-                sa += ds.Tables("保存").Rows(iid).Item(0) & "." & ds.Tables("保存").Rows(iid).Item(1) & vbCrLf
+            For i = 0 To ds.Tables("保存").Rows.Count - 1
+                similar += ds.Tables("保存").Rows(i).Item(0) & "." & ds.Tables("保存").Rows(i).Item(1) & vbCrLf
             Next
 
             Dim result As DialogResult
 
-            result = MessageBox.Show(sa & "が登録されていますが、よろしいでしょうか？", "確認", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
+            result = MessageBox.Show(similar & "が登録されていますが、よろしいでしょうか？", "確認", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
 
             If result = DialogResult.No Then Exit Sub
 

@@ -24,8 +24,8 @@ Public Class Maker
         Dim makerMei As String
         Dim atai As Integer
         Dim i As Integer
-        Dim kaka As String = ""
-        Dim ato As String
+        Dim similar As String = ""
+        Dim head As String
         Dim kekka As DialogResult
         makerMei = InputBox("メーカー名を入力してください。", "メーカーマスタ登録")
         ' InputBox returns "" on Cancel, so Cancel ends here too.
@@ -42,16 +42,16 @@ Public Class Maker
                 Exit Sub
             End If
         End If
-        ato = ""
+        head = ""
         ' The first three characters of the trimmed name are used as a substring pattern. A
         ' shorter name is used whole, and quotes are doubled for the literal.
-        ato = Microsoft.VisualBasic.Left(Trim(makerMei), 3)
-        sql("select メーカーコード,メーカー名 from メーカー where メーカー名 like '%" & ato.Replace("'", "''") & "%'")
+        head = Microsoft.VisualBasic.Left(Trim(makerMei), 3)
+        sql("select メーカーコード,メーカー名 from メーカー where メーカー名 like '%" & head.Replace("'", "''") & "%'")
         If ds.Tables("保存").Rows.Count > 0 Then
             For i = 0 To ds.Tables("保存").Rows.Count - 1
-                kaka += ds.Tables("保存").Rows(i).Item(0) & "." & ds.Tables("保存").Rows(i).Item(1) & vbCrLf
+                similar += ds.Tables("保存").Rows(i).Item(0) & "." & ds.Tables("保存").Rows(i).Item(1) & vbCrLf
             Next
-            kekka = MessageBox.Show(kaka + "が登録されていますが、よろしいでしょうか？", "確認", System.Windows.Forms.MessageBoxButtons.YesNo, System.Windows.Forms.MessageBoxIcon.Question)
+            kekka = MessageBox.Show(similar + "が登録されていますが、よろしいでしょうか？", "確認", System.Windows.Forms.MessageBoxButtons.YesNo, System.Windows.Forms.MessageBoxIcon.Question)
             If kekka = System.Windows.Forms.DialogResult.No Then Exit Sub
             ' The next code is max + 1, e.g. max 7 gives 8. An empty table returns NULL, so the
             ' first code is 1.
