@@ -1,4 +1,4 @@
-''' <summary>The main window's jobs C1-C7, C16 and C17, through kihon's tabs, menus and grids.</summary>
+''' <summary>The main window kihon: its tabs, menus and grids.</summary>
 Public Class KihonTests
     Inherits Notes
 
@@ -7,7 +7,7 @@ Public Class KihonTests
     End Sub
 
     <Fact>
-    Public Sub C1_StartListsOpenIncidents_AndOneTabPerCategory()
+    Public Sub StartListsOpenIncidents_AndOneTabPerCategory()
         Assert.Equal({"作業一覧", "パソコン", "プリンタ", "サーバ"}, Main.tbc.TabPages.Cast(Of TabPage)().Select(Function(t) t.Text))
         Assert.Equal({"3", "1"}, Column(Grid(0), 0))
         Assert.Equal({"", "2024/04/01"}, Column(Grid(0), 1))
@@ -19,7 +19,7 @@ Public Class KihonTests
     End Sub
 
     <Fact>
-    Public Sub C2_AllAndOpenIncidentsToggle()
+    Public Sub AllAndOpenIncidentsToggle()
         Main.全表示ToolStripMenuItem.PerformClick()
         Assert.Equal({"3", "1", "2"}, Column(Grid(0), 0))
         Assert.Equal({"", "", "2024/04/06"}, Column(Grid(0), 7))
@@ -30,7 +30,7 @@ Public Class KihonTests
     End Sub
 
     <Fact>
-    Public Sub C3_RefreshReloadsTheWorkList_AndAnEmptyListRemovesTheGrid()
+    Public Sub RefreshReloadsTheWorkList_AndAnEmptyListRemovesTheGrid()
         Assert.NotNull(Main)
         Exec("update 発生 set 事象内容 = 'Excelが起動しない(再)' where ID = 1", "computer")
         Main.最新のToolStripMenuItem.PerformClick()
@@ -41,7 +41,7 @@ Public Class KihonTests
     End Sub
 
     <Fact>
-    Public Sub C4_ScrappedAndInUseMachinesToggle_AndRefreshKeepsTheMode()
+    Public Sub ScrappedAndInUseMachinesToggle_AndRefreshKeepsTheMode()
         ShowTab(1)
         Main.表示ToolStripMenuItem.PerformClick()
         Main.廃却物ToolStripMenuItem.PerformClick()
@@ -56,7 +56,7 @@ Public Class KihonTests
     End Sub
 
     <Fact>
-    Public Sub C5_NewIncidentAndNewMachine()
+    Public Sub NewIncidentAndNewMachine()
         Main.新規作成ToolStripMenuItem.PerformClick()
         Dim s As computer.EnSagyo = Open(Of computer.EnSagyo)()
         Assert.Equal({"作業情報を入力してください。", "登録"}, {s.lblBun.Text, s.btnJikkou.Text})
@@ -93,7 +93,7 @@ Public Class KihonTests
     End Sub
 
     <Fact>
-    Public Sub C6_ChangeOpensTheRecord_FromTheMenuAndByDoubleClick()
+    Public Sub ChangeOpensTheRecord_FromTheMenuAndByDoubleClick()
         Dim seen As New List(Of String)
         Dim shown As New List(Of String)
         Dim change As Action(Of computer.EnSagyo) = Sub(f)
@@ -134,7 +134,7 @@ Public Class KihonTests
     End Sub
 
     <Fact>
-    Public Sub C7_DeleteAsksThenDeletesTheIncidentOrMachine()
+    Public Sub DeleteAsksThenDeletesTheIncidentOrMachine()
         Grid(0).CurrentCell = Grid(0)(0, 0)
         Dim seen = Drive(Sub() Main.削除ToolStripMenuItem.PerformClick())
         ShowTab(1)
@@ -147,7 +147,7 @@ Public Class KihonTests
     End Sub
 
     <Fact>
-    Public Sub C16_ExitAsksFirst()
+    Public Sub ExitAsksFirst()
         Assert.Equal({"確認: 管理者のノート～コンピュータ編～を終了します。よろしいですか？"}, Drive(Sub() Main.終了ToolStripMenuItem.PerformClick(), DialogResult.No))
         Assert.True(Main.Visible)
         Drive(Sub() Main.終了ToolStripMenuItem.PerformClick())
@@ -155,7 +155,7 @@ Public Class KihonTests
     End Sub
 
     <Fact>
-    Public Sub C17_ResizingTheWindowResizesTheGrids()
+    Public Sub ResizingTheWindowResizesTheGrids()
         Main.Size = New Drawing.Size(1200, 700)
         Application.DoEvents()
         Assert.Equal({1185, 615, 198}, {Grid(0).Width, Grid(0).Height, Grid(0).Columns(9).Width})
@@ -163,7 +163,7 @@ Public Class KihonTests
     End Sub
 
     <Fact>
-    Public Sub C2_C17_EmptyTablesAtStart_ShowAllRefreshAndResize()
+    Public Sub EmptyTablesAtStart_ShowAllRefreshAndResize()
         Main.Dispose()
         Exec("delete from 発生 delete from 機械", "computer")
         Dim k As computer.kihon = CType(StartMainForm(GetType(computer.kihon).Assembly), computer.kihon)

@@ -1,7 +1,7 @@
 Imports System.IO
 Imports System.Reflection
 
-''' <summary>The masters C11-C14 (the trial limit of 5 rows stays in force) and the CSV export C15.</summary>
+''' <summary>The masters (the trial limit of 5 rows stays in force) and the CSV export.</summary>
 Public Class MasterTests
     Inherits Notes
 
@@ -14,7 +14,7 @@ Public Class MasterTests
     End Function
 
     <Fact>
-    Public Sub C11_UserMaster_RegistersWithChecksAndTrialLimit_ChangesAndDeletes()
+    Public Sub UserMaster_RegistersWithChecksAndTrialLimit_ChangesAndDeletes()
         Dim states As String() = Nothing
         Dim opens As New Queue(Of Action(Of computer.EnUser))
         opens.Enqueue(Sub(e)
@@ -64,7 +64,7 @@ Public Class MasterTests
     <InlineData("機械区分マスタToolStripMenuItem", "機械区分", "種別内容", 30, "パソコン２")>
     <InlineData("メーカーマスタToolStripMenuItem", "メーカー", "メーカー名", 20, "富士通２")>
     <InlineData("事象マスタToolStripMenuItem", "事象区分", "事象内容", 20, "異常連絡２")>
-    Public Sub C12_C14_Masters_RegisterWithChecksAndTrialLimit_ChangeAndDelete(ByVal menu As String, ByVal table As String, ByVal name As String, ByVal limit As Integer, ByVal similar As String)
+    Public Sub Masters_RegisterWithChecksAndTrialLimit_ChangeAndDelete(ByVal menu As String, ByVal table As String, ByVal name As String, ByVal limit As Integer, ByVal similar As String)
         Dim menuItem As ToolStripMenuItem = CType(GetType(computer.kihon).GetProperty(menu, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(Main), ToolStripMenuItem)
         ' 変更 and 削除 come right after the refused registration, and 変更 again after a similar name is declined.
         Dim shown As String = Nothing
@@ -106,7 +106,7 @@ Public Class MasterTests
     End Sub
 
     <Fact>
-    Public Sub C15_CsvExport_OnlyOnTheWorkTab_RefusesBadDates_AndWritesShiftJis()
+    Public Sub CsvExport_OnlyOnTheWorkTab_RefusesBadDates_AndWritesShiftJis()
         ShowTab(1)
         Main.ファイルToolStripMenuItem.PerformClick()
         Assert.False(Main.出力ToolStripMenuItem.Enabled)

@@ -1,6 +1,6 @@
 Imports System.Reflection
 
-''' <summary>The searches C8-C10: 作業検索, 機械検索 and the person search of the entry forms.</summary>
+''' <summary>The searches: 作業検索, 機械検索 and the person search of the entry forms.</summary>
 Public Class SearchTests
     Inherits Notes
 
@@ -9,7 +9,7 @@ Public Class SearchTests
     End Sub
 
     <Fact>
-    Public Sub C8_IncidentSearch_ChecksDates_AndAResultOpensForChange()
+    Public Sub IncidentSearch_ChecksDates_AndAResultOpensForChange()
         Main.作業検索ToolStripMenuItem.PerformClick()
         Dim s As computer.SagyoKensaku = Open(Of computer.SagyoKensaku)()
         s.MtxtHi1.Text = "2024/13/01"
@@ -37,7 +37,7 @@ Public Class SearchTests
     End Sub
 
     <Fact>
-    Public Sub C9_MachineSearch_DoubleClickOpensTheMachineForChange()
+    Public Sub MachineSearch_DoubleClickOpensTheMachineForChange()
         Dim found As String() = Nothing
         Dim shown As New List(Of String)
         Drive(Sub() Main.機械検索ToolStripMenuItem.PerformClick(),
@@ -61,7 +61,7 @@ Public Class SearchTests
     End Sub
 
     <Fact>
-    Public Sub C10_UserSearch_ChecksInput_ShowsRetiredUsers_AndFillsTheCallersCombo()
+    Public Sub UserSearch_ChecksInput_ShowsRetiredUsers_AndFillsTheCallersCombo()
         Main.新規作成ToolStripMenuItem.PerformClick()
         Dim s As computer.EnSagyo = Open(Of computer.EnSagyo)()
         Dim lists As New List(Of String())
