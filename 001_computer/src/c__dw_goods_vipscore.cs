@@ -10,7 +10,7 @@ public partial class c__dw_goods_vipscore : c__w_basewin_base
     {
         get
         {
-            return (c__dw_goods_vipscore.c__dw_main)(object)base.dw_main;
+            return (c__dw_goods_vipscore.c__dw_main)base.dw_main;
         }
         set
         {
@@ -22,7 +22,7 @@ public partial class c__dw_goods_vipscore : c__w_basewin_base
     {
         get
         {
-            return (c__dw_goods_vipscore.c__st_title)(object)base.st_title;
+            return (c__dw_goods_vipscore.c__st_title)base.st_title;
         }
         set
         {
@@ -47,12 +47,12 @@ public partial class c__dw_goods_vipscore : c__w_basewin_base
     {
         PBInt pbIndex = PBInt.DefaultValue;
         base.create();
-        this.st_1 = (c__dw_goods_vipscore.c__st_1)(object)this.CreateInstance((PBPowerObject)this, "c__st_1");
-        this.st_2 = (c__dw_goods_vipscore.c__st_2)(object)this.CreateInstance((PBPowerObject)this, "c__st_2");
-        this.sle_1 = (c__dw_goods_vipscore.c__sle_1)(object)this.CreateInstance((PBPowerObject)this, "c__sle_1");
-        this.st_3 = (c__dw_goods_vipscore.c__st_3)(object)this.CreateInstance((PBPowerObject)this, "c__st_3");
-        this.sle_2 = (c__dw_goods_vipscore.c__sle_2)(object)this.CreateInstance((PBPowerObject)this, "c__sle_2");
-        this.st_4 = (c__dw_goods_vipscore.c__st_4)(object)this.CreateInstance((PBPowerObject)this, "c__st_4");
+        this.st_1 = (c__dw_goods_vipscore.c__st_1)this.CreateInstance(this, "c__st_1");
+        this.st_2 = (c__dw_goods_vipscore.c__st_2)this.CreateInstance(this, "c__st_2");
+        this.sle_1 = (c__dw_goods_vipscore.c__sle_1)this.CreateInstance(this, "c__sle_1");
+        this.st_3 = (c__dw_goods_vipscore.c__st_3)this.CreateInstance(this, "c__st_3");
+        this.sle_2 = (c__dw_goods_vipscore.c__sle_2)this.CreateInstance(this, "c__sle_2");
+        this.st_4 = (c__dw_goods_vipscore.c__st_4)this.CreateInstance(this, "c__st_4");
         pbIndex = (PBInt)Sybase.PowerBuilder.PBSystemFunctions.UpperBound((PBAny)(PBArray)this.Control);
         ((PBArray)this.Control)[this.Control.Extend((int)((PBLong)pbIndex + (PBLong)new PBInt(1)))] = (object)this.st_1;
         ((PBArray)this.Control)[this.Control.Extend((int)((PBLong)pbIndex + (PBLong)new PBInt(2)))] = (object)this.st_2;
@@ -68,14 +68,14 @@ public partial class c__dw_goods_vipscore : c__w_basewin_base
         base.destroy();
         if ((bool)Sybase.PowerBuilder.PBSystemFunctions.IsValid((PBPowerObject)this.MenuID))
         {
-            ((IPBSession)Sybase.PowerBuilder.Web.PBSession.CurrentSession).DestroyObject((object)this.MenuID);
+            ((IPBSession)Sybase.PowerBuilder.Web.PBSession.CurrentSession).DestroyObject(this.MenuID);
         }
-        ((IPBSession)Sybase.PowerBuilder.Web.PBSession.CurrentSession).DestroyObject((object)this.st_1);
-        ((IPBSession)Sybase.PowerBuilder.Web.PBSession.CurrentSession).DestroyObject((object)this.st_2);
-        ((IPBSession)Sybase.PowerBuilder.Web.PBSession.CurrentSession).DestroyObject((object)this.sle_1);
-        ((IPBSession)Sybase.PowerBuilder.Web.PBSession.CurrentSession).DestroyObject((object)this.st_3);
-        ((IPBSession)Sybase.PowerBuilder.Web.PBSession.CurrentSession).DestroyObject((object)this.sle_2);
-        ((IPBSession)Sybase.PowerBuilder.Web.PBSession.CurrentSession).DestroyObject((object)this.st_4);
+        ((IPBSession)Sybase.PowerBuilder.Web.PBSession.CurrentSession).DestroyObject(this.st_1);
+        ((IPBSession)Sybase.PowerBuilder.Web.PBSession.CurrentSession).DestroyObject(this.st_2);
+        ((IPBSession)Sybase.PowerBuilder.Web.PBSession.CurrentSession).DestroyObject(this.sle_1);
+        ((IPBSession)Sybase.PowerBuilder.Web.PBSession.CurrentSession).DestroyObject(this.st_3);
+        ((IPBSession)Sybase.PowerBuilder.Web.PBSession.CurrentSession).DestroyObject(this.sle_2);
+        ((IPBSession)Sybase.PowerBuilder.Web.PBSession.CurrentSession).DestroyObject(this.st_4);
     }
 
     [PBEventToken(PBEventTokens.pbm_open)]
@@ -108,15 +108,15 @@ public partial class c__dw_goods_vipscore : c__w_basewin_base
             return;
         }
 
-        IPBValue[] countResult = new IPBValue[] { (IPBValue)goodsCount };
+        IPBValue[] countResult = new IPBValue[] { goodsCount };
         DBStatement countStatement = new DBStatement(
             new string[] { "select count (*)    from GOODS    WHERE (GOODS.GDNO = ", ")AND    (GOODS.DELCD ='N')   " },
-            new IPBValue[] { (IPBValue)goodsNo });
+            new IPBValue[] { goodsNo });
         DBStatement countSelect = new DBStatement(countStatement, new DBOutputVarInfo[] { new DBOutputVarInfo(false) });
         PBSQL.Select(
             ((PBSessionBase)Sybase.PowerBuilder.Web.PBSession.CurrentSession).rtthis,
             countSelect,
-            new IPBValue[] { (IPBValue)goodsNo },
+            new IPBValue[] { goodsNo },
             countResult,
             new PBDataType[] { PBDataType.Int },
             c__computer.GetCurrentApplication().front);
@@ -145,11 +145,11 @@ public partial class c__dw_goods_vipscore : c__w_basewin_base
         {
             DBStatement clearStatement = new DBStatement(
                 new string[] { "update GOODS    SET VIPSCORE = NULL    WHERE GOODS.GDNO = ", "    " },
-                new IPBValue[] { (IPBValue)goodsNo });
+                new IPBValue[] { goodsNo });
             PBSQL.Update(
                 ((PBSessionBase)Sybase.PowerBuilder.Web.PBSession.CurrentSession).rtthis,
                 clearStatement,
-                new IPBValue[] { (IPBValue)goodsNo },
+                new IPBValue[] { goodsNo },
                 c__computer.GetCurrentApplication().front);
         }
         else
@@ -157,11 +157,11 @@ public partial class c__dw_goods_vipscore : c__w_basewin_base
             score = Sybase.PowerBuilder.PBSystemFunctions.Double((PBAny)scoreText);
             DBStatement scoreStatement = new DBStatement(
                 new string[] { "update GOODS    SET VIPSCORE = ", "    WHERE GOODS.GDNO = ", "    " },
-                new IPBValue[] { (IPBValue)score, (IPBValue)goodsNo });
+                new IPBValue[] { score, goodsNo });
             PBSQL.Update(
                 ((PBSessionBase)Sybase.PowerBuilder.Web.PBSession.CurrentSession).rtthis,
                 scoreStatement,
-                new IPBValue[] { (IPBValue)score, (IPBValue)goodsNo },
+                new IPBValue[] { score, goodsNo },
                 c__computer.GetCurrentApplication().front);
         }
 

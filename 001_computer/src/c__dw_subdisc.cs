@@ -47,12 +47,12 @@ public partial class c__dw_subdisc : c__w_basewin_base2
 		PBInt li_Cur = new PBInt();
 
 		base.create();
-		this.rb_1 = (c__rb_1)this.CreateInstance((PBPowerObject)this,"c__rb_1");
-		this.rb_2 = (c__rb_2)this.CreateInstance((PBPowerObject)this,"c__rb_2");
-		this.rb_3 = (c__rb_3)this.CreateInstance((PBPowerObject)this,"c__rb_3");
-		this.rb_4 = (c__rb_4)this.CreateInstance((PBPowerObject)this,"c__rb_4");
-		this.gb_1 = (c__gb_1)this.CreateInstance((PBPowerObject)this,"c__gb_1");
-		this.gb_2 = (c__gb_2)this.CreateInstance((PBPowerObject)this,"c__gb_2");
+		this.rb_1 = (c__rb_1)this.CreateInstance(this,"c__rb_1");
+		this.rb_2 = (c__rb_2)this.CreateInstance(this,"c__rb_2");
+		this.rb_3 = (c__rb_3)this.CreateInstance(this,"c__rb_3");
+		this.rb_4 = (c__rb_4)this.CreateInstance(this,"c__rb_4");
+		this.gb_1 = (c__gb_1)this.CreateInstance(this,"c__gb_1");
+		this.gb_2 = (c__gb_2)this.CreateInstance(this,"c__gb_2");
 		li_Cur = (PBInt)PBSystemFunctions.UpperBound((PBAny)this.Control);
 		this.Control[this.Control.Extend((int)(li_Cur + 1))] = (PBAny)this.rb_1;
 		this.Control[this.Control.Extend((int)(li_Cur + 2))] = (PBAny)this.rb_2;
@@ -69,14 +69,14 @@ public partial class c__dw_subdisc : c__w_basewin_base2
 		base.destroy();
 		if ( (bool)PBSystemFunctions.IsValid((PBPowerObject)this.MenuID) )
 		{
-			((IPBSession)PBSession.CurrentSession).DestroyObject((object)this.MenuID);
+			((IPBSession)PBSession.CurrentSession).DestroyObject(this.MenuID);
 		}
-		((IPBSession)PBSession.CurrentSession).DestroyObject((object)this.rb_1);
-		((IPBSession)PBSession.CurrentSession).DestroyObject((object)this.rb_2);
-		((IPBSession)PBSession.CurrentSession).DestroyObject((object)this.rb_3);
-		((IPBSession)PBSession.CurrentSession).DestroyObject((object)this.rb_4);
-		((IPBSession)PBSession.CurrentSession).DestroyObject((object)this.gb_1);
-		((IPBSession)PBSession.CurrentSession).DestroyObject((object)this.gb_2);
+		((IPBSession)PBSession.CurrentSession).DestroyObject(this.rb_1);
+		((IPBSession)PBSession.CurrentSession).DestroyObject(this.rb_2);
+		((IPBSession)PBSession.CurrentSession).DestroyObject(this.rb_3);
+		((IPBSession)PBSession.CurrentSession).DestroyObject(this.rb_4);
+		((IPBSession)PBSession.CurrentSession).DestroyObject(this.gb_1);
+		((IPBSession)PBSession.CurrentSession).DestroyObject(this.gb_2);
 	}
 
 	[PBEventToken(PBEventTokens.pbm_size)]

@@ -414,7 +414,7 @@ public partial class c__w_error_trap : PBWindow {
 			PBSystemFunctions.PrintDataWindow(ll_job, ((c__w_error_trap)Parent).dw_error);
 			PBSystemFunctions.PrintClose(ll_job);
 			
-			((c__cb_continue)((c__w_error_trap)Parent).cb_continue).SetFocus();
+			((c__w_error_trap)Parent).cb_continue.SetFocus();
 			
 			return new PBLong(0);
 		}
