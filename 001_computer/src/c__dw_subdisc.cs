@@ -84,7 +84,6 @@ public partial class c__dw_subdisc : c__w_basewin_base2
 	public override PBLong resize (PBULong sizetype, PBInt newwidth, PBInt newheight)
 	{
 		PBInt li_Offset = new PBInt(8);
-		PBLong l_Rc = new PBLong();
 
 		this.st_title.X = li_Offset;
 		this.st_title.Y = li_Offset;
@@ -113,15 +112,13 @@ public partial class c__dw_subdisc : c__w_basewin_base2
 		this.dw_main.Y = this.gb_2.Y + li_Offset + 8 + this.rb_3.Height + li_Offset * 3;
 		this.dw_main.Width = this.gb_2.Width - li_Offset * 5;
 		this.dw_main.Height = this.gb_2.Height - li_Offset - this.rb_3.Height - li_Offset;
-		return l_Rc;
+		return new PBLong(0);
 	}
 
 	[PBEvent("open")]
 	[PBEventToken(PBEventTokens.pbm_open)]
 	public override PBLong open ()
 	{
-		PBLong l_Rc = new PBLong();
-
 		c__computer.GetCurrentApplication().m_gift_main.mf_toolbar(new PBString("sx"));
 		this.Title = this.st_title.Text;
 		this.dw_main.SetRowFocusIndicator(new PBRowFocusIndValue(PBRowFocusInd.Hand));
@@ -130,7 +127,7 @@ public partial class c__dw_subdisc : c__w_basewin_base2
 		this.dw_head.SetTransObject(c__computer.GetCurrentApplication().front);
 		this.dw_main.SetTransObject(c__computer.GetCurrentApplication().front);
 		this.ue_refresh();
-		return l_Rc;
+		return new PBLong(0);
 	}
 
 	[PBEvent("ue_refresh")]
@@ -241,8 +238,6 @@ public partial class c__dw_subdisc : c__w_basewin_base2
 		[PBEventToken(PBEventTokens.pbm_bnclicked)]
 		public override PBLong clicked ()
 		{
-			PBLong l_Rc = new PBLong();
-
 			if ( (bool)this.Checked )
 			{
 				((c__dw_subdisc)this.Parent).dw_head.DataObject = "dw_vdisc";
@@ -250,7 +245,7 @@ public partial class c__dw_subdisc : c__w_basewin_base2
 				((c__dw_subdisc)this.Parent).ue_refresh();
 				((c__dw_subdisc)this.Parent).st_title.Text = "未生效倒扣率变更单";
 			}
-			return l_Rc;
+			return new PBLong(0);
 		}
 		private void _init ()
 		{
@@ -288,8 +283,6 @@ public partial class c__dw_subdisc : c__w_basewin_base2
 		[PBEventToken(PBEventTokens.pbm_bnclicked)]
 		public override PBLong clicked ()
 		{
-			PBLong l_Rc = new PBLong();
-
 			if ( (bool)this.Checked )
 			{
 				((c__dw_subdisc)this.Parent).dw_head.DataObject = "dw_vdisc_2";
@@ -297,7 +290,7 @@ public partial class c__dw_subdisc : c__w_basewin_base2
 				((c__dw_subdisc)this.Parent).ue_refresh();
 				((c__dw_subdisc)this.Parent).st_title.Text = "未弹回原扣次分类";
 			}
-			return l_Rc;
+			return new PBLong(0);
 		}
 		private void _init ()
 		{
@@ -335,7 +328,6 @@ public partial class c__dw_subdisc : c__w_basewin_base2
 		public override PBLong clicked ()
 		{
 			PBString ls_subclsno = new PBString();
-			PBLong l_Rc = new PBLong();
 
 			if ( (bool)this.Checked )
 			{
@@ -355,7 +347,7 @@ public partial class c__dw_subdisc : c__w_basewin_base2
 					}
 				}
 			}
-			return l_Rc;
+			return new PBLong(0);
 		}
 		private void _init ()
 		{
@@ -394,7 +386,6 @@ public partial class c__dw_subdisc : c__w_basewin_base2
 		public override PBLong clicked ()
 		{
 			PBString ls_subclsno = new PBString();
-			PBLong l_Rc = new PBLong();
 
 			if ( (bool)this.Checked )
 			{
@@ -414,7 +405,7 @@ public partial class c__dw_subdisc : c__w_basewin_base2
 					}
 				}
 			}
-			return l_Rc;
+			return new PBLong(0);
 		}
 		private void _init ()
 		{

@@ -21,7 +21,6 @@ public partial class c__vu_filtercol : Sybase.PowerBuilder.Web.PBDataWindow {
     [PBFunction("of_init", new string[] { "datawindow", "string" }, Sybase.PowerBuilder.PBModifier.PUBLIC, Sybase.PowerBuilder.PBFunctionType.Function)]
     public virtual void of_init(Sybase.PowerBuilder.Web.PBDataWindow adw_dw, PBString as_colname)  {
         Sybase.PowerBuilder.PBString ls_colText = PBString.DefaultValue;
-        PBString ls_colname = PBString.DefaultValue;
         PBString ls_coltype = PBString.DefaultValue;
         PBString ls_display = PBString.DefaultValue;
         PBLong ll_rows = PBLong.DefaultValue;
@@ -181,7 +180,6 @@ public partial class c__vu_filtercol : Sybase.PowerBuilder.Web.PBDataWindow {
     public override Sybase.PowerBuilder.PBLong clicked(PBInt xpos, PBInt ypos, PBLong row, Sybase.PowerBuilder.PBDWObject dwo)  {
         PBString ls_colName = PBString.DefaultValue;
         Sybase.PowerBuilder.PBDataWindowChild ldwc_dddw = (Sybase.PowerBuilder.PBDataWindowChild)((Sybase.PowerBuilder.IPBSession)Sybase.PowerBuilder.PBSessionBase.GetCurrentSession()).CreateInstance(typeof(Sybase.PowerBuilder.PBDataWindowChild));
-        PBLong ll_rowCount = PBLong.DefaultValue;
         if (new PBBoolean((row <= new PBInt(0)))){
             return new PBLong(0);
         }
@@ -197,7 +195,6 @@ public partial class c__vu_filtercol : Sybase.PowerBuilder.Web.PBDataWindow {
         PBString ls_colName = PBString.DefaultValue;
         PBString ls_filStr = PBString.DefaultValue;
         Sybase.PowerBuilder.PBDataWindowChild ldwc_dddw = (Sybase.PowerBuilder.PBDataWindowChild)((Sybase.PowerBuilder.IPBSession)Sybase.PowerBuilder.PBSessionBase.GetCurrentSession()).CreateInstance(typeof(Sybase.PowerBuilder.PBDataWindowChild));
-        PBLong ll_rowCount = PBLong.DefaultValue;
         ls_colName = GetColumnName();
         if (new PBBoolean((row <= new PBInt(0)))){
             return new PBLong(0);
@@ -214,7 +211,6 @@ public partial class c__vu_filtercol : Sybase.PowerBuilder.Web.PBDataWindow {
 
     [PBEvent("itemchanged"), PBEventToken(PBEventTokens.pbm_dwnitemchange)]
     public override Sybase.PowerBuilder.PBLong itemchanged(PBLong row, Sybase.PowerBuilder.PBDWObject dwo, PBString data)  {
-        PBLong rtnval = PBLong.DefaultValue;
         ((Sybase.PowerBuilder.PBPowerObject)(Sybase.PowerBuilder.Web.PBGraphicObject)this.Parent).PostEvent(new PBString("ue_getfilstr"));
         return new PBLong(0);
     }

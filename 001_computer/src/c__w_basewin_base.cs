@@ -107,7 +107,6 @@ public partial class c__w_basewin_base : PBWindow
     public override PBLong resize(PBULong sizetype, PBInt newwidth, PBInt newheight)
     {
         PBInt i_titleborder = new PBInt(8);
-        PBLong ll_datawindowX = PBLong.DefaultValue;
         this.st_title.X = i_titleborder;
         this.st_title.Y = i_titleborder;
         this.st_title.Width = (PBInt) (this.WorkSpaceWidth() - i_titleborder - i_titleborder);
@@ -151,7 +150,6 @@ public partial class c__w_basewin_base : PBWindow
     [PBEventToken(PBEventTokens.pbm_open)]
     public override PBLong open()
     {
-        PBLong ll = PBLong.DefaultValue;
         c__computer.GetCurrentApplication().m_gift_main.mf_toolbar(new PBString("sx"));
         this.Title = this.st_title.Text;
         this.dw_main.SetRowFocusIndicator(new PBRowFocusIndValue(PBRowFocusInd.FOCUSRECT));

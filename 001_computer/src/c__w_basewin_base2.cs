@@ -75,7 +75,6 @@ public partial class c__w_basewin_base2 : PBWindow {
 	public override PBLong resize(PBULong sizetype,PBInt newwidth,PBInt newheight)
 	{
 		PBInt li_x = new PBInt(8);
-		PBLong ll_height = PBLong.DefaultValue;
 		st_title.X = li_x;
 		st_title.Y = li_x;
 		st_title.Width = (PBInt)((long)WorkSpaceWidth()-(long)li_x-(long)li_x);
@@ -114,7 +113,6 @@ public partial class c__w_basewin_base2 : PBWindow {
 	[PBEventAttribute("open")]
 	public override PBLong open()
 	{
-		PBLong ll_rtn = PBLong.DefaultValue;
 		c__computer.GetCurrentApplication().m_gift_main.mf_toolbar(new PBString("sx"));
 		Title = st_title.Text;
 		dw_main.SetRowFocusIndicator(new PBRowFocusIndValue(PBRowFocusInd.Hand));
@@ -127,7 +125,6 @@ public partial class c__w_basewin_base2 : PBWindow {
 	public override PBLong closequery()
 	{
 		PBInt r = PBInt.DefaultValue;
-		PBLong ll_rtn = PBLong.DefaultValue;
 		dw_main.AcceptText();
 		if ((bool)((long)dw_main.DeletedCount()+(long)dw_main.ModifiedCount()>0)) {
 			r = PBSystemFunctions.MessageBox(new PBString("提示信息"),new PBString("退出时是否保存？"),new PBIconValue(PBIcon.Question),new PBButtonValue(PBButton.YesNoCancel),new PBInt(1));

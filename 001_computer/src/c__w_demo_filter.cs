@@ -18,13 +18,8 @@ public partial class c__w_demo_filter : PBWindow {
 
 		[PBEvent("clicked"), PBEventToken(PBEventTokens.pbm_bnclicked)]
 		public override PBLong clicked(){
-			PBLong rtn__ = PBLong.DefaultValue;
-
-			c__w_demo_filter cc__ = ((c__w_demo_filter)Parent);
-
-			c__gf_filsort.gf_filsort(cc__.dw_1, new PBString("sort"));
-			rtn__ = new PBLong(0);
-			return rtn__;
+			c__gf_filsort.gf_filsort(((c__w_demo_filter)Parent).dw_1, new PBString("sort"));
+			return new PBLong(0);
 		}
 
 
@@ -63,13 +58,8 @@ public partial class c__w_demo_filter : PBWindow {
 
 		[PBEvent("clicked"), PBEventToken(PBEventTokens.pbm_bnclicked)]
 		public override PBLong clicked(){
-			PBLong rtn__ = PBLong.DefaultValue;
-
-			c__w_demo_filter cc__ = ((c__w_demo_filter)Parent);
-
-			c__gf_filsort.gf_filsort(cc__.dw_1, new PBString("filter"));
-			rtn__ = new PBLong(0);
-			return rtn__;
+			c__gf_filsort.gf_filsort(((c__w_demo_filter)Parent).dw_1, new PBString("filter"));
+			return new PBLong(0);
 		}
 
 
@@ -174,12 +164,8 @@ public partial class c__w_demo_filter : PBWindow {
 
 	[PBEvent("open"), PBEventToken(PBEventTokens.pbm_open)]
    public override PBLong open(){
-      PBLong rtn__ = PBLong.DefaultValue;
-	  c__w_demo_filter cc__ = this;
-
-  	  cc__.dw_1.ImportFile(new PBString("demo.txt"));
-      rtn__ = new PBLong(0);
-      return rtn__;
+  	  dw_1.ImportFile(new PBString("demo.txt"));
+      return new PBLong(0);
    }
 
    #endregion

@@ -107,7 +107,6 @@ public partial class c__w_dw_print_preview_popup : PBWindow
 	public override PBLong open ()
 	{
 		PBBlob ls_style = PBBlob.DefaultValue;
-		PBLong li_ret = PBLong.DefaultValue;
 
 		this.idw_data = (PBDataWindow) (PBPowerObject) PBSystemFunctions.PBCheckNull(c__computer.GetCurrentApplication().message.PowerObjectParm);
 		this.dw_print.Create(idw_data.Describe(new PBString("datawindow.syntax")));
@@ -137,7 +136,6 @@ public partial class c__w_dw_print_preview_popup : PBWindow
 		PBInt li_objwidth = PBInt.DefaultValue;
 		PBInt li_disty = PBInt.DefaultValue;
 		PBInt li_distx = PBInt.DefaultValue;
-		PBLong lret_i = PBLong.DefaultValue;
 
 		li_distx = new PBInt(9);
 		li_disty = new PBInt(12);
@@ -169,8 +167,6 @@ public partial class c__w_dw_print_preview_popup : PBWindow
 	[PBEvent("closequery")]
 	public override PBLong closequery ()
 	{
-		PBLong result = PBLong.DefaultValue;
-
 		return new PBLong(0);
 	}
 
@@ -181,8 +177,6 @@ public partial class c__w_dw_print_preview_popup : PBWindow
 		[PBEvent("scrollvertical")]
 		public override PBLong scrollvertical (PBLong scrollpos)
 		{
-			PBLong result = PBLong.DefaultValue;
-
 			((c__w_dw_print_preview_popup) this.Parent).PostEvent(new PBString("ue_set_page"));
 
 			return new PBLong(0);
@@ -192,8 +186,6 @@ public partial class c__w_dw_print_preview_popup : PBWindow
 		[PBEventToken(PBEventTokens.pbm_dwnrowchange)]
 		public override PBLong rowfocuschanged (PBLong currentrow)
 		{
-			PBLong result = PBLong.DefaultValue;
-
 			((c__w_dw_print_preview_popup) this.Parent).PostEvent(new PBString("ue_set_page"));
 
 			return new PBLong(0);
@@ -203,7 +195,6 @@ public partial class c__w_dw_print_preview_popup : PBWindow
 		[PBEventToken(PBEventTokens.pbm_dwnrbuttondown)]
 		public override PBLong rbuttondown (PBInt xpos, PBInt ypos, PBLong row, PBDWObject dwo)
 		{
-			PBLong result = PBLong.DefaultValue;
 			PBAny li_ret = ((PBExtObject) this.Object)[new PBString("datawindow"), PBBoolean.False];
 			li_ret = ((PBExtObject) li_ret.Value)[new PBString("grid"), PBBoolean.False];
 			if ((bool) (((PBExtObject) li_ret.Value)[new PBString("lines"), PBBoolean.True] == (PBAny) new PBString("0")))
@@ -283,7 +274,6 @@ public partial class c__w_dw_print_preview_popup : PBWindow
 		[PBEvent("clicked")]
 		public override PBLong clicked ()
 		{
-			PBLong result = PBLong.DefaultValue;
 			PBAny li_ret;
 
 			if ((bool) this.Checked)
@@ -432,7 +422,6 @@ public partial class c__w_dw_print_preview_popup : PBWindow
 		{
 			PBInt li_pos = PBInt.DefaultValue;
 			PBString ls_scale = PBString.DefaultValue;
-			PBLong li_ret = PBLong.DefaultValue;
 
 			li_pos = (PBInt) PBSystemFunctions.Pos(this.Text, new PBString("%"), new PBInt(1));
 			if ((bool) (li_pos > new PBInt(0)))
@@ -487,8 +476,6 @@ public partial class c__w_dw_print_preview_popup : PBWindow
 		[PBEvent("clicked")]
 		public override PBLong clicked ()
 		{
-			PBLong result = PBLong.DefaultValue;
-
 			if ((bool) (((c__w_dw_print_preview_popup) this.Parent).em_font.Text == new PBString("")))
 			{
 				((c__w_dw_print_preview_popup) this.Parent).em_font.Text = new PBString("100");
@@ -530,8 +517,6 @@ public partial class c__w_dw_print_preview_popup : PBWindow
 		[PBEvent("clicked")]
 		public override PBLong clicked ()
 		{
-			PBLong result = PBLong.DefaultValue;
-
 			if ((bool) (((c__w_dw_print_preview_popup) this.Parent).em_font.Text == new PBString("")))
 			{
 				((c__w_dw_print_preview_popup) this.Parent).em_font.Text = new PBString("100");
@@ -574,7 +559,6 @@ public partial class c__w_dw_print_preview_popup : PBWindow
 		public override PBLong modified ()
 		{
 			PBInt li_scale = PBInt.DefaultValue;
-			PBLong li_ret = PBLong.DefaultValue;
 
 			if ((bool) (this.Text == new PBString("")))
 			{
@@ -606,8 +590,6 @@ public partial class c__w_dw_print_preview_popup : PBWindow
 		[PBEventToken(PBEventTokens.pbm_bnclicked)]
 		public override PBLong clicked ()
 		{
-			PBLong result = PBLong.DefaultValue;
-
 			((c__w_dw_print_preview_popup) this.Parent).dw_print.ScrollToRow(new PBLong(0));
 
 			return new PBLong(0);
@@ -645,8 +627,6 @@ public partial class c__w_dw_print_preview_popup : PBWindow
 		[PBEventToken(PBEventTokens.pbm_bnclicked)]
 		public override PBLong clicked ()
 		{
-			PBLong result = PBLong.DefaultValue;
-
 			((c__w_dw_print_preview_popup) this.Parent).dw_print.ScrollPriorPage();
 
 			return new PBLong(0);
@@ -684,8 +664,6 @@ public partial class c__w_dw_print_preview_popup : PBWindow
 		[PBEvent("clicked")]
 		public override PBLong clicked ()
 		{
-			PBLong result = PBLong.DefaultValue;
-
 			((c__w_dw_print_preview_popup) this.Parent).dw_print.ScrollNextPage();
 
 			return new PBLong(0);
@@ -723,8 +701,6 @@ public partial class c__w_dw_print_preview_popup : PBWindow
 		[PBEventToken(PBEventTokens.pbm_bnclicked)]
 		public override PBLong clicked ()
 		{
-			PBLong result = PBLong.DefaultValue;
-
 			((c__w_dw_print_preview_popup) this.Parent).dw_print.ScrollToRow(new PBLong(9999999));
 
 			return new PBLong(0);
@@ -767,7 +743,6 @@ public partial class c__w_dw_print_preview_popup : PBWindow
 			PBInt li_pos_copies = PBInt.DefaultValue;
 			PBLong li_row = PBLong.DefaultValue;
 			PBString ls_page = PBString.DefaultValue;
-			PBLong lret_i = PBLong.DefaultValue;
 
 			Sybase.PowerBuilder.Web.PBSystemFunctions.Open<c__w_print_setup>(ref c__computer.GetCurrentApplication().w_print_setup);
 			if ((bool) (c__computer.GetCurrentApplication().message.DoubleParm == new PBInt(-1))) 
@@ -835,8 +810,6 @@ public partial class c__w_dw_print_preview_popup : PBWindow
 		[PBEventToken(PBEventTokens.pbm_bnclicked)]
 		public override PBLong clicked ()
 		{
-			PBLong result = PBLong.DefaultValue;
-
 			Sybase.PowerBuilder.Web.PBSystemFunctions.PrintSetUp();
 			((c__w_dw_print_preview_popup) this.Parent).dw_print.SetRedraw(new PBBoolean(true));
 			((c__w_dw_print_preview_popup) this.Parent).ddlb_pre.modified();
@@ -875,8 +848,6 @@ public partial class c__w_dw_print_preview_popup : PBWindow
 		[PBEvent("clicked")]
 		public override PBLong clicked ()
 		{
-			PBLong result = PBLong.DefaultValue;
-
 			((c__w_dw_print_preview_popup) this.Parent).dw_print.Print();
 
 			return new PBLong(0);
@@ -914,8 +885,6 @@ public partial class c__w_dw_print_preview_popup : PBWindow
 		[PBEventToken(PBEventTokens.pbm_bnclicked)]
 		public override PBLong clicked ()
 		{
-			PBLong result = PBLong.DefaultValue;
-
 			Sybase.PowerBuilder.Web.PBSystemFunctions.Close((PBWindow) (c__w_dw_print_preview_popup)this.Parent);
 
 			return new PBLong(0);

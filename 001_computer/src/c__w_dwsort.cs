@@ -100,7 +100,6 @@ public partial class c__w_dwsort : PBWindow
 		PBLong rowcount = PBLong.DefaultValue;
 		PBLong rownum = PBLong.DefaultValue;
 		PBDataStore ds_colpro = null;
-		PBLong rtn = PBLong.DefaultValue;
 		ds_colpro = (PBDataStore)CreateInstance(typeof(PBDataStore));
 		idw_dw = (PBDataWindow)(PBPowerObject)PBSystemFunctions.PBCheckNull(c__computer.GetCurrentApplication().message.PowerObjectParm);
 		wf_getdwpropreties_Sybase_PowerBuilder_Web_PBDataStore<PBDataStore>(idw_dw, ref ds_colpro);
@@ -136,7 +135,6 @@ public partial class c__w_dwsort : PBWindow
 		[PBEventTokenAttribute(PBEventTokens.pbm_dwnlbuttonclk)]
 		public override PBLong clicked(PBInt xpos, PBInt ypos, PBLong row, PBDWObject dwo)
 		{
-			PBLong rownum2 = PBLong.DefaultValue;
 			if ((row > new PBInt(0) & (PBString)((PBExtObject)dwo)[new PBString("name"), true] == new PBString("colcname")))
 			{
 
@@ -297,7 +295,6 @@ public partial class c__w_dwsort : PBWindow
 		public override PBLong clicked(PBInt xpos, PBInt ypos, PBLong row, PBDWObject dwo)
 		{
 			PBLong rownum1 = PBLong.DefaultValue;
-			PBLong rownum = PBLong.DefaultValue;
 			if (row > new PBInt(0))
 			{
 
