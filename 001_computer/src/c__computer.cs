@@ -109,8 +109,8 @@ public partial class c__computer : PBApplication
     [PBEvent("open")]
     public override void open(PBString commandline)
     {
-        PBString local1 = PBString.DefaultValue;
-        PBString local2 = PBString.DefaultValue;
+        PBString ls_pswchar = PBString.DefaultValue;
+        PBString ls_psw = PBString.DefaultValue;
         this.str_sys.systemname = new PBString("电脑部应用系统");
         this.str_sys.ver = new PBString("BETE0.1");
         this.front = (PBTransaction) base.CreateInstance(typeof(PBTransaction));
@@ -122,15 +122,15 @@ public partial class c__computer : PBApplication
         this.front.AutoCommit = new PBBoolean(false);
         this.front.DBParm = new PBString("PBCatalogOwner='shop',Release='10.X',HOST='JXC'");
         PBSQL.Start(((PBSessionBase) Sybase.PowerBuilder.Web.PBSession.CurrentSession).rtthis, this.front, (bool) GetCurrentApplication().FreeDBLibraries);
-        IPBValue[] valueArray1 = new IPBValue[] { local1 };
+        IPBValue[] valueArray1 = new IPBValue[] { ls_pswchar };
         PBDataType[] typeArray1 = new PBDataType[] { PBDataType.String };
         PBSQL.Select(((PBSessionBase) Sybase.PowerBuilder.Web.PBSession.CurrentSession).rtthis, new DBStatement(new DBStatement(new string[] { "select shop.SYSTEMINFO.LOGPASS     from shop.SYSTEMINFO    WHERE shop.SYSTEMINFO.SYSTEMNO ='01'    " }, (IPBValue[]) null), new DBOutputVarInfo[] { new DBOutputVarInfo(false) }), (IPBValue[]) null, valueArray1, typeArray1, this.front);
-        local1 = (PBString) valueArray1[0];
-        local2 = Sybase.PowerBuilder.PBSystemFunctions.Space((PBLong) new PBInt(128));
-        local1 = c__f_get_dbpass_new.f_get_dbpass_new(ref local1);
-        getdecryption(ref local2, local1);
+        ls_pswchar = (PBString) valueArray1[0];
+        ls_psw = Sybase.PowerBuilder.PBSystemFunctions.Space((PBLong) new PBInt(128));
+        ls_pswchar = c__f_get_dbpass_new.f_get_dbpass_new(ref ls_pswchar);
+        getdecryption(ref ls_psw, ls_pswchar);
         PBSQL.Stop(((PBSessionBase) Sybase.PowerBuilder.Web.PBSession.CurrentSession).rtthis, this.front);
-        this.front.LogPass = local2;
+        this.front.LogPass = ls_psw;
         this.front.LogID = new PBString("shop");
         PBSQL.Start(((PBSessionBase) Sybase.PowerBuilder.Web.PBSession.CurrentSession).rtthis, this.front, (bool) GetCurrentApplication().FreeDBLibraries);
         if ((bool) (this.front.SQLCode != (PBLong) new PBInt(0)))
@@ -141,7 +141,7 @@ public partial class c__computer : PBApplication
         this.back = (PBTransaction) base.CreateInstance(typeof(PBTransaction));
         this.back.DBMS = new PBString("SYC Adaptive Server Enterprise");
         this.back.Database = new PBString("posadmin");
-        this.back.LogPass = local2;
+        this.back.LogPass = ls_psw;
         this.back.ServerName = new PBString("gyback");
         this.back.LogID = new PBString("shop");
         this.back.AutoCommit = new PBBoolean(false);
@@ -161,17 +161,17 @@ public partial class c__computer : PBApplication
         this.lgfront.AutoCommit = new PBBoolean(false);
         this.lgfront.DBParm = new PBString("PBCatalogOwner='shop',Release='10.X',HOST='JXC'");
         PBSQL.Start(((PBSessionBase) Sybase.PowerBuilder.Web.PBSession.CurrentSession).rtthis, this.lgfront, (bool) GetCurrentApplication().FreeDBLibraries);
-        IPBValue[] valueArray2 = new IPBValue[] { local1 };
+        IPBValue[] valueArray2 = new IPBValue[] { ls_pswchar };
         PBDataType[] typeArray2 = new PBDataType[] { PBDataType.String };
         PBSQL.Select(((PBSessionBase) Sybase.PowerBuilder.Web.PBSession.CurrentSession).rtthis, new DBStatement(new DBStatement(new string[] { "select shop.SYSTEMINFO.LOGPASS     from shop.SYSTEMINFO    WHERE shop.SYSTEMINFO.SYSTEMNO ='01'    " }, (IPBValue[]) null), new DBOutputVarInfo[] { new DBOutputVarInfo(false) }), (IPBValue[]) null, valueArray2, typeArray2, this.lgfront);
-        local1 = (PBString) valueArray2[0];
-        local2 = Sybase.PowerBuilder.PBSystemFunctions.Space((PBLong) new PBInt(128));
-        local1 = c__f_get_dbpass_new.f_get_dbpass_new(ref local1);
-        getdecryption(ref local2, local1);
+        ls_pswchar = (PBString) valueArray2[0];
+        ls_psw = Sybase.PowerBuilder.PBSystemFunctions.Space((PBLong) new PBInt(128));
+        ls_pswchar = c__f_get_dbpass_new.f_get_dbpass_new(ref ls_pswchar);
+        getdecryption(ref ls_psw, ls_pswchar);
         PBSQL.Stop(((PBSessionBase) Sybase.PowerBuilder.Web.PBSession.CurrentSession).rtthis, this.lgfront);
         this.lgfront.DBMS = new PBString("SYC Adaptive Server Enterprise");
         this.lgfront.Database = new PBString("posadmin");
-        this.lgfront.LogPass = local2;
+        this.lgfront.LogPass = ls_psw;
         this.lgfront.ServerName = new PBString("lgfront");
         this.lgfront.LogID = new PBString("shop");
         this.lgfront.AutoCommit = new PBBoolean(false);
@@ -185,7 +185,7 @@ public partial class c__computer : PBApplication
         this.lgback = (PBTransaction) base.CreateInstance(typeof(PBTransaction));
         this.lgback.DBMS = new PBString("SYC Adaptive Server Enterprise");
         this.lgback.Database = new PBString("posadmin");
-        this.lgback.LogPass = local2;
+        this.lgback.LogPass = ls_psw;
         this.lgback.ServerName = new PBString("lgback");
         this.lgback.LogID = new PBString("shop");
         this.lgback.AutoCommit = new PBBoolean(false);

@@ -82,8 +82,8 @@ public partial class c__dw_goods_vipscore : c__w_basewin_base
     [PBEvent("open")]
     public override PBLong open()
     {
-        PBLong pbIndex = PBLong.DefaultValue;
-        pbIndex = base.open();
+        PBLong ll_rc = PBLong.DefaultValue;
+        ll_rc = base.open();
         c__computer.GetCurrentApplication().m_gift_main.mf_toolbar(new PBString("sx,gl,qr,px,dc"));
         this.st_title.Text = new PBString("单品积分系数修正");
         this.Title = this.st_title.Text;
@@ -181,8 +181,8 @@ public partial class c__dw_goods_vipscore : c__w_basewin_base
     [PBEventToken(PBEventTokens.pbm_size)]
     public override PBLong resize(PBULong sizetype, PBInt newwidth, PBInt newheight)
     {
-        PBLong pbIndex = PBLong.DefaultValue;
-        pbIndex = base.resize(sizetype, newwidth, newheight);
+        PBLong ll_rc = PBLong.DefaultValue;
+        ll_rc = base.resize(sizetype, newwidth, newheight);
         this.dw_main.Height = (PBInt)((PBLong)this.WorkSpaceHeight() - (PBLong)new PBInt(400));
         this.st_2.Y = (PBInt)((PBLong)this.WorkSpaceHeight() - (PBLong)new PBInt(8) - (PBLong)new PBInt(90));
         this.st_1.Y = (PBInt)((PBLong)this.st_2.Y - (PBLong)new PBInt(8) - (PBLong)new PBInt(70));

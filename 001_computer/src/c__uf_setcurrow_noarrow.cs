@@ -9,10 +9,10 @@ public class c__uf_setcurrow_noarrow : PBFunction_Object
   [PBFunctionAttribute("uf_setcurrow_noarrow", new string[] {"datawindow"}, PBModifier.PUBLIC, PBFunctionType.LocalFunction)]
   public static PBInt uf_setcurrow_noarrow( PBDataWindow argdw )
   {
-    PBInt anylbkcolor = PBInt.DefaultValue; PBInt anylseg = PBInt.DefaultValue; PBInt anyrtab = PBInt.DefaultValue; PBInt anyr = PBInt.DefaultValue;
+    PBInt anycolcount = PBInt.DefaultValue; PBInt anylseg = PBInt.DefaultValue; PBInt anyrtab = PBInt.DefaultValue; PBInt anyr = PBInt.DefaultValue;
     PBInt anyrrownum = PBInt.DefaultValue; PBInt anycol = PBInt.DefaultValue; PBString astrbk = PBString.DefaultValue; PBString astrmod = PBString.DefaultValue;
     PBString astrobjs = PBString.DefaultValue; PBString astrphrs = PBString.DefaultValue; PBString astrname = PBString.DefaultValue; PBString astry = PBString.DefaultValue;
-    PBString astrcol = PBString.DefaultValue; PBString astrcolh = PBString.DefaultValue; PBInt anyrpos = PBInt.DefaultValue; PBString astrionmputecol = PBString.DefaultValue;
+    PBString astrcol = PBString.DefaultValue; PBString astrcolh = PBString.DefaultValue; PBInt anyrpos = PBInt.DefaultValue; PBString astrfirstobj = PBString.DefaultValue;
     PBString astrdwobjs = PBString.DefaultValue;
 
     // Rem uf_setcurrow_noarrow...
@@ -52,7 +52,7 @@ public class c__uf_setcurrow_noarrow : PBFunction_Object
         {
           if(PBSystemFunctions.Left(astrcol,new PBLong(1)) != ((PBString)"\t"))
           {
-            astrionmputecol = astrionmputecol + PBSystemFunctions.Left(astrcol,new PBLong(1));
+            astrfirstobj = astrfirstobj + PBSystemFunctions.Left(astrcol,new PBLong(1));
           }
           astrcol = PBSystemFunctions.Mid(astrcol,new PBLong(2));
           anyrrownum++;
@@ -61,7 +61,7 @@ public class c__uf_setcurrow_noarrow : PBFunction_Object
         while(!(anyrrownum > anyr));
     
       }
-      astrcol = PBSystemFunctions.Trim(astrionmputecol);
+      astrcol = PBSystemFunctions.Trim(astrfirstobj);
       astrbk = argdw.Describe(astrcol + ".background.color");
       if((astrbk == "!"))
       {
@@ -84,15 +84,15 @@ public class c__uf_setcurrow_noarrow : PBFunction_Object
     }
 
 
-    anylbkcolor = PBSystemFunctions.Integer((PBAny)argdw.Describe("datawindow.column.count"));
-    if((anylbkcolor == new PBInt(0)))
+    anycolcount = PBSystemFunctions.Integer((PBAny)argdw.Describe("datawindow.column.count"));
+    if((anycolcount == new PBInt(0)))
     {
       return new PBInt(1);
     }
 
     //Rem 首先清除所有對象先備好
     for(anycol = new PBInt(1);
-      anycol <= anylbkcolor;
+      anycol <= anycolcount;
       anycol++)
     {
       astrname = argdw.Describe("#" + PBSystemFunctions.String((PBAny)anycol) + ".Name");

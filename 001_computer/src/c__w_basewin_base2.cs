@@ -124,18 +124,18 @@ public partial class c__w_basewin_base2 : PBWindow {
 	[PBEventTokenAttribute(PBEventTokens.pbm_closequery)]
 	public override PBLong closequery()
 	{
-		PBInt r = PBInt.DefaultValue;
+		PBInt li = PBInt.DefaultValue;
 		dw_main.AcceptText();
 		if ((bool)((long)dw_main.DeletedCount()+(long)dw_main.ModifiedCount()>0)) {
-			r = PBSystemFunctions.MessageBox(new PBString("提示信息"),new PBString("退出时是否保存？"),new PBIconValue(PBIcon.Question),new PBButtonValue(PBButton.YesNoCancel),new PBInt(1));
-			if ((bool)(r==new PBInt(1))) {
+			li = PBSystemFunctions.MessageBox(new PBString("提示信息"),new PBString("退出时是否保存？"),new PBIconValue(PBIcon.Question),new PBButtonValue(PBButton.YesNoCancel),new PBInt(1));
+			if ((bool)(li==new PBInt(1))) {
 				ue_modok();
 				return new PBLong(1);
 			}
-			if ((bool)(r==new PBInt(2))) {
+			if ((bool)(li==new PBInt(2))) {
 				return new PBLong(0);
 			}
-			if ((bool)(r==new PBInt(3))) {
+			if ((bool)(li==new PBInt(3))) {
 				return new PBLong(1);
 			}
 		}

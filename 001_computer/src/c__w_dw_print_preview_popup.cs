@@ -106,12 +106,12 @@ public partial class c__w_dw_print_preview_popup : PBWindow
 	[PBEventToken(PBEventTokens.pbm_open)]
 	public override PBLong open ()
 	{
-		PBBlob ls_style = PBBlob.DefaultValue;
+		PBBlob lblb_data = PBBlob.DefaultValue;
 
 		this.idw_data = (PBDataWindow) (PBPowerObject) PBSystemFunctions.PBCheckNull(c__computer.GetCurrentApplication().message.PowerObjectParm);
 		this.dw_print.Create(idw_data.Describe(new PBString("datawindow.syntax")));
-		idw_data.GetFullState(ref ls_style);
-		this.dw_print.SetFullState(ls_style.ToPBBlob(-1));
+		idw_data.GetFullState(ref lblb_data);
+		this.dw_print.SetFullState(lblb_data.ToPBBlob(-1));
 		this.dw_print.Modify(new PBString("datawindow.print.preview=yes datawindow.print.preview.rulers=yes"));
 		PBSession.CurrentSession.PostMethod(this, "ue_set_page", new PBArgument[0]);
 		this.Title = this.dw_print.Describe(new PBString("datawindow.print.documentname")) + new PBString("  预览");
@@ -195,19 +195,19 @@ public partial class c__w_dw_print_preview_popup : PBWindow
 		[PBEventToken(PBEventTokens.pbm_dwnrbuttondown)]
 		public override PBLong rbuttondown (PBInt xpos, PBInt ypos, PBLong row, PBDWObject dwo)
 		{
-			PBAny li_ret = ((PBExtObject) this.Object)[new PBString("datawindow"), PBBoolean.False];
-			li_ret = ((PBExtObject) li_ret.Value)[new PBString("grid"), PBBoolean.False];
-			if ((bool) (((PBExtObject) li_ret.Value)[new PBString("lines"), PBBoolean.True] == (PBAny) new PBString("0")))
+			PBAny la_grid = ((PBExtObject) this.Object)[new PBString("datawindow"), PBBoolean.False];
+			la_grid = ((PBExtObject) la_grid.Value)[new PBString("grid"), PBBoolean.False];
+			if ((bool) (((PBExtObject) la_grid.Value)[new PBString("lines"), PBBoolean.True] == (PBAny) new PBString("0")))
 			{
-				li_ret = ((PBExtObject) this.Object)[new PBString("datawindow"), PBBoolean.False];
-				li_ret = ((PBExtObject) li_ret.Value)[new PBString("grid"), PBBoolean.False];
-				((PBExtObject) li_ret.Value)[new PBString("lines")] = (PBAny) new PBString("1");
+				la_grid = ((PBExtObject) this.Object)[new PBString("datawindow"), PBBoolean.False];
+				la_grid = ((PBExtObject) la_grid.Value)[new PBString("grid"), PBBoolean.False];
+				((PBExtObject) la_grid.Value)[new PBString("lines")] = (PBAny) new PBString("1");
 			}
 			else
 			{
-				li_ret = ((PBExtObject) this.Object)[new PBString("datawindow"), PBBoolean.False];
-				li_ret = ((PBExtObject) li_ret.Value)[new PBString("grid"), PBBoolean.False];
-				((PBExtObject) li_ret.Value)[new PBString("lines")] = (PBAny) new PBString("0");
+				la_grid = ((PBExtObject) this.Object)[new PBString("datawindow"), PBBoolean.False];
+				la_grid = ((PBExtObject) la_grid.Value)[new PBString("grid"), PBBoolean.False];
+				((PBExtObject) la_grid.Value)[new PBString("lines")] = (PBAny) new PBString("0");
 			}
 			return new PBLong(0);
 		}
@@ -274,21 +274,21 @@ public partial class c__w_dw_print_preview_popup : PBWindow
 		[PBEvent("clicked")]
 		public override PBLong clicked ()
 		{
-			PBAny li_ret;
+			PBAny la_preview;
 
 			if ((bool) this.Checked)
 			{
-				li_ret = ((PBExtObject) ((c__w_dw_print_preview_popup) this.Parent).dw_print.Object)[new PBString("datawindow"), PBBoolean.False];
-				li_ret = ((PBExtObject) li_ret.Value)[new PBString("print"), PBBoolean.False];
-				li_ret = ((PBExtObject) li_ret.Value)[new PBString("preview"), PBBoolean.False];
-				((PBExtObject) li_ret.Value)[new PBString("rulers")] = (PBAny) new PBString("Yes");
+				la_preview = ((PBExtObject) ((c__w_dw_print_preview_popup) this.Parent).dw_print.Object)[new PBString("datawindow"), PBBoolean.False];
+				la_preview = ((PBExtObject) la_preview.Value)[new PBString("print"), PBBoolean.False];
+				la_preview = ((PBExtObject) la_preview.Value)[new PBString("preview"), PBBoolean.False];
+				((PBExtObject) la_preview.Value)[new PBString("rulers")] = (PBAny) new PBString("Yes");
 			}
 			else
 			{
-				li_ret = ((PBExtObject) ((c__w_dw_print_preview_popup) this.Parent).dw_print.Object)[new PBString("datawindow"), PBBoolean.False];
-				li_ret = ((PBExtObject) li_ret.Value)[new PBString("print"), PBBoolean.False];
-				li_ret = ((PBExtObject) li_ret.Value)[new PBString("preview"), PBBoolean.False];
-				((PBExtObject) li_ret.Value)[new PBString("rulers")] = (PBAny) new PBString("No");
+				la_preview = ((PBExtObject) ((c__w_dw_print_preview_popup) this.Parent).dw_print.Object)[new PBString("datawindow"), PBBoolean.False];
+				la_preview = ((PBExtObject) la_preview.Value)[new PBString("print"), PBBoolean.False];
+				la_preview = ((PBExtObject) la_preview.Value)[new PBString("preview"), PBBoolean.False];
+				((PBExtObject) la_preview.Value)[new PBString("rulers")] = (PBAny) new PBString("No");
 			}
 			return new PBLong(0);
 		}
@@ -432,10 +432,10 @@ public partial class c__w_dw_print_preview_popup : PBWindow
 			{
 				ls_scale = this.Text;
 			}
-			PBAny li_ret_ = ((PBExtObject) ((c__w_dw_print_preview_popup) this.Parent).dw_print.Object)[new PBString("datawindow"), PBBoolean.False];
-			li_ret_ = ((PBExtObject) li_ret_.Value)[new PBString("print"), PBBoolean.False];
-			li_ret_ = ((PBExtObject) li_ret_.Value)[new PBString("preview"), PBBoolean.False];
-			((PBExtObject) li_ret_.Value)[new PBString("zoom")] = (PBAny) PBSystemFunctions.Integer((PBAny) ls_scale);
+			PBAny la_preview = ((PBExtObject) ((c__w_dw_print_preview_popup) this.Parent).dw_print.Object)[new PBString("datawindow"), PBBoolean.False];
+			la_preview = ((PBExtObject) la_preview.Value)[new PBString("print"), PBBoolean.False];
+			la_preview = ((PBExtObject) la_preview.Value)[new PBString("preview"), PBBoolean.False];
+			((PBExtObject) la_preview.Value)[new PBString("zoom")] = (PBAny) PBSystemFunctions.Integer((PBAny) ls_scale);
 			return new PBLong(0);
 		}
 
@@ -755,9 +755,9 @@ public partial class c__w_dw_print_preview_popup : PBWindow
 			li_pos_copies = (PBInt) PBSystemFunctions.Pos(ls_ret, new PBString("&"), li_pos + new PBInt(1));
 			((c__w_dw_print_preview_popup) this.Parent).is_print_range = PBSystemFunctions.Mid(ls_ret, li_pos + new PBInt(1), li_pos_copies - li_pos - new PBInt(1));
 			((c__w_dw_print_preview_popup) this.Parent).ii_print_copies = PBSystemFunctions.Integer((PBAny) PBSystemFunctions.Mid(ls_ret, li_pos_copies + new PBInt(1), PBSystemFunctions.Len(ls_ret) - li_pos_copies));
-			PBAny li_ret = ((PBExtObject) ((c__w_dw_print_preview_popup) this.Parent).dw_print.Object)[new PBString("datawindow"), PBBoolean.False];
-			li_ret = ((PBExtObject) li_ret.Value)[new PBString("print"), PBBoolean.False];
-			((PBExtObject) li_ret.Value)[new PBString("copies")] = (PBAny) ((c__w_dw_print_preview_popup) this.Parent).ii_print_copies;
+			PBAny la_print = ((PBExtObject) ((c__w_dw_print_preview_popup) this.Parent).dw_print.Object)[new PBString("datawindow"), PBBoolean.False];
+			la_print = ((PBExtObject) la_print.Value)[new PBString("print"), PBBoolean.False];
+			((PBExtObject) la_print.Value)[new PBString("copies")] = (PBAny) ((c__w_dw_print_preview_popup) this.Parent).ii_print_copies;
 			if ((bool) (((c__w_dw_print_preview_popup) this.Parent).ii_print_mode == new PBInt(3))) 
 			 {
 				li_row = ((c__w_dw_print_preview_popup) this.Parent).dw_print.GetRow();

@@ -24,7 +24,7 @@ public partial class c__w_dwsort : PBWindow
 		PBLong insertrow = PBLong.DefaultValue;
 		PBLong pos1 = PBLong.DefaultValue;
 		PBLong pos = PBLong.DefaultValue;
-		PBString colm_band = PBString.DefaultValue;
+		PBString colm_text = PBString.DefaultValue;
 		PBString colm_name = PBString.DefaultValue;
 		PBString colm_type = PBString.DefaultValue;
 		PBString colm_vis = PBString.DefaultValue;
@@ -45,21 +45,21 @@ public partial class c__w_dwsort : PBWindow
 			if (((adw_dw.Describe(colm_name + new PBString(".type")) == new PBString("column") | adw_dw.Describe(colm_name + new PBString(".type")) == new PBString("compute")) & adw_dw.Describe(colm_name + new PBString(".band")) == new PBString("detail") & colm_name != new PBString("asd")))
 			{
 
-				colm_band = PBSystemFunctions.Trim(adw_dw.Describe(colm_name + new PBString("_t.text")));
-				if ((colm_band == new PBString("?") | colm_band == new PBString("!")))
+				colm_text = PBSystemFunctions.Trim(adw_dw.Describe(colm_name + new PBString("_t.text")));
+				if ((colm_text == new PBString("?") | colm_text == new PBString("!")))
 				{
 
-					colm_band = PBSystemFunctions.Trim(adw_dw.Describe(colm_name + new PBString(".tag")));
+					colm_text = PBSystemFunctions.Trim(adw_dw.Describe(colm_name + new PBString(".tag")));
 				}
 
 				colm_type = adw_dw.Describe(colm_name + new PBString(".coltype"));
 				colm_vis = adw_dw.Describe(colm_name + new PBString(".visible"));
-				if ((colm_band != new PBString("?") & colm_vis == new PBString("1")))
+				if ((colm_text != new PBString("?") & colm_vis == new PBString("1")))
 				{
 
 					insertrow = ads_colpro.InsertRow(new PBInt(0));
 					((PBExtObject)ads_colpro.Object)[new PBString("colname"),new PBUInt((ushort)1),new PBUnboundedLongArray((PBAny)insertrow)] = ((PBAny)colm_name);
-					((PBExtObject)ads_colpro.Object)[new PBString("colcname"),new PBUInt((ushort)1),new PBUnboundedLongArray((PBAny)insertrow)] = ((PBAny)colm_band);
+					((PBExtObject)ads_colpro.Object)[new PBString("colcname"),new PBUInt((ushort)1),new PBUnboundedLongArray((PBAny)insertrow)] = ((PBAny)colm_text);
 					((PBExtObject)ads_colpro.Object)[new PBString("coltype"),new PBUInt((ushort)1),new PBUnboundedLongArray((PBAny)insertrow)] = ((PBAny)colm_type);
 				}
 
@@ -173,8 +173,8 @@ public partial class c__w_dwsort : PBWindow
 		[PBEventTokenAttribute(PBEventTokens.pbm_bnclicked)]
 		public override PBLong clicked()
 		{
-			PBLong rownum1 = PBLong.DefaultValue;
-			rownum1 = base.clicked();
+			PBLong rtn = PBLong.DefaultValue;
+			rtn = base.clicked();
 			((c__w_dwsort)Parent).dw_2.RowsMove(new PBInt(1),((c__w_dwsort)Parent).dw_2.RowCount(),new PBDWBufferValue(PBDWBuffer.Primary),((c__w_dwsort)Parent).dw_1,((c__w_dwsort)Parent).dw_1.RowCount() + new PBInt(1),new PBDWBufferValue(PBDWBuffer.Primary));
 			return new PBLong(0);
 		}
@@ -205,8 +205,8 @@ public partial class c__w_dwsort : PBWindow
 		{
 			PBLong rownum1 = PBLong.DefaultValue;
 			PBString sortstr = PBString.DefaultValue;
-			PBLong rownum = PBLong.DefaultValue;
-			rownum = base.clicked();
+			PBLong rtn = PBLong.DefaultValue;
+			rtn = base.clicked();
 			if (((c__w_dwsort)Parent).dw_2.RowCount() <= new PBInt(0))
 			{
 

@@ -175,46 +175,46 @@ public partial class c__w_error_trap : PBWindow {
 		
 		getusernamea(ref ls_userid, ref lul_len);
 		
-		PBInt test = c__computer.GetCurrentApplication().error.Number;
-		if (test== new PBInt(1004))
+		PBInt li_errornum = c__computer.GetCurrentApplication().error.Number;
+		if (li_errornum== new PBInt(1004))
 		{
 			// 对象没有被提及
 			c__computer.GetCurrentApplication().error.Text = c__computer.GetCurrentApplication().error.Text + new PBString(@"  译文: 对象没有被提及 !");
 		}
 		
-		if (test== new PBInt(1008))
+		if (li_errornum== new PBInt(1008))
 		{
 			// 数据窗口没有指定的行号或列号（列名）：
 			c__computer.GetCurrentApplication().error.Text = c__computer.GetCurrentApplication().error.Text + new PBString(@"  译文: 数据窗口没有指定的行号或列号（列名）!");
 		}
 		
-		if (test== new PBInt(1014))
+		if (li_errornum== new PBInt(1014))
 		{
 			// 数据窗口列的数据类型和 GetItem 类函数不匹配：
 			c__computer.GetCurrentApplication().error.Text = c__computer.GetCurrentApplication().error.Text + new PBString(@"  译文: 数据窗口列的数据类型和 GetItem 类函数不匹配 !");
 		}
-		PBLong my_selectErr = lpbtrans_err.SQLDBCode;
-		if (my_selectErr == new PBInt(1105))
+		PBLong ll_sqldbcode = lpbtrans_err.SQLDBCode;
+		if (ll_sqldbcode == new PBInt(1105))
 		{
 			// 数据库日志满
 			ls_sqltext_error = lpbtrans_err.SQLErrText + new PBString(@"  译文: 数据库日志满,请通知系统管理员清日志!");
 		}
-		else if (my_selectErr == new PBInt(2627))
+		else if (ll_sqldbcode == new PBInt(2627))
 		{
 			// 违反主键规则---数据库完整性检查
 			ls_sqltext_error = lpbtrans_err.SQLErrText + new PBString(@"  译文: 您新增的记录已存在，插入失败! 也许是网络冲突，请您稍后再做此项操作。");
 		}
-		else if (my_selectErr == new PBInt(-932))
+		else if (ll_sqldbcode == new PBInt(-932))
 		{
 			// 数据库错误链接---可能原因网络不通或系统登录错
 			ls_sqltext_error = lpbtrans_err.SQLErrText + new PBString(@"  译文: 请检查网络是否正常工作!");
 		}
-		else if (my_selectErr == new PBInt(10004))
+		else if (ll_sqldbcode == new PBInt(10004))
 		{
 			// 数据库错误链接---可能原因网络不通或系统登录错
 			ls_sqltext_error = lpbtrans_err.SQLErrText + new PBString(@"  译文: 请检查数据库是否正常工作!");
 		}
-		else if (my_selectErr == new PBInt(999))
+		else if (ll_sqldbcode == new PBInt(999))
 		{
 			// 数据库错误链接---可能原因网络不通或系统登录错
 			ls_sqltext_error = lpbtrans_err.SQLErrText + new PBString(@"  译文: 请检查服务器是否正常工作!");
