@@ -8,12 +8,12 @@ using PBSystemFunctions = Sybase.PowerBuilder.Web.PBSystemFunctions;
 using computer;
 
 //TypeName: w_demo_filter
-[PBFieldInfoCollectionAttribute(new object[] { "Width", 0x9dd, typeof(PBInt), "Height", 0x580, typeof(PBInt), "TitleBar", true, typeof(PBBoolean), "Title", "Untitled", typeof(PBString), "ControlMenu", true, typeof(PBBoolean), "MinBox", true, typeof(PBBoolean), "MaxBox", true, typeof(PBBoolean), "Resizable", true, typeof(PBBoolean), "BackColor", 0x4000000L, typeof(PBLong), "Icon", "AppIcon!", typeof(PBString), "Center", true, typeof(PBBoolean) })]
+[PBFieldInfoCollectionAttribute(new object[] { "Width", 2525, typeof(PBInt), "Height", 1408, typeof(PBInt), "TitleBar", true, typeof(PBBoolean), "Title", "Untitled", typeof(PBString), "ControlMenu", true, typeof(PBBoolean), "MinBox", true, typeof(PBBoolean), "MaxBox", true, typeof(PBBoolean), "Resizable", true, typeof(PBBoolean), "BackColor", 67108864, typeof(PBLong), "Icon", "AppIcon!", typeof(PBString), "Center", true, typeof(PBBoolean) })]
 [PBGroupAttribute("w_demo_filter", PBGroupType.Window, @"c:\311\filter.pbl", null)]
 public partial class c__w_demo_filter : PBWindow { 
 
    //Nested Type Declarations...
-   [PBFieldInfoCollectionAttribute(new object[] { "X", 0x22e, typeof(PBInt), "Y", 0x46c, typeof(PBInt), "Width", 0x192, typeof(PBInt), "Height", 0x54, typeof(PBInt), "TabOrder", 30, typeof(PBInt), "TextSize", -9, typeof(PBInt), "Weight", 400, typeof(PBInt), "FaceName", "宋体", typeof(PBString), "Text", "排序", typeof(PBString) })]
+   [PBFieldInfoCollectionAttribute(new object[] { "X", 558, typeof(PBInt), "Y", 1132, typeof(PBInt), "Width", 402, typeof(PBInt), "Height", 84, typeof(PBInt), "TabOrder", 30, typeof(PBInt), "TextSize", -9, typeof(PBInt), "Weight", 400, typeof(PBInt), "FaceName", "宋体", typeof(PBString), "Text", "排序", typeof(PBString) })]
 	public class c__cb_2 : PBCommandButton{
 
 		[PBEvent("clicked"), PBEventToken(PBEventTokens.pbm_bnclicked)]
@@ -53,7 +53,7 @@ public partial class c__w_demo_filter : PBWindow {
 
 
    //Nested Type Declarations...
-   [PBFieldInfoCollectionAttribute(new object[] { "X", 0x80, typeof(PBInt), "Y", 0x46c, typeof(PBInt), "Width", 0x192, typeof(PBInt), "Height", 0x54, typeof(PBInt), "TabOrder", 20, typeof(PBInt), "TextSize", -9, typeof(PBInt), "Weight", 400, typeof(PBInt), "FaceName", "宋体", typeof(PBString), "Text", "过滤", typeof(PBString) })]
+   [PBFieldInfoCollectionAttribute(new object[] { "X", 128, typeof(PBInt), "Y", 1132, typeof(PBInt), "Width", 402, typeof(PBInt), "Height", 84, typeof(PBInt), "TabOrder", 20, typeof(PBInt), "TextSize", -9, typeof(PBInt), "Weight", 400, typeof(PBInt), "FaceName", "宋体", typeof(PBString), "Text", "过滤", typeof(PBString) })]
 	public class c__cb_1 : PBCommandButton{
 
 		[PBEvent("clicked"), PBEventToken(PBEventTokens.pbm_bnclicked)]
@@ -93,7 +93,7 @@ public partial class c__w_demo_filter : PBWindow {
 
 
    //Nested Type Declarations...
-   [PBFieldInfoCollectionAttribute(new object[] { "Width", 0x94E, typeof(PBInt), "Height", 0x420, typeof(PBInt), "TabOrder", 10, typeof(PBInt), "Title", "none", typeof(PBString), "DataObject", "d_demodw", typeof(PBString), "HScrollBar", true, typeof(PBBoolean), "VScrollBar", true, typeof(PBBoolean), "LiveScroll", true, typeof(PBBoolean) })]
+   [PBFieldInfoCollectionAttribute(new object[] { "Width", 2382, typeof(PBInt), "Height", 1056, typeof(PBInt), "TabOrder", 10, typeof(PBInt), "Title", "none", typeof(PBString), "DataObject", "d_demodw", typeof(PBString), "HScrollBar", true, typeof(PBBoolean), "VScrollBar", true, typeof(PBBoolean), "LiveScroll", true, typeof(PBBoolean) })]
 	public class c__dw_1 : PBDataWindow{
 
 		[PBEvent("ue_keydown"), PBEventToken(PBEventTokens.pbm_dwnkey)]
@@ -109,8 +109,8 @@ public partial class c__w_demo_filter : PBWindow {
 
 		private void _init()
 		{
-			Width = new PBInt(0x94E);
-			Height = new PBInt(0x420);
+			Width = new PBInt(2382);
+			Height = new PBInt(1056);
 			TabOrder = new PBInt(10);
 			Title = new PBString("none");
 			base.DataObject = new PBString("d_demodw");
