@@ -11,9 +11,9 @@ public partial class c__w_main : PBWindow
     [PBEvent("create")]
     public override void create()
     {
-        dw_test = (c__dw_test)CreateInstance((PBPowerObject)(this), "c__dw_test");
-        cb_2 = (c__cb_2)CreateInstance((PBPowerObject)(this), "c__cb_2");
-        cb_1 = (c__cb_1)CreateInstance((PBPowerObject)(this), "c__cb_1");
+        dw_test = (c__dw_test)CreateInstance(this, "c__dw_test");
+        cb_2 = (c__cb_2)CreateInstance(this, "c__cb_2");
+        cb_1 = (c__cb_1)CreateInstance(this, "c__cb_1");
         this.Control.AssignFrom(new PBBoundedArray(typeof(PBDragObject), new Sybase.PowerBuilder.PBArray.ArrayBounds(new int[] {1, 3}), new PBDragObject[] {dw_test, cb_2, cb_1}));
     }
 

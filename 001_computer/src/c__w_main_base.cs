@@ -28,7 +28,7 @@ public partial class c__w_main_base : PBWindow
         {
             this.MenuID = (c__m_gift_main)CreateInstance(this, typeof(c__m_gift_main));
         }
-        mdi_1 = (c__mdi_1)CreateInstance((PBPowerObject)(this), "c__mdi_1");
+        mdi_1 = (c__mdi_1)CreateInstance(this, "c__mdi_1");
         this.Control.AssignFrom(new PBBoundedArray(typeof(c__mdi_1), new Sybase.PowerBuilder.PBArray.ArrayBounds(new int[] {1, 1}), new c__mdi_1[] {mdi_1}));
     }
 

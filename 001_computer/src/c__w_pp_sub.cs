@@ -7,19 +7,19 @@ public partial class c__w_pp_sub : c__w_basewin_base2
 
     public new c__dw_head dw_head
     {
-        get { return (c__dw_head)(object)(base.dw_head); }
+        get { return (c__dw_head)base.dw_head; }
         set { base.dw_head = value; }
     }
 
     public new c__dw_main dw_main
     {
-        get { return (c__dw_main)(object)(base.dw_main); }
+        get { return (c__dw_main)base.dw_main; }
         set { base.dw_main = value; }
     }
 
     public new c__st_title st_title
     {
-        get { return (c__st_title)(object)(base.st_title); }
+        get { return (c__st_title)base.st_title; }
         set { base.st_title = value; }
     }
     #endregion

@@ -329,7 +329,7 @@ public partial class c__w_print_setup : Sybase.PowerBuilder.Web.PBWindow
 
             ((c__w_print_setup)this.Parent).ii_print_mode = new Sybase.PowerBuilder.PBInt(2);
             ((c__w_print_setup)this.Parent).sle_page_range.Enabled = new Sybase.PowerBuilder.PBBoolean(true);
-            ((Sybase.PowerBuilder.Web.PBDragObject)((c__w_print_setup)this.Parent).sle_page_range).SetFocus();
+            ((c__w_print_setup)this.Parent).sle_page_range.SetFocus();
             return new Sybase.PowerBuilder.PBLong(0);
         }
 
@@ -835,7 +835,7 @@ public partial class c__w_print_setup : Sybase.PowerBuilder.Web.PBWindow
                     ((c__w_print_setup)this.Parent).is_print_range = new Sybase.PowerBuilder.PBString("0");
                 }
             }
-            ((c__w_print_setup)this.Parent).ii_print_copies = Sybase.PowerBuilder.PBSystemFunctions.Integer(((Sybase.PowerBuilder.Web.PBEditMask)((c__w_print_setup)this.Parent).em_copy).Text);
+            ((c__w_print_setup)this.Parent).ii_print_copies = Sybase.PowerBuilder.PBSystemFunctions.Integer(((c__w_print_setup)this.Parent).em_copy.Text);
             ls_return = Sybase.PowerBuilder.PBSystemFunctions.String(((c__w_print_setup)this.Parent).ii_print_mode) + new Sybase.PowerBuilder.PBString("&") + ((c__w_print_setup)this.Parent).is_print_range + new Sybase.PowerBuilder.PBString("&") + Sybase.PowerBuilder.PBSystemFunctions.String(((c__w_print_setup)this.Parent).ii_print_copies);
             Sybase.PowerBuilder.Web.PBSystemFunctions.CloseWithReturn(((c__w_print_setup)this.Parent), ls_return);
             return new Sybase.PowerBuilder.PBLong(0);

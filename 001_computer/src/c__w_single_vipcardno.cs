@@ -58,10 +58,10 @@ public partial class c__w_single_vipcardno : c__w_basewin_base
 	public override PBLong open()
 	{
 		PBLong ll_rc = PBLong.DefaultValue;
-		((c__computer) c__computer.GetCurrentApplication()).m_gift_main.mf_toolbar(new PBString("sx,dc,dy"));
+		c__computer.GetCurrentApplication().m_gift_main.mf_toolbar(new PBString("sx,dc,dy"));
 		st_title.Text = new PBString("会员单柜累计送");
 		Title = st_title.Text;
-		dw_main.SetTransObject(((c__computer) c__computer.GetCurrentApplication()).front);
+		dw_main.SetTransObject(c__computer.GetCurrentApplication().front);
 		ue_refresh();
 		return new PBLong(0);
 	}

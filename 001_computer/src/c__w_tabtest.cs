@@ -195,9 +195,9 @@ public partial class c__w_tabtest : PBWindow {
 	[PBEvent("open")]
 	public override PBLong open() {
 		PBLong result = PBLong.DefaultValue;
-		((c__computer)c__computer.GetCurrentApplication()).m_gift_main.mf_toolbar(new PBString("tc"));
-		this.dw_temp.SetTransObject(((c__computer)c__computer.GetCurrentApplication()).back);
-		this.dw_1.SetTransObject(((c__computer)c__computer.GetCurrentApplication()).back);
+		c__computer.GetCurrentApplication().m_gift_main.mf_toolbar(new PBString("tc"));
+		this.dw_temp.SetTransObject(c__computer.GetCurrentApplication().back);
+		this.dw_1.SetTransObject(c__computer.GetCurrentApplication().back);
 		this.mle_1.Text = new PBString("130,131,132,133,134,135,136,137,138,139,150,151,152,153,154,")+new PBString("155,156,157,158,159,188,189");
 		return new PBLong(0);
 	}
@@ -550,7 +550,7 @@ public partial class c__w_tabtest : PBWindow {
 				this.Enabled = new PBBoolean(true);
 				return new PBLong(0);
 			}
-			((c__w_tabtest)this.Parent).dw_exp.SetTransObject(((c__computer)c__computer.GetCurrentApplication()).sqlca);
+			((c__w_tabtest)this.Parent).dw_exp.SetTransObject(c__computer.GetCurrentApplication().sqlca);
 			((c__w_tabtest)this.Parent).dw_exp.Reset();
 			((c__w_tabtest)this.Parent).st_mess.Text = new PBString("正在提取号码...");
 			((c__w_tabtest)this.Parent).hpb_1.Visible = new PBBoolean(true);
@@ -1198,21 +1198,21 @@ public partial class c__w_tabtest : PBWindow {
 			ls_val = ((c__w_tabtest)this.Parent).ddlb_1.Text;
 			if(ls_val==new PBString("龙港店")){
 				((c__w_tabtest)this.Parent).st_mess.Text = new PBString("正在分析龙港店消费数据...");
-				((c__w_tabtest)this.Parent).dw_temp.SetTransObject(((c__computer)c__computer.GetCurrentApplication()).lgback);
+				((c__w_tabtest)this.Parent).dw_temp.SetTransObject(c__computer.GetCurrentApplication().lgback);
 				((c__w_tabtest)this.Parent).dw_temp.Retrieve(arry, ll_start, ll_end, PBSystemFunctions.Double(((c__w_tabtest)this.Parent).sle_2.Text));
 				((c__w_tabtest)this.Parent).dw_temp.RowsCopy(1,((c__w_tabtest)this.Parent).dw_temp.RowCount(), new PBDWBufferValue(PBDWBuffer.Primary),((c__w_tabtest)this.Parent).dw_1,1, new PBDWBufferValue(PBDWBuffer.Primary));
 			}else if(ls_val==new PBString("鲜花店")){
 				((c__w_tabtest)this.Parent).st_mess.Text = new PBString("正在分析鲜花店消费数据...");
-				((c__w_tabtest)this.Parent).dw_temp.SetTransObject(((c__computer)c__computer.GetCurrentApplication()).back);
+				((c__w_tabtest)this.Parent).dw_temp.SetTransObject(c__computer.GetCurrentApplication().back);
 				((c__w_tabtest)this.Parent).dw_temp.Retrieve(arry, ll_start, ll_end, PBSystemFunctions.Double(((c__w_tabtest)this.Parent).sle_2.Text));
 				((c__w_tabtest)this.Parent).dw_temp.RowsCopy(1,((c__w_tabtest)this.Parent).dw_temp.RowCount(), new PBDWBufferValue(PBDWBuffer.Primary),((c__w_tabtest)this.Parent).dw_1,1, new PBDWBufferValue(PBDWBuffer.Primary));
 			}else if(ls_val==new PBString("全部")){
 				((c__w_tabtest)this.Parent).st_mess.Text = new PBString("正在分析龙港店消费数据...");
-				((c__w_tabtest)this.Parent).dw_temp.SetTransObject(((c__computer)c__computer.GetCurrentApplication()).lgback);
+				((c__w_tabtest)this.Parent).dw_temp.SetTransObject(c__computer.GetCurrentApplication().lgback);
 				((c__w_tabtest)this.Parent).dw_temp.Retrieve(arry, ll_start, ll_end, PBSystemFunctions.Double(((c__w_tabtest)this.Parent).sle_2.Text));
 				((c__w_tabtest)this.Parent).dw_temp.RowsCopy(1,((c__w_tabtest)this.Parent).dw_temp.RowCount(), new PBDWBufferValue(PBDWBuffer.Primary),((c__w_tabtest)this.Parent).dw_1,1, new PBDWBufferValue(PBDWBuffer.Primary));
 				((c__w_tabtest)this.Parent).st_mess.Text = new PBString("正在分析鲜花店消费数据...");
-				((c__w_tabtest)this.Parent).dw_temp.SetTransObject(((c__computer)c__computer.GetCurrentApplication()).back);
+				((c__w_tabtest)this.Parent).dw_temp.SetTransObject(c__computer.GetCurrentApplication().back);
 				((c__w_tabtest)this.Parent).dw_temp.Retrieve(arry, ll_start, ll_end, PBSystemFunctions.Double(((c__w_tabtest)this.Parent).sle_2.Text));
 				((c__w_tabtest)this.Parent).dw_temp.RowsCopy(1,((c__w_tabtest)this.Parent).dw_temp.RowCount(), new PBDWBufferValue(PBDWBuffer.Primary),((c__w_tabtest)this.Parent).dw_1,1, new PBDWBufferValue(PBDWBuffer.Primary));
 			}
@@ -1238,7 +1238,7 @@ public partial class c__w_tabtest : PBWindow {
 						for(ll_row=new PBInt(1);ll_row.LE( new PBInt(500) );ll_row+=1){
 							dynamicArray[dynamicArray.Extend( ll_row)] = ((c__w_tabtest)this.Parent).dw_1.GetItemString(ll_row+(ll_count-new PBInt(1))*new PBInt(500), new PBString("vipconshist_vipcardno"));
 						}
-						((c__w_tabtest)this.Parent).dw_hm1.SetTransObject(((c__computer)c__computer.GetCurrentApplication()).back);
+						((c__w_tabtest)this.Parent).dw_hm1.SetTransObject(c__computer.GetCurrentApplication().back);
 						((c__w_tabtest)this.Parent).dw_hm1.Retrieve(dynamicArray, ls_sex, lstr_line);
 						((c__w_tabtest)this.Parent).dw_hm1.RowsCopy(1,((c__w_tabtest)this.Parent).dw_hm1.RowCount(), new PBDWBufferValue(PBDWBuffer.Primary),((c__w_tabtest)this.Parent).dw_hm,1, new PBDWBufferValue(PBDWBuffer.Primary));
 					}
@@ -1247,7 +1247,7 @@ public partial class c__w_tabtest : PBWindow {
 						for(ll_row=new PBInt(1);ll_row.LE( pagemod );ll_row+=1){
 							dynamicArray[dynamicArray.Extend( ll_row)] = ((c__w_tabtest)this.Parent).dw_1.GetItemString(ll_row+(ll_count-new PBInt(1))*new PBInt(500), new PBString("vipconshist_vipcardno"));
 						}
-						((c__w_tabtest)this.Parent).dw_hm1.SetTransObject(((c__computer)c__computer.GetCurrentApplication()).back);
+						((c__w_tabtest)this.Parent).dw_hm1.SetTransObject(c__computer.GetCurrentApplication().back);
 						((c__w_tabtest)this.Parent).dw_hm1.Retrieve(dynamicArray, ls_sex, lstr_line);
 						((c__w_tabtest)this.Parent).dw_hm1.RowsCopy(1,((c__w_tabtest)this.Parent).dw_hm1.RowCount(), new PBDWBufferValue(PBDWBuffer.Primary),((c__w_tabtest)this.Parent).dw_hm,1, new PBDWBufferValue(PBDWBuffer.Primary));
 					}
@@ -1256,7 +1256,7 @@ public partial class c__w_tabtest : PBWindow {
 					for(ll_row=new PBInt(1);ll_row.LE(((c__w_tabtest)this.Parent).dw_1.RowCount());ll_row+=1){
 						dynamicArray[dynamicArray.Extend( ll_row)] = ((c__w_tabtest)this.Parent).dw_1.GetItemString(ll_row, new PBString("vipconshist_vipcardno"));
 					}
-					((c__w_tabtest)this.Parent).dw_hm1.SetTransObject(((c__computer)c__computer.GetCurrentApplication()).back);
+					((c__w_tabtest)this.Parent).dw_hm1.SetTransObject(c__computer.GetCurrentApplication().back);
 					((c__w_tabtest)this.Parent).dw_hm1.Retrieve(dynamicArray, ls_sex, lstr_line);
 					((c__w_tabtest)this.Parent).dw_hm1.RowsCopy(1,((c__w_tabtest)this.Parent).dw_hm1.RowCount(), new PBDWBufferValue(PBDWBuffer.Primary),((c__w_tabtest)this.Parent).dw_hm,1, new PBDWBufferValue(PBDWBuffer.Primary));					
 				}
@@ -1273,7 +1273,7 @@ public partial class c__w_tabtest : PBWindow {
 						for(ll_row=new PBInt(1);ll_row.LE( new PBInt(500) );ll_row+=1){
 							dynamicArray[dynamicArray.Extend( ll_row)] = ((c__w_tabtest)this.Parent).dw_1.GetItemString(ll_row+(ll_count-new PBInt(1))*new PBInt(500), new PBString("vipconshist_vipcardno"));
 						}
-						((c__w_tabtest)this.Parent).dw_hm1.SetTransObject(((c__computer)c__computer.GetCurrentApplication()).lgback);
+						((c__w_tabtest)this.Parent).dw_hm1.SetTransObject(c__computer.GetCurrentApplication().lgback);
 						((c__w_tabtest)this.Parent).dw_hm1.Retrieve(dynamicArray, ls_sex, lstr_line);
 						((c__w_tabtest)this.Parent).dw_hm1.RowsCopy(1,((c__w_tabtest)this.Parent).dw_hm1.RowCount(), new PBDWBufferValue(PBDWBuffer.Primary),((c__w_tabtest)this.Parent).dw_hm,1, new PBDWBufferValue(PBDWBuffer.Primary));
 					}
@@ -1282,7 +1282,7 @@ public partial class c__w_tabtest : PBWindow {
 						for(ll_row=new PBInt(1);ll_row.LE( pagemod );ll_row+=1){
 							dynamicArray[dynamicArray.Extend( ll_row)] = ((c__w_tabtest)this.Parent).dw_1.GetItemString(ll_row+(ll_count-new PBInt(1))*new PBInt(500), new PBString("vipconshist_vipcardno"));
 						}
-						((c__w_tabtest)this.Parent).dw_hm1.SetTransObject(((c__computer)c__computer.GetCurrentApplication()).lgback);
+						((c__w_tabtest)this.Parent).dw_hm1.SetTransObject(c__computer.GetCurrentApplication().lgback);
 						((c__w_tabtest)this.Parent).dw_hm1.Retrieve(dynamicArray, ls_sex, lstr_line);
 						((c__w_tabtest)this.Parent).dw_hm1.RowsCopy(1,((c__w_tabtest)this.Parent).dw_hm1.RowCount(), new PBDWBufferValue(PBDWBuffer.Primary),((c__w_tabtest)this.Parent).dw_hm,1, new PBDWBufferValue(PBDWBuffer.Primary));
 					}
@@ -1291,7 +1291,7 @@ public partial class c__w_tabtest : PBWindow {
 					for(ll_row=new PBInt(1);ll_row.LE(((c__w_tabtest)this.Parent).dw_1.RowCount());ll_row+=1){
 						dynamicArray[dynamicArray.Extend( ll_row)] = ((c__w_tabtest)this.Parent).dw_1.GetItemString(ll_row, new PBString("vipconshist_vipcardno"));
 					}
-					((c__w_tabtest)this.Parent).dw_hm1.SetTransObject(((c__computer)c__computer.GetCurrentApplication()).lgback);
+					((c__w_tabtest)this.Parent).dw_hm1.SetTransObject(c__computer.GetCurrentApplication().lgback);
 					((c__w_tabtest)this.Parent).dw_hm1.Retrieve(dynamicArray, ls_sex, lstr_line);
 					((c__w_tabtest)this.Parent).dw_hm1.RowsCopy(1,((c__w_tabtest)this.Parent).dw_hm1.RowCount(), new PBDWBufferValue(PBDWBuffer.Primary),((c__w_tabtest)this.Parent).dw_hm,1, new PBDWBufferValue(PBDWBuffer.Primary));					
 				}

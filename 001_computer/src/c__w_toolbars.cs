@@ -30,10 +30,10 @@ public partial class c__w_toolbars : PBWindow
 	[PBEventAttribute("open")]
 	public override Sybase.PowerBuilder.PBLong open(){
 		PBLong lTMO=PBLong.DefaultValue;
-		this.iw_window=(PBWindow)((PBPowerObject)(object)(Sybase.PowerBuilder.PBSystemFunctions.PBCheckNull(((PBMessage)(c__computer.GetCurrentApplication().message)).PowerObjectParm)));
-		this.iapp_application=((PBApplication)(((Sybase.PowerBuilder.Web.PBSystemFunctions.GetApplication()))));
+		this.iw_window=(PBWindow)(PBPowerObject)Sybase.PowerBuilder.PBSystemFunctions.PBCheckNull(c__computer.GetCurrentApplication().message.PowerObjectParm);
+		this.iapp_application=Sybase.PowerBuilder.Web.PBSystemFunctions.GetApplication();
 		{
-			PBToolbarAlignmentValue alignment=(PBToolbarAlignmentValue)(iw_window.ToolbarAlignment);
+			PBToolbarAlignmentValue alignment=iw_window.ToolbarAlignment;
 			if(((bool)((alignment)==(new PBToolbarAlignmentValue(PBToolbarAlignment.AlignAtBottom))))){
 				this.rb_bottom.Checked=new PBBoolean(true);
 			}else
@@ -73,23 +73,23 @@ public partial class c__w_toolbars : PBWindow
 	this.cbx_showtips=((c__w_toolbars.c__cbx_showtips)(base.CreateInstance(this, "c__cbx_showtips")));
 	this.cbx_showtext=((c__w_toolbars.c__cbx_showtext)(base.CreateInstance(this, "c__cbx_showtext")));
 	this.gb_1=((c__w_toolbars.c__gb_1)(base.CreateInstance(this, "c__gb_1")));
-	((PBArray)(base.Control)).AssignFrom(new PBBoundedArray(typeof(Sybase.PowerBuilder.Web.PBDragObject),new PBArray.ArrayBounds(new int[2]{1,10}),new Sybase.PowerBuilder.Web.PBDragObject[10]{this.rb_floating,this.rb_bottom,this.rb_right,this.rb_top,this.rb_left,this.cb_2,this.cb_visible,this.cbx_showtips,this.cbx_showtext,this.gb_1}));
+	base.Control.AssignFrom(new PBBoundedArray(typeof(Sybase.PowerBuilder.Web.PBDragObject),new PBArray.ArrayBounds(new int[2]{1,10}),new Sybase.PowerBuilder.Web.PBDragObject[10]{this.rb_floating,this.rb_bottom,this.rb_right,this.rb_top,this.rb_left,this.cb_2,this.cb_visible,this.cbx_showtips,this.cbx_showtext,this.gb_1}));
     }
 
 
 
 	[PBEventAttribute("destroy")]
 	public override void destroy(){
-		((Sybase.PowerBuilder.IPBSession)(((Sybase.PowerBuilder.Web.PBSession)(((Sybase.PowerBuilder.Web.PBSession)(PBSession.CurrentSession)))))).DestroyObject(this.rb_floating);
-		((Sybase.PowerBuilder.IPBSession)(((Sybase.PowerBuilder.Web.PBSession)(((Sybase.PowerBuilder.Web.PBSession)(PBSession.CurrentSession)))))).DestroyObject(this.rb_bottom);
-		((Sybase.PowerBuilder.IPBSession)(((Sybase.PowerBuilder.Web.PBSession)(((Sybase.PowerBuilder.Web.PBSession)(PBSession.CurrentSession)))))).DestroyObject(this.rb_right);
-		((Sybase.PowerBuilder.IPBSession)(((Sybase.PowerBuilder.Web.PBSession)(((Sybase.PowerBuilder.Web.PBSession)(PBSession.CurrentSession)))))).DestroyObject(this.rb_top);
-		((Sybase.PowerBuilder.IPBSession)(((Sybase.PowerBuilder.Web.PBSession)(((Sybase.PowerBuilder.Web.PBSession)(PBSession.CurrentSession)))))).DestroyObject(this.rb_left);
-		((Sybase.PowerBuilder.IPBSession)(((Sybase.PowerBuilder.Web.PBSession)(((Sybase.PowerBuilder.Web.PBSession)(PBSession.CurrentSession)))))).DestroyObject(this.cb_2);
-		((Sybase.PowerBuilder.IPBSession)(((Sybase.PowerBuilder.Web.PBSession)(((Sybase.PowerBuilder.Web.PBSession)(PBSession.CurrentSession)))))).DestroyObject(this.cb_visible);
-		((Sybase.PowerBuilder.IPBSession)(((Sybase.PowerBuilder.Web.PBSession)(((Sybase.PowerBuilder.Web.PBSession)(PBSession.CurrentSession)))))).DestroyObject(this.cbx_showtips);
-		((Sybase.PowerBuilder.IPBSession)(((Sybase.PowerBuilder.Web.PBSession)(((Sybase.PowerBuilder.Web.PBSession)(PBSession.CurrentSession)))))).DestroyObject(this.cbx_showtext);
-		((Sybase.PowerBuilder.IPBSession)(((Sybase.PowerBuilder.Web.PBSession)(((Sybase.PowerBuilder.Web.PBSession)(PBSession.CurrentSession)))))).DestroyObject(this.gb_1);
+		((Sybase.PowerBuilder.IPBSession)PBSession.CurrentSession).DestroyObject(this.rb_floating);
+		((Sybase.PowerBuilder.IPBSession)PBSession.CurrentSession).DestroyObject(this.rb_bottom);
+		((Sybase.PowerBuilder.IPBSession)PBSession.CurrentSession).DestroyObject(this.rb_right);
+		((Sybase.PowerBuilder.IPBSession)PBSession.CurrentSession).DestroyObject(this.rb_top);
+		((Sybase.PowerBuilder.IPBSession)PBSession.CurrentSession).DestroyObject(this.rb_left);
+		((Sybase.PowerBuilder.IPBSession)PBSession.CurrentSession).DestroyObject(this.cb_2);
+		((Sybase.PowerBuilder.IPBSession)PBSession.CurrentSession).DestroyObject(this.cb_visible);
+		((Sybase.PowerBuilder.IPBSession)PBSession.CurrentSession).DestroyObject(this.cbx_showtips);
+		((Sybase.PowerBuilder.IPBSession)PBSession.CurrentSession).DestroyObject(this.cbx_showtext);
+		((Sybase.PowerBuilder.IPBSession)PBSession.CurrentSession).DestroyObject(this.gb_1);
 	}
 
 
@@ -113,7 +113,7 @@ public partial class c__w_toolbars : PBWindow
 		[PBEventAttribute("clicked")]
 		public override Sybase.PowerBuilder.PBLong clicked(){
 			PBLong lTMO=PBLong.DefaultValue;
-			((c__w_toolbars)(object)(this.Parent)).iw_window.ToolbarAlignment=new PBToolbarAlignmentValue(PBToolbarAlignment.Floating);
+			((c__w_toolbars)this.Parent).iw_window.ToolbarAlignment=new PBToolbarAlignmentValue(PBToolbarAlignment.Floating);
 			return new PBLong(0);
 		}
 
@@ -150,7 +150,7 @@ public partial class c__w_toolbars : PBWindow
 		[PBEventTokenAttribute(PBEventTokens.pbm_bnclicked)]
 		public override Sybase.PowerBuilder.PBLong clicked(){
 			PBLong lTMO=PBLong.DefaultValue;
-			((c__w_toolbars)(object)(this.Parent)).iw_window.ToolbarAlignment=new PBToolbarAlignmentValue(PBToolbarAlignment.AlignAtBottom);
+			((c__w_toolbars)this.Parent).iw_window.ToolbarAlignment=new PBToolbarAlignmentValue(PBToolbarAlignment.AlignAtBottom);
 			return new PBLong(0);
 		}
 
@@ -187,7 +187,7 @@ public partial class c__w_toolbars : PBWindow
 		[PBEventTokenAttribute(PBEventTokens.pbm_bnclicked)]
 		public override Sybase.PowerBuilder.PBLong clicked(){
 			PBLong lTMO=PBLong.DefaultValue;
-			((c__w_toolbars)(object)(this.Parent)).iw_window.ToolbarAlignment=new PBToolbarAlignmentValue(PBToolbarAlignment.AlignAtRight);
+			((c__w_toolbars)this.Parent).iw_window.ToolbarAlignment=new PBToolbarAlignmentValue(PBToolbarAlignment.AlignAtRight);
 			return new PBLong(0);
 		}
 
@@ -224,7 +224,7 @@ public partial class c__w_toolbars : PBWindow
 		[PBEventTokenAttribute(PBEventTokens.pbm_bnclicked)]
 		public override Sybase.PowerBuilder.PBLong clicked(){
 			PBLong lTMO=PBLong.DefaultValue;
-			((c__w_toolbars)(object)(this.Parent)).iw_window.ToolbarAlignment=new PBToolbarAlignmentValue(PBToolbarAlignment.AlignAtTop);
+			((c__w_toolbars)this.Parent).iw_window.ToolbarAlignment=new PBToolbarAlignmentValue(PBToolbarAlignment.AlignAtTop);
 			return new PBLong(0);
 		}
 
@@ -261,7 +261,7 @@ public partial class c__w_toolbars : PBWindow
 		[PBEventTokenAttribute(PBEventTokens.pbm_bnclicked)]
 		public override Sybase.PowerBuilder.PBLong clicked(){
 			PBLong lTMO=PBLong.DefaultValue;
-			((c__w_toolbars)(object)(this.Parent)).iw_window.ToolbarAlignment=new PBToolbarAlignmentValue(PBToolbarAlignment.AlignAtLeft);
+			((c__w_toolbars)this.Parent).iw_window.ToolbarAlignment=new PBToolbarAlignmentValue(PBToolbarAlignment.AlignAtLeft);
 			return new PBLong(0);
 		}
 
@@ -299,7 +299,7 @@ public partial class c__w_toolbars : PBWindow
 		public override Sybase.PowerBuilder.PBLong clicked(){
 			PBLong lTMO=PBLong.DefaultValue;
 			{
-				Sybase.PowerBuilder.Web.PBSystemFunctions.Close((PBWindow)((c__w_toolbars)(object)(this.Parent)));
+				Sybase.PowerBuilder.Web.PBSystemFunctions.Close((c__w_toolbars)this.Parent);
 			}
 			return new PBLong(0);
 		}
@@ -338,10 +338,10 @@ public partial class c__w_toolbars : PBWindow
 		public override Sybase.PowerBuilder.PBLong clicked(){
 			PBLong lTMO=PBLong.DefaultValue;
 			if(((bool)((Text==new PBString("隐藏"))))){
-				((c__w_toolbars)(object)(this.Parent)).iw_window.ToolbarVisible=new PBBoolean(false);
+				((c__w_toolbars)this.Parent).iw_window.ToolbarVisible=new PBBoolean(false);
 				Text=new PBString("显示");
 			}else{
-				((c__w_toolbars)(object)(this.Parent)).iw_window.ToolbarVisible=new PBBoolean(true);
+				((c__w_toolbars)this.Parent).iw_window.ToolbarVisible=new PBBoolean(true);
 				Text=new PBString("隐藏");
 			}
 			return new PBLong(0);
@@ -379,7 +379,7 @@ public partial class c__w_toolbars : PBWindow
 		[PBEventTokenAttribute(PBEventTokens.pbm_bnclicked)]
 		public override Sybase.PowerBuilder.PBLong clicked(){
 			PBLong lTMO=PBLong.DefaultValue;
-			((c__w_toolbars)(object)(this.Parent)).iapp_application.ToolbarTips=base.Checked;
+			((c__w_toolbars)this.Parent).iapp_application.ToolbarTips=base.Checked;
 			return new PBLong(0);
 		}
 
@@ -416,7 +416,7 @@ public partial class c__w_toolbars : PBWindow
 		[PBEventAttribute("clicked")]
 		public override Sybase.PowerBuilder.PBLong clicked(){
 			PBLong lTMO=PBLong.DefaultValue;
-			((c__w_toolbars)(object)(this.Parent)).iapp_application.ToolbarText=base.Checked;
+			((c__w_toolbars)this.Parent).iapp_application.ToolbarText=base.Checked;
 			return new PBLong(0);
 		}
 
