@@ -99,7 +99,7 @@ public partial class c__w_filter : PBWindow
 	[PBEventToken(PBEventTokens.pbm_open)]
 	public override PBLong open()
 	{
-		PBInt li_loop = PBInt.DefaultValue, li_columncount = PBInt.DefaultValue; PBString ls_name = PBString.DefaultValue, ls_text = PBString.DefaultValue; PBLong row = PBLong.DefaultValue;
+		PBInt li_loop = PBInt.DefaultValue, li_columncount = PBInt.DefaultValue; PBString ls_name = PBString.DefaultValue, ls_text = PBString.DefaultValue;
 		idw_data = (PBDataWindow)((PBPowerObject)PBSystemFunctions.PBCheckNull(c__computer.GetCurrentApplication().message.PowerObjectParm));
 		if ( ! PBSystemFunctions.IsValid(idw_data))
 		{
@@ -217,7 +217,7 @@ public partial class c__w_filter : PBWindow
 		public override PBLong clicked()
 		{
 			PBLong return_value = PBLong.DefaultValue;
-			PBInt li_row = PBInt.DefaultValue, li_column = PBInt.DefaultValue; PBString ls_sql = PBString.DefaultValue, ls_columnname = PBString.DefaultValue, ls_coltype = PBString.DefaultValue, ls_operator = PBString.DefaultValue, ls_value = PBString.DefaultValue, ls_andor = PBString.DefaultValue, ls_value2 = PBString.DefaultValue; PBLong ll_count = PBLong.DefaultValue;
+			PBInt li_row = PBInt.DefaultValue, li_column = PBInt.DefaultValue; PBString ls_sql = PBString.DefaultValue, ls_columnname = PBString.DefaultValue, ls_coltype = PBString.DefaultValue, ls_operator = PBString.DefaultValue, ls_value = PBString.DefaultValue, ls_andor = PBString.DefaultValue; PBLong ll_count = PBLong.DefaultValue;
 			((c__w_filter)Parent).dw_seek.AcceptText();
 			ll_count = ((c__w_filter)Parent).dw_seek.RowCount();
 			if (ll_count == 0)
@@ -673,7 +673,7 @@ public partial class c__w_filter : PBWindow
 		[PBEventToken(PBEventTokens.pbm_dwnitemchange)]
 		public override PBLong itemchanged(PBLong row, PBDWObject dwo, PBString data)
 		{
-			PBString FS_data = PBString.DefaultValue; PBLong FL_modok = PBLong.DefaultValue;
+			PBString FS_data = PBString.DefaultValue;
 			if ( ! ((c__w_filter)Parent).ib_inprocess)
 				{
 					if (PBSystemFunctions.IsValid(dwo))
@@ -717,7 +717,6 @@ public partial class c__w_filter : PBWindow
 		[PBEventToken(PBEventTokens.pbm_dwnrowchange)]
 		public override PBLong rowfocuschanged(PBLong currentrow)
 		{
-			PBLong l_Count = PBLong.DefaultValue;
 			if (GetRow() == 0)
 			{
 					return 0;
@@ -730,7 +729,7 @@ public partial class c__w_filter : PBWindow
 		[PBEventToken(PBEventTokens.pbm_dwnrowchanging)]
 		public override PBLong rowfocuschanging(PBLong currentrow, PBLong newrow)
 		{
-			PBInt li_cnt = PBInt.DefaultValue; PBLong ll_row = PBLong.DefaultValue;
+			PBInt li_cnt = PBInt.DefaultValue;
 			if (currentrow == 0)
 			{
 					return 0;

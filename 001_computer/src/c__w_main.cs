@@ -29,7 +29,6 @@ public partial class c__w_main : PBWindow
     [PBEvent("open")]
     public override PBLong open()
     {
-        PBLong ll_rc = PBLong.DefaultValue;
         global::c__computer.GetCurrentApplication().sqlca.DBMS = new PBString("ODBC");
         global::c__computer.GetCurrentApplication().sqlca.Database = new PBString("Powersoft Demo DB V6");
         global::c__computer.GetCurrentApplication().sqlca.AutoCommit = new PBBoolean(false);
@@ -44,7 +43,6 @@ public partial class c__w_main : PBWindow
     [PBEventToken(PBEventTokens.pbm_close)]
     public override PBLong close()
     {
-        PBLong ll_rc = PBLong.DefaultValue;
         PBSQL.Stop(PBSession.CurrentSession.rtthis, global::c__computer.GetCurrentApplication().sqlca);
         return new PBLong(0);
     }
@@ -83,7 +81,6 @@ public partial class c__w_main : PBWindow
         [PBEventToken(PBEventTokens.pbm_bnclicked)]
         public override PBLong clicked()
         {
-            PBLong ll_rc = PBLong.DefaultValue;
             Sybase.PowerBuilder.Web.PBDataWindow local_dw_1 = ((c__w_main)this.Parent).dw_test;
             global::c__gf_dw_printpreview_popup.gf_dw_printpreview_popup(local_dw_1);
             return new PBLong(0);
@@ -122,7 +119,6 @@ public partial class c__w_main : PBWindow
         [PBEventToken(PBEventTokens.pbm_bnclicked)]
         public override PBLong clicked()
         {
-            PBLong ll_rc = PBLong.DefaultValue;
             Sybase.PowerBuilder.Web.PBDataWindow local_dw_1 = ((c__w_main)this.Parent).dw_test;
             PBBoolean temp1;
             if ((PBBoolean)global::c__gf_dw_printpreview.gf_dw_printpreview(local_dw_1))

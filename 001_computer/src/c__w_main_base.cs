@@ -10,7 +10,6 @@ public partial class c__w_main_base : PBWindow
     public override PBLong open()
     {
         PBApplication lnv_app = null;
-        PBLong ll_rc = PBLong.DefaultValue;
         lnv_app = Sybase.PowerBuilder.Web.PBSystemFunctions.GetApplication();
         lnv_app.ToolbarPopMenuText = new PBString(@"左边,顶端,右边,底端,浮动,显示文本,显示提示");
         lnv_app.ToolbarFrameTitle = new PBString("大工具条");

@@ -254,8 +254,6 @@ public partial class c__w_print_setup : Sybase.PowerBuilder.Web.PBWindow
         [Sybase.PowerBuilder.PBEventTokenAttribute(Sybase.PowerBuilder.PBEventTokens.pbm_bnclicked)]
         public override Sybase.PowerBuilder.PBLong clicked()
         {
-            Sybase.PowerBuilder.PBLong rc = Sybase.PowerBuilder.PBLong.DefaultValue;
-
             ((c__w_print_setup)this.Parent).ii_print_mode = new Sybase.PowerBuilder.PBInt(1);
             ((c__w_print_setup)this.Parent).sle_page_range.Enabled = new Sybase.PowerBuilder.PBBoolean(false);
             return new Sybase.PowerBuilder.PBLong(0);
@@ -325,8 +323,6 @@ public partial class c__w_print_setup : Sybase.PowerBuilder.Web.PBWindow
         [Sybase.PowerBuilder.PBEventTokenAttribute(Sybase.PowerBuilder.PBEventTokens.pbm_bnclicked)]
         public override Sybase.PowerBuilder.PBLong clicked()
         {
-            Sybase.PowerBuilder.PBLong rc = Sybase.PowerBuilder.PBLong.DefaultValue;
-
             ((c__w_print_setup)this.Parent).ii_print_mode = new Sybase.PowerBuilder.PBInt(2);
             ((c__w_print_setup)this.Parent).sle_page_range.Enabled = new Sybase.PowerBuilder.PBBoolean(true);
             ((c__w_print_setup)this.Parent).sle_page_range.SetFocus();
@@ -401,7 +397,6 @@ public partial class c__w_print_setup : Sybase.PowerBuilder.Web.PBWindow
         {
             Sybase.PowerBuilder.PBInt i = Sybase.PowerBuilder.PBInt.DefaultValue;
             Sybase.PowerBuilder.PBString ls_chr = Sybase.PowerBuilder.PBString.DefaultValue;
-            Sybase.PowerBuilder.PBLong rc = Sybase.PowerBuilder.PBLong.DefaultValue;
 
             i = new Sybase.PowerBuilder.PBInt(1);
             while ((bool)(i <= (Sybase.PowerBuilder.PBInt)Sybase.PowerBuilder.PBSystemFunctions.Len(this.Text)))
@@ -693,8 +688,6 @@ public partial class c__w_print_setup : Sybase.PowerBuilder.Web.PBWindow
         [Sybase.PowerBuilder.PBEventTokenAttribute(Sybase.PowerBuilder.PBEventTokens.losefocus)]
         public override Sybase.PowerBuilder.PBLong losefocus()
         {
-            Sybase.PowerBuilder.PBLong rc = Sybase.PowerBuilder.PBLong.DefaultValue;
-
             if ((bool)((Sybase.PowerBuilder.PBLong)Sybase.PowerBuilder.PBSystemFunctions.Integer(((c__w_print_setup)this.Parent).em_copy.Text) < new Sybase.PowerBuilder.PBLong(1)))
             {
                 Sybase.PowerBuilder.Web.PBSystemFunctions.MessageBox(new Sybase.PowerBuilder.PBString("提示"), new Sybase.PowerBuilder.PBString("打印份数应该是大于或等于1的数值!!!"));
@@ -746,8 +739,6 @@ public partial class c__w_print_setup : Sybase.PowerBuilder.Web.PBWindow
         [Sybase.PowerBuilder.PBEventTokenAttribute(Sybase.PowerBuilder.PBEventTokens.pbm_bnclicked)]
         public override Sybase.PowerBuilder.PBLong clicked()
         {
-            Sybase.PowerBuilder.PBLong rc = Sybase.PowerBuilder.PBLong.DefaultValue;
-
             ((c__w_print_setup)this.Parent).ii_print_mode = new Sybase.PowerBuilder.PBInt(3);
             ((c__w_print_setup)this.Parent).sle_page_range.Enabled = new Sybase.PowerBuilder.PBBoolean(false);
             return new Sybase.PowerBuilder.PBLong(0);
@@ -820,7 +811,6 @@ public partial class c__w_print_setup : Sybase.PowerBuilder.Web.PBWindow
         public override Sybase.PowerBuilder.PBLong clicked()
         {
             Sybase.PowerBuilder.PBString ls_return = Sybase.PowerBuilder.PBString.DefaultValue;
-            Sybase.PowerBuilder.PBLong rc = Sybase.PowerBuilder.PBLong.DefaultValue;
 
             if ((bool)(((c__w_print_setup)this.Parent).ii_print_mode == new Sybase.PowerBuilder.PBInt(1)))
             {
@@ -907,8 +897,6 @@ public partial class c__w_print_setup : Sybase.PowerBuilder.Web.PBWindow
         [Sybase.PowerBuilder.PBEventTokenAttribute(Sybase.PowerBuilder.PBEventTokens.pbm_bnclicked)]
         public override Sybase.PowerBuilder.PBLong clicked()
         {
-            Sybase.PowerBuilder.PBLong rc = Sybase.PowerBuilder.PBLong.DefaultValue;
-
             Sybase.PowerBuilder.Web.PBSystemFunctions.CloseWithReturn(((c__w_print_setup)this.Parent), (Sybase.PowerBuilder.PBDouble)new Sybase.PowerBuilder.PBInt(-1));
             return new Sybase.PowerBuilder.PBLong(0);
         }

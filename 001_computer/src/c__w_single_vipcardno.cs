@@ -57,7 +57,6 @@ public partial class c__w_single_vipcardno : c__w_basewin_base
 	[PBEvent("open")]
 	public override PBLong open()
 	{
-		PBLong ll_rc = PBLong.DefaultValue;
 		c__computer.GetCurrentApplication().m_gift_main.mf_toolbar(new PBString("sx,dc,dy"));
 		st_title.Text = new PBString("会员单柜累计送");
 		Title = st_title.Text;
@@ -223,7 +222,6 @@ public partial class c__w_single_vipcardno : c__w_basewin_base
 		public override PBLong clicked()
 		{
 			PBInt bg_loop = PBInt.DefaultValue;
-			PBLong ll_a = PBLong.DefaultValue;
 			if ((bool) this.Checked)
 			{
 				bg_loop = new PBInt(1);
@@ -563,7 +561,6 @@ public partial class c__w_single_vipcardno : c__w_basewin_base
 		[PBEvent("clicked")]
 		public override PBLong clicked()
 		{
-			PBLong ll_a = PBLong.DefaultValue;
 			if ((bool) this.Checked)
 			{
 				((c__w_single_vipcardno) Parent).dw_main.Modify(new PBString("DataWindow.Detail.Height='92'"));

@@ -194,7 +194,6 @@ public partial class c__w_tabtest : PBWindow {
 	[ PBEventToken(PBEventTokens.pbm_open) ]
 	[PBEvent("open")]
 	public override PBLong open() {
-		PBLong result = PBLong.DefaultValue;
 		c__computer.GetCurrentApplication().m_gift_main.mf_toolbar(new PBString("tc"));
 		this.dw_temp.SetTransObject(c__computer.GetCurrentApplication().back);
 		this.dw_1.SetTransObject(c__computer.GetCurrentApplication().back);
@@ -205,7 +204,6 @@ public partial class c__w_tabtest : PBWindow {
 	[PBEvent("resize")]
 	[PBEventToken(PBEventTokens.pbm_size)]
 	public override PBLong resize(Sybase.PowerBuilder.PBULong sizetype, Sybase.PowerBuilder.PBInt newwidth, Sybase.PowerBuilder.PBInt newheight) {
-		PBLong result = PBLong.DefaultValue;
 		this.st_8.X=new PBInt(8);
 		this.st_8.Width=(PBInt)(this.WorkSpaceWidth()-new PBInt(8)-new PBInt(8));
 		return new PBLong(0);
@@ -347,7 +345,6 @@ public partial class c__w_tabtest : PBWindow {
 		[ PBEventToken(PBEventTokens.pbm_bnclicked) ]
 		[PBEvent("clicked")]
 		public override PBLong clicked() {
-			PBLong result = PBLong.DefaultValue;	
 			((c__w_tabtest)this.Parent).dw_hm.ImportFile(new PBString(""),new PBAny[0]);
 			return new PBLong(0);
 		}
@@ -434,7 +431,6 @@ public partial class c__w_tabtest : PBWindow {
 		[PBEvent("clicked")]
 		public override PBLong clicked() {
 			PBInt i = PBInt.DefaultValue;
-			PBLong li_row = PBLong.DefaultValue;
 			
 			if(this.Checked){
 				for(i=new PBInt(1);i.LE( new PBInt(99) );i+=1){
@@ -540,7 +536,6 @@ public partial class c__w_tabtest : PBWindow {
 			PBString pathname = PBString.DefaultValue;
 			PBString filename = PBString.DefaultValue;
 			PBInt li_rtn = PBInt.DefaultValue;
-			PBLong ll_open = PBLong.DefaultValue;
 			
 			this.Enabled = new PBBoolean(false);
 			ll_get = PBSystemFunctions.Long(((c__w_tabtest)this.Parent).sle_3.Text);
@@ -1132,7 +1127,6 @@ public partial class c__w_tabtest : PBWindow {
 			PBBoolean lb_line = new PBBoolean(true);
 			PBLong ll_row = new PBInt(1);
 			
-			PBLong ll_get = PBLong.DefaultValue;
 			PBLong ll_start = PBLong.DefaultValue;
 			PBLong ll_end = PBLong.DefaultValue;
 			PBUnboundedStringArray arry = new Sybase.PowerBuilder.PBUnboundedStringArray(PBString.DefaultValue);
@@ -1143,7 +1137,6 @@ public partial class c__w_tabtest : PBWindow {
 			PBInt pagenum = PBInt.DefaultValue;
 			PBInt pagemod = PBInt.DefaultValue;
 			PBString ls_val = PBString.DefaultValue;
-			PBString ls_val0 = PBString.DefaultValue;
 			PBString ls_find = PBString.DefaultValue;
 			PBInt li_rtn = PBInt.DefaultValue;
 			PBLong ll_count = PBLong.DefaultValue;

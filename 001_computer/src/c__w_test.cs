@@ -14,7 +14,6 @@ public partial class c__w_test: PBWindow {
 	[PBEventToken(PBEventTokens.pbm_open)]
 	[PBEvent("open")]
 	public override PBLong open() {
-		PBLong returnValue = PBLong.DefaultValue;
 		dw_1.SetTransObject(c__computer.GetCurrentApplication().back);
 		return new PBLong(0);
 	}
@@ -42,7 +41,6 @@ public partial class c__w_test: PBWindow {
 			PBString ls_File = PBString.DefaultValue;
 			PBString ls_PathName = PBString.DefaultValue;
 			PBInt li_rc = PBInt.DefaultValue;
-			PBLong returnValue = PBLong.DefaultValue;
 			li_rc = PBSystemFunctions.GetFileSaveName(new PBString("保存文件"), ref ls_File, ref ls_PathName, new PBString("XLS"), new PBString("All Files (*.xls),*.xls"), new PBString("d:\\"), new PBULong(0x8002));
 			if ((bool) (li_rc == new PBInt(1))) {
 				((c__w_test) this.Parent).dw_1.SaveAs(ls_PathName, new PBSaveAsTypeValue(PBSaveAsType.Excel), new PBBoolean(false));
@@ -78,7 +76,6 @@ public partial class c__w_test: PBWindow {
 			PBInt i = PBInt.DefaultValue;
 			PBDouble ld_xhcount = PBDouble.DefaultValue;
 			PBString ls_vipcardno = PBString.DefaultValue;
-			PBLong returnValue = PBLong.DefaultValue;
 			((c__w_test) this.Parent).dw_1.Retrieve();
 			for (i = new PBInt(1); (bool) (i <= ((c__w_test) this.Parent).dw_1.RowCount()); i += (short) 1) {
 				ls_vipcardno = ((c__w_test) this.Parent).dw_1.GetItemString(i, new PBString("vipcard_vipcardno"));

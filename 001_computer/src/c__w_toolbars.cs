@@ -29,7 +29,6 @@ public partial class c__w_toolbars : PBWindow
 	[PBEventTokenAttribute(PBEventTokens.pbm_open)]
 	[PBEventAttribute("open")]
 	public override Sybase.PowerBuilder.PBLong open(){
-		PBLong lTMO=PBLong.DefaultValue;
 		this.iw_window=(PBWindow)(PBPowerObject)Sybase.PowerBuilder.PBSystemFunctions.PBCheckNull(c__computer.GetCurrentApplication().message.PowerObjectParm);
 		this.iapp_application=Sybase.PowerBuilder.Web.PBSystemFunctions.GetApplication();
 		{
@@ -96,7 +95,6 @@ public partial class c__w_toolbars : PBWindow
 	[PBEventAttribute("key")]
 	[PBEventTokenAttribute(PBEventTokens.pbm_keydown)]
 	public override Sybase.PowerBuilder.PBLong key(Sybase.PowerBuilder.PBKeyCodeValue key,Sybase.PowerBuilder.PBULong keyflags){
-		PBLong lTMO=PBLong.DefaultValue;
 		{
 			if(((bool)(((Sybase.PowerBuilder.PBSystemFunctions.KeyDown(new PBKeyCodeValue(PBKeyCode.Escape))))))){
 				Sybase.PowerBuilder.Web.PBSystemFunctions.Close(this);
@@ -112,7 +110,6 @@ public partial class c__w_toolbars : PBWindow
 		[PBEventTokenAttribute(PBEventTokens.pbm_bnclicked)]
 		[PBEventAttribute("clicked")]
 		public override Sybase.PowerBuilder.PBLong clicked(){
-			PBLong lTMO=PBLong.DefaultValue;
 			((c__w_toolbars)this.Parent).iw_window.ToolbarAlignment=new PBToolbarAlignmentValue(PBToolbarAlignment.Floating);
 			return new PBLong(0);
 		}
@@ -149,7 +146,6 @@ public partial class c__w_toolbars : PBWindow
 		[PBEventAttribute("clicked")]
 		[PBEventTokenAttribute(PBEventTokens.pbm_bnclicked)]
 		public override Sybase.PowerBuilder.PBLong clicked(){
-			PBLong lTMO=PBLong.DefaultValue;
 			((c__w_toolbars)this.Parent).iw_window.ToolbarAlignment=new PBToolbarAlignmentValue(PBToolbarAlignment.AlignAtBottom);
 			return new PBLong(0);
 		}
@@ -186,7 +182,6 @@ public partial class c__w_toolbars : PBWindow
 		[PBEventAttribute("clicked")]
 		[PBEventTokenAttribute(PBEventTokens.pbm_bnclicked)]
 		public override Sybase.PowerBuilder.PBLong clicked(){
-			PBLong lTMO=PBLong.DefaultValue;
 			((c__w_toolbars)this.Parent).iw_window.ToolbarAlignment=new PBToolbarAlignmentValue(PBToolbarAlignment.AlignAtRight);
 			return new PBLong(0);
 		}
@@ -223,7 +218,6 @@ public partial class c__w_toolbars : PBWindow
 		[PBEventAttribute("clicked")]
 		[PBEventTokenAttribute(PBEventTokens.pbm_bnclicked)]
 		public override Sybase.PowerBuilder.PBLong clicked(){
-			PBLong lTMO=PBLong.DefaultValue;
 			((c__w_toolbars)this.Parent).iw_window.ToolbarAlignment=new PBToolbarAlignmentValue(PBToolbarAlignment.AlignAtTop);
 			return new PBLong(0);
 		}
@@ -260,7 +254,6 @@ public partial class c__w_toolbars : PBWindow
 		[PBEventAttribute("clicked")]
 		[PBEventTokenAttribute(PBEventTokens.pbm_bnclicked)]
 		public override Sybase.PowerBuilder.PBLong clicked(){
-			PBLong lTMO=PBLong.DefaultValue;
 			((c__w_toolbars)this.Parent).iw_window.ToolbarAlignment=new PBToolbarAlignmentValue(PBToolbarAlignment.AlignAtLeft);
 			return new PBLong(0);
 		}
@@ -297,7 +290,6 @@ public partial class c__w_toolbars : PBWindow
 		[PBEventAttribute("clicked")]
 		[PBEventTokenAttribute(PBEventTokens.pbm_bnclicked)]
 		public override Sybase.PowerBuilder.PBLong clicked(){
-			PBLong lTMO=PBLong.DefaultValue;
 			{
 				Sybase.PowerBuilder.Web.PBSystemFunctions.Close((c__w_toolbars)this.Parent);
 			}
@@ -336,7 +328,6 @@ public partial class c__w_toolbars : PBWindow
 		[PBEventTokenAttribute(PBEventTokens.pbm_bnclicked)]
 		[PBEventAttribute("clicked")]
 		public override Sybase.PowerBuilder.PBLong clicked(){
-			PBLong lTMO=PBLong.DefaultValue;
 			if(((bool)((Text==new PBString("隐藏"))))){
 				((c__w_toolbars)this.Parent).iw_window.ToolbarVisible=new PBBoolean(false);
 				Text=new PBString("显示");
@@ -378,7 +369,6 @@ public partial class c__w_toolbars : PBWindow
 		[PBEventAttribute("clicked")]
 		[PBEventTokenAttribute(PBEventTokens.pbm_bnclicked)]
 		public override Sybase.PowerBuilder.PBLong clicked(){
-			PBLong lTMO=PBLong.DefaultValue;
 			((c__w_toolbars)this.Parent).iapp_application.ToolbarTips=base.Checked;
 			return new PBLong(0);
 		}
@@ -415,7 +405,6 @@ public partial class c__w_toolbars : PBWindow
 		[PBEventTokenAttribute(PBEventTokens.pbm_bnclicked)]
 		[PBEventAttribute("clicked")]
 		public override Sybase.PowerBuilder.PBLong clicked(){
-			PBLong lTMO=PBLong.DefaultValue;
 			((c__w_toolbars)this.Parent).iapp_application.ToolbarText=base.Checked;
 			return new PBLong(0);
 		}

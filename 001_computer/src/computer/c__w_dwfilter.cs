@@ -187,7 +187,6 @@ mle_1.Text = dw_2.of_getfilstr();
 		PBDataStore l_dds = null;
 		PBLong l_i = PBLong.DefaultValue;
 		PBLong l_nrows = PBLong.DefaultValue;
-		PBLong l_nrow = PBLong.DefaultValue;
 		idw_dw = (PBDataWindow)(PBSystemFunctions.PBCheckNull(c__computer.GetCurrentApplication().message.PowerObjectParm));
 		l_dds = (PBDataStore)(CreateInstance(typeof(PBDataStore)));
 		wf_getdwpropreties_Sybase_PowerBuilder_Web_PBDataStore<PBDataStore>(idw_dw, ref l_dds);

@@ -179,7 +179,6 @@ namespace computer {
 		public override Sybase.PowerBuilder.PBLong open() {
 			Sybase.PowerBuilder.PBLong ll_find = Sybase.PowerBuilder.PBLong.DefaultValue;
 			Sybase.PowerBuilder.PBLong ll_count = Sybase.PowerBuilder.PBLong.DefaultValue;
-			Sybase.PowerBuilder.PBLong ll_newrow = Sybase.PowerBuilder.PBLong.DefaultValue;
 			// Place user code
 			idw_dw		= (Sybase.PowerBuilder.Web.PBDataWindow)(Sybase.PowerBuilder.PBPowerObject)Sybase.PowerBuilder.PBSystemFunctions.PBCheckNull(c__computer.GetCurrentApplication().message.PowerObjectParm);
 			dw_sorts	= tab_1.tabpage_1.dw_sort1;
@@ -224,7 +223,6 @@ namespace computer {
 		[Sybase.PowerBuilder.PBEvent("mousemove")]
 		[Sybase.PowerBuilder.PBEventToken(Sybase.PowerBuilder.PBEventTokens.mousemove)]
 		public override Sybase.PowerBuilder.PBLong mousemove(Sybase.PowerBuilder.PBULong flags, Sybase.PowerBuilder.PBInt xpos, Sybase.PowerBuilder.PBInt ypos) {
-			Sybase.PowerBuilder.PBLong ll_jh = Sybase.PowerBuilder.PBLong.DefaultValue;
 			// Place user code
 			Sybase.PowerBuilder.Web.PBSystemFunctions.Send(Sybase.PowerBuilder.Web.PBSystemFunctions.Handle(this), 274, 61458, 0);
 			return 0;
@@ -233,7 +231,6 @@ namespace computer {
 		[Sybase.PowerBuilder.PBEvent("clicked")]
 		[Sybase.PowerBuilder.PBEventToken(Sybase.PowerBuilder.PBEventTokens.Clicked)]
 		public override Sybase.PowerBuilder.PBLong clicked(Sybase.PowerBuilder.PBULong flags, Sybase.PowerBuilder.PBInt xpos, Sybase.PowerBuilder.PBInt ypos) {
-			Sybase.PowerBuilder.PBLong li_bh = Sybase.PowerBuilder.PBLong.DefaultValue;
 			if (ib_hide) {
 				Height		= 840;
 				ib_hide		= false;

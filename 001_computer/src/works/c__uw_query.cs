@@ -100,7 +100,6 @@ namespace works {
       PBString ls_temp = PBString.DefaultValue;
       PBString ls_left = PBString.DefaultValue;
       PBString ls_right = PBString.DefaultValue;
-      PBLong ll_rtn = PBLong.DefaultValue;
       idw_data = (PBDataWindow) PBSystemFunctions.PBCheckNull(c__computer.GetCurrentApplication().message.PowerObjectParm);
       if (!PBSystemFunctions.IsValid(idw_data)) {
         PBWebFunctions.MessageBox("使用方法错误!", "请传递数据窗口名称!");
@@ -181,7 +180,6 @@ namespace works {
       [PBEvent("clicked")]
       [PBEventToken(PBEventTokens.pbm_bnclicked)]
       public override PBLong clicked() {
-        PBLong rtn = PBLong.DefaultValue;
         PBWebFunctions.CloseWithReturn((c__uw_query) Parent, "cancel");
         return new PBLong(0);
       }
@@ -231,7 +229,6 @@ namespace works {
         PBString ls_logic = PBString.DefaultValue;
         PBString ls_tag = PBString.DefaultValue;
         PBBoolean lb_from = PBBoolean.DefaultValue;
-        PBLong ll_foundrow = PBLong.DefaultValue;
         ((c__uw_query) Parent).dw_seek.AcceptText();
         ll_rowcount = ((c__uw_query) Parent).dw_seek.RowCount();
         for (li_i = new PBInt(1); li_i <= ll_rowcount; li_i++) {
@@ -394,7 +391,6 @@ namespace works {
       [PBEvent("clicked")]
       [PBEventToken(PBEventTokens.pbm_bnclicked)]
       public override PBLong clicked() {
-        PBLong rtn = PBLong.DefaultValue;
         ((c__uw_query) Parent).dw_seek.DeleteRow(new PBInt(0));
         return new PBLong(0);
       }
@@ -425,7 +421,6 @@ namespace works {
       [PBEvent("clicked")]
       [PBEventToken(PBEventTokens.pbm_bnclicked)]
       public override PBLong clicked() {
-        PBLong rtn = PBLong.DefaultValue;
         ((c__uw_query) Parent).dw_seek.SetRow(((c__uw_query) Parent).dw_seek.InsertRow(new PBInt(0)));
         ((c__uw_query) Parent).dw_seek.SetColumn(new PBInt(1));
         return new PBLong(0);
@@ -656,7 +651,6 @@ namespace works {
       [PBEvent("itemchanged")]
       public override PBLong itemchanged(PBLong row, PBDWObject dwo, PBString data) {
         PBString val = PBString.DefaultValue;
-        PBLong ll_rtn = PBLong.DefaultValue;
         if (!((c__uw_query) Parent).ib_inprocess) {
           if (PBSystemFunctions.IsValid(dwo)) {
             if ((GetColumn() == new PBInt(3) | GetColumn() == new PBInt(5))) {
@@ -689,7 +683,6 @@ namespace works {
       [PBEventToken(PBEventTokens.pbm_dwnrowchange)]
       [PBEvent("rowfocuschanged")]
       public override PBLong rowfocuschanged(PBLong currentrow) {
-        PBLong ll_rtn = PBLong.DefaultValue;
         if (GetRow() == new PBInt(0)) {
           return new PBLong(0);
         } else {
@@ -702,7 +695,6 @@ namespace works {
       public override PBLong rowfocuschanging(PBLong currentrow, PBLong newrow) {
         PBString val = PBString.DefaultValue;
         PBInt i = PBInt.DefaultValue;
-        PBLong rtn = PBLong.DefaultValue;
         if (currentrow == new PBInt(0)) {
           return new PBLong(0);
         }
@@ -723,7 +715,6 @@ namespace works {
       [PBEventToken(PBEventTokens.pbm_dwnitemvalidationerror)]
       [PBEvent("itemerror")]
       public override PBLong itemerror(PBLong row, PBDWObject dwo, PBString data) {
-        PBLong rtn = PBLong.DefaultValue;
         return (PBLong) new PBInt(1);
       }
       private void _init() {
