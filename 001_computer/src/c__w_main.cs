@@ -81,8 +81,7 @@ public partial class c__w_main : PBWindow
         [PBEventToken(PBEventTokens.pbm_bnclicked)]
         public override PBLong clicked()
         {
-            Sybase.PowerBuilder.Web.PBDataWindow local_dw_1 = ((c__w_main)this.Parent).dw_test;
-            global::c__gf_dw_printpreview_popup.gf_dw_printpreview_popup(local_dw_1);
+            global::c__gf_dw_printpreview_popup.gf_dw_printpreview_popup(((c__w_main)this.Parent).dw_test);
             return new PBLong(0);
         }
 
@@ -119,17 +118,7 @@ public partial class c__w_main : PBWindow
         [PBEventToken(PBEventTokens.pbm_bnclicked)]
         public override PBLong clicked()
         {
-            Sybase.PowerBuilder.Web.PBDataWindow local_dw_1 = ((c__w_main)this.Parent).dw_test;
-            PBBoolean temp1;
-            if ((PBBoolean)global::c__gf_dw_printpreview.gf_dw_printpreview(local_dw_1))
-            {
-                temp1 = new PBBoolean(true);
-            }
-            else
-            {
-                temp1 = new PBBoolean(false);
-            }
-            if (temp1 == new PBBoolean(true))
+            if ((bool)global::c__gf_dw_printpreview.gf_dw_printpreview(((c__w_main)this.Parent).dw_test))
             {
                 Sybase.PowerBuilder.Web.PBSystemFunctions.MessageBox(new PBString("Print"), new PBString("Print Success"));
             }
