@@ -87,7 +87,7 @@ public partial class c__w_print_setup : Sybase.PowerBuilder.Web.PBWindow
     }
 
     [Sybase.PowerBuilder.PBEventAttribute("open")]
-    [Sybase.PowerBuilder.PBEventTokenAttribute(Sybase.PowerBuilder.PBEventTokens.WINDOW | Sybase.PowerBuilder.PBEventTokens.CREATE | Sybase.PowerBuilder.PBEventTokens.pbm_open | Sybase.PowerBuilder.PBEventTokens.RETURN)]
+    [Sybase.PowerBuilder.PBEventTokenAttribute(Sybase.PowerBuilder.PBEventTokens.pbm_open)]
     public override Sybase.PowerBuilder.PBLong open()
     {
         Sybase.PowerBuilder.PBLong ll_not_print = Sybase.PowerBuilder.PBLong.DefaultValue;
