@@ -90,9 +90,9 @@ public partial class c__w_print_setup : Sybase.PowerBuilder.Web.PBWindow
     [Sybase.PowerBuilder.PBEventTokenAttribute(Sybase.PowerBuilder.PBEventTokens.pbm_open)]
     public override Sybase.PowerBuilder.PBLong open()
     {
-        Sybase.PowerBuilder.PBLong ll_not_print = Sybase.PowerBuilder.PBLong.DefaultValue;
+        Sybase.PowerBuilder.PBLong ll_rc = Sybase.PowerBuilder.PBLong.DefaultValue;
 
-        ll_not_print = base.open();
+        ll_rc = base.open();
         this.ii_print_mode = new Sybase.PowerBuilder.PBInt(1);
         this.ii_print_copies = new Sybase.PowerBuilder.PBInt(1);
         return new Sybase.PowerBuilder.PBLong(0);
