@@ -131,10 +131,9 @@ public partial class c__w_filter : PBWindow
 	[PBEventToken(PBEventTokens.WM_NULL)]
 	public override PBLong activate()
 	{
-		PBLong return_value = PBLong.DefaultValue;
 		if ( ! PBSystemFunctions.IsValid(idw_data))
 			PBWebFunctions.Close(this);
-		return return_value;
+		return 0;
 	}
 
 	public c__cb_cancel cb_cancel = null;
@@ -169,9 +168,8 @@ public partial class c__w_filter : PBWindow
 		[PBEventToken(PBEventTokens.pbm_bnclicked)]
 		public override PBLong clicked()
 		{
-			PBLong return_value = PBLong.DefaultValue;
 			PBWebFunctions.Close((c__w_filter)Parent);
-			return return_value;
+			return 0;
 		}
 
 		private void _init()
@@ -216,7 +214,6 @@ public partial class c__w_filter : PBWindow
 		[PBEventToken(PBEventTokens.pbm_bnclicked)]
 		public override PBLong clicked()
 		{
-			PBLong return_value = PBLong.DefaultValue;
 			PBInt li_row = PBInt.DefaultValue, li_column = PBInt.DefaultValue; PBString ls_sql = PBString.DefaultValue, ls_columnname = PBString.DefaultValue, ls_coltype = PBString.DefaultValue, ls_operator = PBString.DefaultValue, ls_value = PBString.DefaultValue, ls_andor = PBString.DefaultValue; PBLong ll_count = PBLong.DefaultValue;
 			((c__w_filter)Parent).dw_seek.AcceptText();
 			ll_count = ((c__w_filter)Parent).dw_seek.RowCount();
@@ -236,7 +233,7 @@ public partial class c__w_filter : PBWindow
 									PBWebFunctions.MessageBox("提示", "第 " + PBSystemFunctions.String(li_row) + " 行第 " + PBSystemFunctions.String(li_column) + " 列不能为空!");
 									((c__w_filter)Parent).dw_seek.ScrollToRow(li_row);
 									((c__w_filter)Parent).dw_seek.SetColumn(li_column);
-									return return_value;
+									return 0;
 								}
 						}
 						ls_operator = ((c__w_filter)Parent).dw_seek.GetItemString(li_row, 2);
@@ -246,7 +243,7 @@ public partial class c__w_filter : PBWindow
 								PBWebFunctions.MessageBox("系统提示", "第 " + PBSystemFunctions.String(li_row) + " 行字段值没有输入或不合法!");
 								((c__w_filter)Parent).dw_seek.ScrollToRow(li_row);
 								((c__w_filter)Parent).dw_seek.SetColumn(3);
-								return return_value;
+								return 0;
 							}
 						if (PBSystemFunctions.IsNull(((c__w_filter)Parent).dw_seek.GetItemString(li_row, 4)))
 							((c__w_filter)Parent).dw_seek.SetItem(li_row, 4, "and");
@@ -306,7 +303,7 @@ public partial class c__w_filter : PBWindow
 			((c__w_filter)Parent).idw_data.Filter();
 			((PBDragObject)((c__w_filter)Parent).idw_data).SetFocus();
 			PBWebFunctions.Close((c__w_filter)Parent);
-			return return_value;
+			return 0;
 		}
 
 		private void _init()
@@ -350,9 +347,8 @@ public partial class c__w_filter : PBWindow
 		[PBEventToken(PBEventTokens.pbm_bnclicked)]
 		public override PBLong clicked()
 		{
-			PBLong return_value = PBLong.DefaultValue;
 			((c__w_filter)Parent).dw_seek.DeleteRow(0);
-			return return_value;
+			return 0;
 		}
 
 		private void _init()
@@ -396,10 +392,9 @@ public partial class c__w_filter : PBWindow
 		[PBEventToken(PBEventTokens.pbm_bnclicked)]
 		public override PBLong clicked()
 		{
-			PBLong return_value = PBLong.DefaultValue;
 			((c__w_filter)Parent).dw_seek.SetRow(((c__w_filter)Parent).dw_seek.InsertRow(0));
 			((c__w_filter)Parent).dw_seek.SetColumn(1);
-			return return_value;
+			return 0;
 		}
 
 		private void _init()
