@@ -99,7 +99,7 @@ public partial class c__w_filter : PBWindow
 	[PBEventToken(PBEventTokens.pbm_open)]
 	public override PBLong open()
 	{
-		PBInt li_loop = PBInt.DefaultValue, li_columncount = PBInt.DefaultValue; PBString ls_name = PBString.DefaultValue, ls_text = PBString.DefaultValue; PBLong row = PBLong.DefaultValue;
+		PBInt li_loop = PBInt.DefaultValue, li_columncount = PBInt.DefaultValue; PBString ls_name = PBString.DefaultValue, ls_text = PBString.DefaultValue;
 		idw_data = (PBDataWindow)((PBPowerObject)PBSystemFunctions.PBCheckNull(c__computer.GetCurrentApplication().message.PowerObjectParm));
 		if ( ! PBSystemFunctions.IsValid(idw_data))
 		{
@@ -131,10 +131,9 @@ public partial class c__w_filter : PBWindow
 	[PBEventToken(PBEventTokens.WM_NULL)]
 	public override PBLong activate()
 	{
-		PBLong return_value = PBLong.DefaultValue;
 		if ( ! PBSystemFunctions.IsValid(idw_data))
 			PBWebFunctions.Close(this);
-		return return_value;
+		return 0;
 	}
 
 	public c__cb_cancel cb_cancel = null;
@@ -169,9 +168,8 @@ public partial class c__w_filter : PBWindow
 		[PBEventToken(PBEventTokens.pbm_bnclicked)]
 		public override PBLong clicked()
 		{
-			PBLong return_value = PBLong.DefaultValue;
 			PBWebFunctions.Close((c__w_filter)Parent);
-			return return_value;
+			return 0;
 		}
 
 		private void _init()
@@ -216,8 +214,7 @@ public partial class c__w_filter : PBWindow
 		[PBEventToken(PBEventTokens.pbm_bnclicked)]
 		public override PBLong clicked()
 		{
-			PBLong return_value = PBLong.DefaultValue;
-			PBInt li_row = PBInt.DefaultValue, li_column = PBInt.DefaultValue; PBString ls_sql = PBString.DefaultValue, ls_columnname = PBString.DefaultValue, ls_coltype = PBString.DefaultValue, ls_operator = PBString.DefaultValue, ls_value = PBString.DefaultValue, ls_andor = PBString.DefaultValue, ls_value2 = PBString.DefaultValue; PBLong ll_count = PBLong.DefaultValue;
+			PBInt li_row = PBInt.DefaultValue, li_column = PBInt.DefaultValue; PBString ls_sql = PBString.DefaultValue, ls_columnname = PBString.DefaultValue, ls_coltype = PBString.DefaultValue, ls_operator = PBString.DefaultValue, ls_value = PBString.DefaultValue, ls_andor = PBString.DefaultValue; PBLong ll_count = PBLong.DefaultValue;
 			((c__w_filter)Parent).dw_seek.AcceptText();
 			ll_count = ((c__w_filter)Parent).dw_seek.RowCount();
 			if (ll_count == 0)
@@ -236,7 +233,7 @@ public partial class c__w_filter : PBWindow
 									PBWebFunctions.MessageBox("提示", "第 " + PBSystemFunctions.String(li_row) + " 行第 " + PBSystemFunctions.String(li_column) + " 列不能为空!");
 									((c__w_filter)Parent).dw_seek.ScrollToRow(li_row);
 									((c__w_filter)Parent).dw_seek.SetColumn(li_column);
-									return return_value;
+									return 0;
 								}
 						}
 						ls_operator = ((c__w_filter)Parent).dw_seek.GetItemString(li_row, 2);
@@ -246,7 +243,7 @@ public partial class c__w_filter : PBWindow
 								PBWebFunctions.MessageBox("系统提示", "第 " + PBSystemFunctions.String(li_row) + " 行字段值没有输入或不合法!");
 								((c__w_filter)Parent).dw_seek.ScrollToRow(li_row);
 								((c__w_filter)Parent).dw_seek.SetColumn(3);
-								return return_value;
+								return 0;
 							}
 						if (PBSystemFunctions.IsNull(((c__w_filter)Parent).dw_seek.GetItemString(li_row, 4)))
 							((c__w_filter)Parent).dw_seek.SetItem(li_row, 4, "and");
@@ -306,7 +303,7 @@ public partial class c__w_filter : PBWindow
 			((c__w_filter)Parent).idw_data.Filter();
 			((PBDragObject)((c__w_filter)Parent).idw_data).SetFocus();
 			PBWebFunctions.Close((c__w_filter)Parent);
-			return return_value;
+			return 0;
 		}
 
 		private void _init()
@@ -350,9 +347,8 @@ public partial class c__w_filter : PBWindow
 		[PBEventToken(PBEventTokens.pbm_bnclicked)]
 		public override PBLong clicked()
 		{
-			PBLong return_value = PBLong.DefaultValue;
 			((c__w_filter)Parent).dw_seek.DeleteRow(0);
-			return return_value;
+			return 0;
 		}
 
 		private void _init()
@@ -396,10 +392,9 @@ public partial class c__w_filter : PBWindow
 		[PBEventToken(PBEventTokens.pbm_bnclicked)]
 		public override PBLong clicked()
 		{
-			PBLong return_value = PBLong.DefaultValue;
 			((c__w_filter)Parent).dw_seek.SetRow(((c__w_filter)Parent).dw_seek.InsertRow(0));
 			((c__w_filter)Parent).dw_seek.SetColumn(1);
-			return return_value;
+			return 0;
 		}
 
 		private void _init()
@@ -673,7 +668,7 @@ public partial class c__w_filter : PBWindow
 		[PBEventToken(PBEventTokens.pbm_dwnitemchange)]
 		public override PBLong itemchanged(PBLong row, PBDWObject dwo, PBString data)
 		{
-			PBString FS_data = PBString.DefaultValue; PBLong FL_modok = PBLong.DefaultValue;
+			PBString FS_data = PBString.DefaultValue;
 			if ( ! ((c__w_filter)Parent).ib_inprocess)
 				{
 					if (PBSystemFunctions.IsValid(dwo))
@@ -717,7 +712,6 @@ public partial class c__w_filter : PBWindow
 		[PBEventToken(PBEventTokens.pbm_dwnrowchange)]
 		public override PBLong rowfocuschanged(PBLong currentrow)
 		{
-			PBLong l_Count = PBLong.DefaultValue;
 			if (GetRow() == 0)
 			{
 					return 0;
@@ -730,7 +724,7 @@ public partial class c__w_filter : PBWindow
 		[PBEventToken(PBEventTokens.pbm_dwnrowchanging)]
 		public override PBLong rowfocuschanging(PBLong currentrow, PBLong newrow)
 		{
-			PBInt li_cnt = PBInt.DefaultValue; PBLong ll_row = PBLong.DefaultValue;
+			PBInt li_cnt = PBInt.DefaultValue;
 			if (currentrow == 0)
 			{
 					return 0;

@@ -11,9 +11,9 @@ public partial class c__w_main : PBWindow
     [PBEvent("create")]
     public override void create()
     {
-        dw_test = (c__dw_test)CreateInstance((PBPowerObject)(this), "c__dw_test");
-        cb_2 = (c__cb_2)CreateInstance((PBPowerObject)(this), "c__cb_2");
-        cb_1 = (c__cb_1)CreateInstance((PBPowerObject)(this), "c__cb_1");
+        dw_test = (c__dw_test)CreateInstance(this, "c__dw_test");
+        cb_2 = (c__cb_2)CreateInstance(this, "c__cb_2");
+        cb_1 = (c__cb_1)CreateInstance(this, "c__cb_1");
         this.Control.AssignFrom(new PBBoundedArray(typeof(PBDragObject), new Sybase.PowerBuilder.PBArray.ArrayBounds(new int[] {1, 3}), new PBDragObject[] {dw_test, cb_2, cb_1}));
     }
 
@@ -29,7 +29,6 @@ public partial class c__w_main : PBWindow
     [PBEvent("open")]
     public override PBLong open()
     {
-        PBLong ll_rc = PBLong.DefaultValue;
         global::c__computer.GetCurrentApplication().sqlca.DBMS = new PBString("ODBC");
         global::c__computer.GetCurrentApplication().sqlca.Database = new PBString("Powersoft Demo DB V6");
         global::c__computer.GetCurrentApplication().sqlca.AutoCommit = new PBBoolean(false);
@@ -44,7 +43,6 @@ public partial class c__w_main : PBWindow
     [PBEventToken(PBEventTokens.pbm_close)]
     public override PBLong close()
     {
-        PBLong ll_rc = PBLong.DefaultValue;
         PBSQL.Stop(PBSession.CurrentSession.rtthis, global::c__computer.GetCurrentApplication().sqlca);
         return new PBLong(0);
     }
@@ -83,9 +81,7 @@ public partial class c__w_main : PBWindow
         [PBEventToken(PBEventTokens.pbm_bnclicked)]
         public override PBLong clicked()
         {
-            PBLong ll_rc = PBLong.DefaultValue;
-            Sybase.PowerBuilder.Web.PBDataWindow local_dw_1 = ((c__w_main)this.Parent).dw_test;
-            global::c__gf_dw_printpreview_popup.gf_dw_printpreview_popup(local_dw_1);
+            global::c__gf_dw_printpreview_popup.gf_dw_printpreview_popup(((c__w_main)this.Parent).dw_test);
             return new PBLong(0);
         }
 
@@ -122,18 +118,7 @@ public partial class c__w_main : PBWindow
         [PBEventToken(PBEventTokens.pbm_bnclicked)]
         public override PBLong clicked()
         {
-            PBLong ll_rc = PBLong.DefaultValue;
-            Sybase.PowerBuilder.Web.PBDataWindow local_dw_1 = ((c__w_main)this.Parent).dw_test;
-            PBBoolean temp1;
-            if ((PBBoolean)global::c__gf_dw_printpreview.gf_dw_printpreview(local_dw_1))
-            {
-                temp1 = new PBBoolean(true);
-            }
-            else
-            {
-                temp1 = new PBBoolean(false);
-            }
-            if (temp1 == new PBBoolean(true))
+            if ((bool)global::c__gf_dw_printpreview.gf_dw_printpreview(((c__w_main)this.Parent).dw_test))
             {
                 Sybase.PowerBuilder.Web.PBSystemFunctions.MessageBox(new PBString("Print"), new PBString("Print Success"));
             }

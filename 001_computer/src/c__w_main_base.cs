@@ -10,7 +10,6 @@ public partial class c__w_main_base : PBWindow
     public override PBLong open()
     {
         PBApplication lnv_app = null;
-        PBLong ll_rc = PBLong.DefaultValue;
         lnv_app = Sybase.PowerBuilder.Web.PBSystemFunctions.GetApplication();
         lnv_app.ToolbarPopMenuText = new PBString(@"左边,顶端,右边,底端,浮动,显示文本,显示提示");
         lnv_app.ToolbarFrameTitle = new PBString("大工具条");
@@ -28,7 +27,7 @@ public partial class c__w_main_base : PBWindow
         {
             this.MenuID = (c__m_gift_main)CreateInstance(this, typeof(c__m_gift_main));
         }
-        mdi_1 = (c__mdi_1)CreateInstance((PBPowerObject)(this), "c__mdi_1");
+        mdi_1 = (c__mdi_1)CreateInstance(this, "c__mdi_1");
         this.Control.AssignFrom(new PBBoundedArray(typeof(c__mdi_1), new Sybase.PowerBuilder.PBArray.ArrayBounds(new int[] {1, 1}), new c__mdi_1[] {mdi_1}));
     }
 

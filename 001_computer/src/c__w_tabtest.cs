@@ -194,10 +194,9 @@ public partial class c__w_tabtest : PBWindow {
 	[ PBEventToken(PBEventTokens.pbm_open) ]
 	[PBEvent("open")]
 	public override PBLong open() {
-		PBLong result = PBLong.DefaultValue;
-		((c__computer)c__computer.GetCurrentApplication()).m_gift_main.mf_toolbar(new PBString("tc"));
-		this.dw_temp.SetTransObject(((c__computer)c__computer.GetCurrentApplication()).back);
-		this.dw_1.SetTransObject(((c__computer)c__computer.GetCurrentApplication()).back);
+		c__computer.GetCurrentApplication().m_gift_main.mf_toolbar(new PBString("tc"));
+		this.dw_temp.SetTransObject(c__computer.GetCurrentApplication().back);
+		this.dw_1.SetTransObject(c__computer.GetCurrentApplication().back);
 		this.mle_1.Text = new PBString("130,131,132,133,134,135,136,137,138,139,150,151,152,153,154,")+new PBString("155,156,157,158,159,188,189");
 		return new PBLong(0);
 	}
@@ -205,7 +204,6 @@ public partial class c__w_tabtest : PBWindow {
 	[PBEvent("resize")]
 	[PBEventToken(PBEventTokens.pbm_size)]
 	public override PBLong resize(Sybase.PowerBuilder.PBULong sizetype, Sybase.PowerBuilder.PBInt newwidth, Sybase.PowerBuilder.PBInt newheight) {
-		PBLong result = PBLong.DefaultValue;
 		this.st_8.X=new PBInt(8);
 		this.st_8.Width=(PBInt)(this.WorkSpaceWidth()-new PBInt(8)-new PBInt(8));
 		return new PBLong(0);
@@ -347,7 +345,6 @@ public partial class c__w_tabtest : PBWindow {
 		[ PBEventToken(PBEventTokens.pbm_bnclicked) ]
 		[PBEvent("clicked")]
 		public override PBLong clicked() {
-			PBLong result = PBLong.DefaultValue;	
 			((c__w_tabtest)this.Parent).dw_hm.ImportFile(new PBString(""),new PBAny[0]);
 			return new PBLong(0);
 		}
@@ -434,7 +431,6 @@ public partial class c__w_tabtest : PBWindow {
 		[PBEvent("clicked")]
 		public override PBLong clicked() {
 			PBInt i = PBInt.DefaultValue;
-			PBLong li_row = PBLong.DefaultValue;
 			
 			if(this.Checked){
 				for(i=new PBInt(1);i.LE( new PBInt(99) );i+=1){
@@ -540,7 +536,6 @@ public partial class c__w_tabtest : PBWindow {
 			PBString pathname = PBString.DefaultValue;
 			PBString filename = PBString.DefaultValue;
 			PBInt li_rtn = PBInt.DefaultValue;
-			PBLong ll_open = PBLong.DefaultValue;
 			
 			this.Enabled = new PBBoolean(false);
 			ll_get = PBSystemFunctions.Long(((c__w_tabtest)this.Parent).sle_3.Text);
@@ -550,7 +545,7 @@ public partial class c__w_tabtest : PBWindow {
 				this.Enabled = new PBBoolean(true);
 				return new PBLong(0);
 			}
-			((c__w_tabtest)this.Parent).dw_exp.SetTransObject(((c__computer)c__computer.GetCurrentApplication()).sqlca);
+			((c__w_tabtest)this.Parent).dw_exp.SetTransObject(c__computer.GetCurrentApplication().sqlca);
 			((c__w_tabtest)this.Parent).dw_exp.Reset();
 			((c__w_tabtest)this.Parent).st_mess.Text = new PBString("正在提取号码...");
 			((c__w_tabtest)this.Parent).hpb_1.Visible = new PBBoolean(true);
@@ -1132,7 +1127,6 @@ public partial class c__w_tabtest : PBWindow {
 			PBBoolean lb_line = new PBBoolean(true);
 			PBLong ll_row = new PBInt(1);
 			
-			PBLong ll_get = PBLong.DefaultValue;
 			PBLong ll_start = PBLong.DefaultValue;
 			PBLong ll_end = PBLong.DefaultValue;
 			PBUnboundedStringArray arry = new Sybase.PowerBuilder.PBUnboundedStringArray(PBString.DefaultValue);
@@ -1143,7 +1137,6 @@ public partial class c__w_tabtest : PBWindow {
 			PBInt pagenum = PBInt.DefaultValue;
 			PBInt pagemod = PBInt.DefaultValue;
 			PBString ls_val = PBString.DefaultValue;
-			PBString ls_val0 = PBString.DefaultValue;
 			PBString ls_find = PBString.DefaultValue;
 			PBInt li_rtn = PBInt.DefaultValue;
 			PBLong ll_count = PBLong.DefaultValue;
@@ -1198,21 +1191,21 @@ public partial class c__w_tabtest : PBWindow {
 			ls_val = ((c__w_tabtest)this.Parent).ddlb_1.Text;
 			if(ls_val==new PBString("龙港店")){
 				((c__w_tabtest)this.Parent).st_mess.Text = new PBString("正在分析龙港店消费数据...");
-				((c__w_tabtest)this.Parent).dw_temp.SetTransObject(((c__computer)c__computer.GetCurrentApplication()).lgback);
+				((c__w_tabtest)this.Parent).dw_temp.SetTransObject(c__computer.GetCurrentApplication().lgback);
 				((c__w_tabtest)this.Parent).dw_temp.Retrieve(arry, ll_start, ll_end, PBSystemFunctions.Double(((c__w_tabtest)this.Parent).sle_2.Text));
 				((c__w_tabtest)this.Parent).dw_temp.RowsCopy(1,((c__w_tabtest)this.Parent).dw_temp.RowCount(), new PBDWBufferValue(PBDWBuffer.Primary),((c__w_tabtest)this.Parent).dw_1,1, new PBDWBufferValue(PBDWBuffer.Primary));
 			}else if(ls_val==new PBString("鲜花店")){
 				((c__w_tabtest)this.Parent).st_mess.Text = new PBString("正在分析鲜花店消费数据...");
-				((c__w_tabtest)this.Parent).dw_temp.SetTransObject(((c__computer)c__computer.GetCurrentApplication()).back);
+				((c__w_tabtest)this.Parent).dw_temp.SetTransObject(c__computer.GetCurrentApplication().back);
 				((c__w_tabtest)this.Parent).dw_temp.Retrieve(arry, ll_start, ll_end, PBSystemFunctions.Double(((c__w_tabtest)this.Parent).sle_2.Text));
 				((c__w_tabtest)this.Parent).dw_temp.RowsCopy(1,((c__w_tabtest)this.Parent).dw_temp.RowCount(), new PBDWBufferValue(PBDWBuffer.Primary),((c__w_tabtest)this.Parent).dw_1,1, new PBDWBufferValue(PBDWBuffer.Primary));
 			}else if(ls_val==new PBString("全部")){
 				((c__w_tabtest)this.Parent).st_mess.Text = new PBString("正在分析龙港店消费数据...");
-				((c__w_tabtest)this.Parent).dw_temp.SetTransObject(((c__computer)c__computer.GetCurrentApplication()).lgback);
+				((c__w_tabtest)this.Parent).dw_temp.SetTransObject(c__computer.GetCurrentApplication().lgback);
 				((c__w_tabtest)this.Parent).dw_temp.Retrieve(arry, ll_start, ll_end, PBSystemFunctions.Double(((c__w_tabtest)this.Parent).sle_2.Text));
 				((c__w_tabtest)this.Parent).dw_temp.RowsCopy(1,((c__w_tabtest)this.Parent).dw_temp.RowCount(), new PBDWBufferValue(PBDWBuffer.Primary),((c__w_tabtest)this.Parent).dw_1,1, new PBDWBufferValue(PBDWBuffer.Primary));
 				((c__w_tabtest)this.Parent).st_mess.Text = new PBString("正在分析鲜花店消费数据...");
-				((c__w_tabtest)this.Parent).dw_temp.SetTransObject(((c__computer)c__computer.GetCurrentApplication()).back);
+				((c__w_tabtest)this.Parent).dw_temp.SetTransObject(c__computer.GetCurrentApplication().back);
 				((c__w_tabtest)this.Parent).dw_temp.Retrieve(arry, ll_start, ll_end, PBSystemFunctions.Double(((c__w_tabtest)this.Parent).sle_2.Text));
 				((c__w_tabtest)this.Parent).dw_temp.RowsCopy(1,((c__w_tabtest)this.Parent).dw_temp.RowCount(), new PBDWBufferValue(PBDWBuffer.Primary),((c__w_tabtest)this.Parent).dw_1,1, new PBDWBufferValue(PBDWBuffer.Primary));
 			}
@@ -1238,7 +1231,7 @@ public partial class c__w_tabtest : PBWindow {
 						for(ll_row=new PBInt(1);ll_row.LE( new PBInt(500) );ll_row+=1){
 							dynamicArray[dynamicArray.Extend( ll_row)] = ((c__w_tabtest)this.Parent).dw_1.GetItemString(ll_row+(ll_count-new PBInt(1))*new PBInt(500), new PBString("vipconshist_vipcardno"));
 						}
-						((c__w_tabtest)this.Parent).dw_hm1.SetTransObject(((c__computer)c__computer.GetCurrentApplication()).back);
+						((c__w_tabtest)this.Parent).dw_hm1.SetTransObject(c__computer.GetCurrentApplication().back);
 						((c__w_tabtest)this.Parent).dw_hm1.Retrieve(dynamicArray, ls_sex, lstr_line);
 						((c__w_tabtest)this.Parent).dw_hm1.RowsCopy(1,((c__w_tabtest)this.Parent).dw_hm1.RowCount(), new PBDWBufferValue(PBDWBuffer.Primary),((c__w_tabtest)this.Parent).dw_hm,1, new PBDWBufferValue(PBDWBuffer.Primary));
 					}
@@ -1247,7 +1240,7 @@ public partial class c__w_tabtest : PBWindow {
 						for(ll_row=new PBInt(1);ll_row.LE( pagemod );ll_row+=1){
 							dynamicArray[dynamicArray.Extend( ll_row)] = ((c__w_tabtest)this.Parent).dw_1.GetItemString(ll_row+(ll_count-new PBInt(1))*new PBInt(500), new PBString("vipconshist_vipcardno"));
 						}
-						((c__w_tabtest)this.Parent).dw_hm1.SetTransObject(((c__computer)c__computer.GetCurrentApplication()).back);
+						((c__w_tabtest)this.Parent).dw_hm1.SetTransObject(c__computer.GetCurrentApplication().back);
 						((c__w_tabtest)this.Parent).dw_hm1.Retrieve(dynamicArray, ls_sex, lstr_line);
 						((c__w_tabtest)this.Parent).dw_hm1.RowsCopy(1,((c__w_tabtest)this.Parent).dw_hm1.RowCount(), new PBDWBufferValue(PBDWBuffer.Primary),((c__w_tabtest)this.Parent).dw_hm,1, new PBDWBufferValue(PBDWBuffer.Primary));
 					}
@@ -1256,7 +1249,7 @@ public partial class c__w_tabtest : PBWindow {
 					for(ll_row=new PBInt(1);ll_row.LE(((c__w_tabtest)this.Parent).dw_1.RowCount());ll_row+=1){
 						dynamicArray[dynamicArray.Extend( ll_row)] = ((c__w_tabtest)this.Parent).dw_1.GetItemString(ll_row, new PBString("vipconshist_vipcardno"));
 					}
-					((c__w_tabtest)this.Parent).dw_hm1.SetTransObject(((c__computer)c__computer.GetCurrentApplication()).back);
+					((c__w_tabtest)this.Parent).dw_hm1.SetTransObject(c__computer.GetCurrentApplication().back);
 					((c__w_tabtest)this.Parent).dw_hm1.Retrieve(dynamicArray, ls_sex, lstr_line);
 					((c__w_tabtest)this.Parent).dw_hm1.RowsCopy(1,((c__w_tabtest)this.Parent).dw_hm1.RowCount(), new PBDWBufferValue(PBDWBuffer.Primary),((c__w_tabtest)this.Parent).dw_hm,1, new PBDWBufferValue(PBDWBuffer.Primary));					
 				}
@@ -1273,7 +1266,7 @@ public partial class c__w_tabtest : PBWindow {
 						for(ll_row=new PBInt(1);ll_row.LE( new PBInt(500) );ll_row+=1){
 							dynamicArray[dynamicArray.Extend( ll_row)] = ((c__w_tabtest)this.Parent).dw_1.GetItemString(ll_row+(ll_count-new PBInt(1))*new PBInt(500), new PBString("vipconshist_vipcardno"));
 						}
-						((c__w_tabtest)this.Parent).dw_hm1.SetTransObject(((c__computer)c__computer.GetCurrentApplication()).lgback);
+						((c__w_tabtest)this.Parent).dw_hm1.SetTransObject(c__computer.GetCurrentApplication().lgback);
 						((c__w_tabtest)this.Parent).dw_hm1.Retrieve(dynamicArray, ls_sex, lstr_line);
 						((c__w_tabtest)this.Parent).dw_hm1.RowsCopy(1,((c__w_tabtest)this.Parent).dw_hm1.RowCount(), new PBDWBufferValue(PBDWBuffer.Primary),((c__w_tabtest)this.Parent).dw_hm,1, new PBDWBufferValue(PBDWBuffer.Primary));
 					}
@@ -1282,7 +1275,7 @@ public partial class c__w_tabtest : PBWindow {
 						for(ll_row=new PBInt(1);ll_row.LE( pagemod );ll_row+=1){
 							dynamicArray[dynamicArray.Extend( ll_row)] = ((c__w_tabtest)this.Parent).dw_1.GetItemString(ll_row+(ll_count-new PBInt(1))*new PBInt(500), new PBString("vipconshist_vipcardno"));
 						}
-						((c__w_tabtest)this.Parent).dw_hm1.SetTransObject(((c__computer)c__computer.GetCurrentApplication()).lgback);
+						((c__w_tabtest)this.Parent).dw_hm1.SetTransObject(c__computer.GetCurrentApplication().lgback);
 						((c__w_tabtest)this.Parent).dw_hm1.Retrieve(dynamicArray, ls_sex, lstr_line);
 						((c__w_tabtest)this.Parent).dw_hm1.RowsCopy(1,((c__w_tabtest)this.Parent).dw_hm1.RowCount(), new PBDWBufferValue(PBDWBuffer.Primary),((c__w_tabtest)this.Parent).dw_hm,1, new PBDWBufferValue(PBDWBuffer.Primary));
 					}
@@ -1291,7 +1284,7 @@ public partial class c__w_tabtest : PBWindow {
 					for(ll_row=new PBInt(1);ll_row.LE(((c__w_tabtest)this.Parent).dw_1.RowCount());ll_row+=1){
 						dynamicArray[dynamicArray.Extend( ll_row)] = ((c__w_tabtest)this.Parent).dw_1.GetItemString(ll_row, new PBString("vipconshist_vipcardno"));
 					}
-					((c__w_tabtest)this.Parent).dw_hm1.SetTransObject(((c__computer)c__computer.GetCurrentApplication()).lgback);
+					((c__w_tabtest)this.Parent).dw_hm1.SetTransObject(c__computer.GetCurrentApplication().lgback);
 					((c__w_tabtest)this.Parent).dw_hm1.Retrieve(dynamicArray, ls_sex, lstr_line);
 					((c__w_tabtest)this.Parent).dw_hm1.RowsCopy(1,((c__w_tabtest)this.Parent).dw_hm1.RowCount(), new PBDWBufferValue(PBDWBuffer.Primary),((c__w_tabtest)this.Parent).dw_hm,1, new PBDWBufferValue(PBDWBuffer.Primary));					
 				}

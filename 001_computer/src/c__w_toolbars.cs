@@ -29,11 +29,10 @@ public partial class c__w_toolbars : PBWindow
 	[PBEventTokenAttribute(PBEventTokens.pbm_open)]
 	[PBEventAttribute("open")]
 	public override Sybase.PowerBuilder.PBLong open(){
-		PBLong lTMO=PBLong.DefaultValue;
-		this.iw_window=(PBWindow)((PBPowerObject)(object)(Sybase.PowerBuilder.PBSystemFunctions.PBCheckNull(((PBMessage)(c__computer.GetCurrentApplication().message)).PowerObjectParm)));
-		this.iapp_application=((PBApplication)(((Sybase.PowerBuilder.Web.PBSystemFunctions.GetApplication()))));
+		this.iw_window=(PBWindow)(PBPowerObject)Sybase.PowerBuilder.PBSystemFunctions.PBCheckNull(c__computer.GetCurrentApplication().message.PowerObjectParm);
+		this.iapp_application=Sybase.PowerBuilder.Web.PBSystemFunctions.GetApplication();
 		{
-			PBToolbarAlignmentValue alignment=(PBToolbarAlignmentValue)(iw_window.ToolbarAlignment);
+			PBToolbarAlignmentValue alignment=iw_window.ToolbarAlignment;
 			if(((bool)((alignment)==(new PBToolbarAlignmentValue(PBToolbarAlignment.AlignAtBottom))))){
 				this.rb_bottom.Checked=new PBBoolean(true);
 			}else
@@ -73,30 +72,29 @@ public partial class c__w_toolbars : PBWindow
 	this.cbx_showtips=((c__w_toolbars.c__cbx_showtips)(base.CreateInstance(this, "c__cbx_showtips")));
 	this.cbx_showtext=((c__w_toolbars.c__cbx_showtext)(base.CreateInstance(this, "c__cbx_showtext")));
 	this.gb_1=((c__w_toolbars.c__gb_1)(base.CreateInstance(this, "c__gb_1")));
-	((PBArray)(base.Control)).AssignFrom(new PBBoundedArray(typeof(Sybase.PowerBuilder.Web.PBDragObject),new PBArray.ArrayBounds(new int[2]{1,10}),new Sybase.PowerBuilder.Web.PBDragObject[10]{this.rb_floating,this.rb_bottom,this.rb_right,this.rb_top,this.rb_left,this.cb_2,this.cb_visible,this.cbx_showtips,this.cbx_showtext,this.gb_1}));
+	base.Control.AssignFrom(new PBBoundedArray(typeof(Sybase.PowerBuilder.Web.PBDragObject),new PBArray.ArrayBounds(new int[2]{1,10}),new Sybase.PowerBuilder.Web.PBDragObject[10]{this.rb_floating,this.rb_bottom,this.rb_right,this.rb_top,this.rb_left,this.cb_2,this.cb_visible,this.cbx_showtips,this.cbx_showtext,this.gb_1}));
     }
 
 
 
 	[PBEventAttribute("destroy")]
 	public override void destroy(){
-		((Sybase.PowerBuilder.IPBSession)(((Sybase.PowerBuilder.Web.PBSession)(((Sybase.PowerBuilder.Web.PBSession)(PBSession.CurrentSession)))))).DestroyObject(this.rb_floating);
-		((Sybase.PowerBuilder.IPBSession)(((Sybase.PowerBuilder.Web.PBSession)(((Sybase.PowerBuilder.Web.PBSession)(PBSession.CurrentSession)))))).DestroyObject(this.rb_bottom);
-		((Sybase.PowerBuilder.IPBSession)(((Sybase.PowerBuilder.Web.PBSession)(((Sybase.PowerBuilder.Web.PBSession)(PBSession.CurrentSession)))))).DestroyObject(this.rb_right);
-		((Sybase.PowerBuilder.IPBSession)(((Sybase.PowerBuilder.Web.PBSession)(((Sybase.PowerBuilder.Web.PBSession)(PBSession.CurrentSession)))))).DestroyObject(this.rb_top);
-		((Sybase.PowerBuilder.IPBSession)(((Sybase.PowerBuilder.Web.PBSession)(((Sybase.PowerBuilder.Web.PBSession)(PBSession.CurrentSession)))))).DestroyObject(this.rb_left);
-		((Sybase.PowerBuilder.IPBSession)(((Sybase.PowerBuilder.Web.PBSession)(((Sybase.PowerBuilder.Web.PBSession)(PBSession.CurrentSession)))))).DestroyObject(this.cb_2);
-		((Sybase.PowerBuilder.IPBSession)(((Sybase.PowerBuilder.Web.PBSession)(((Sybase.PowerBuilder.Web.PBSession)(PBSession.CurrentSession)))))).DestroyObject(this.cb_visible);
-		((Sybase.PowerBuilder.IPBSession)(((Sybase.PowerBuilder.Web.PBSession)(((Sybase.PowerBuilder.Web.PBSession)(PBSession.CurrentSession)))))).DestroyObject(this.cbx_showtips);
-		((Sybase.PowerBuilder.IPBSession)(((Sybase.PowerBuilder.Web.PBSession)(((Sybase.PowerBuilder.Web.PBSession)(PBSession.CurrentSession)))))).DestroyObject(this.cbx_showtext);
-		((Sybase.PowerBuilder.IPBSession)(((Sybase.PowerBuilder.Web.PBSession)(((Sybase.PowerBuilder.Web.PBSession)(PBSession.CurrentSession)))))).DestroyObject(this.gb_1);
+		((Sybase.PowerBuilder.IPBSession)PBSession.CurrentSession).DestroyObject(this.rb_floating);
+		((Sybase.PowerBuilder.IPBSession)PBSession.CurrentSession).DestroyObject(this.rb_bottom);
+		((Sybase.PowerBuilder.IPBSession)PBSession.CurrentSession).DestroyObject(this.rb_right);
+		((Sybase.PowerBuilder.IPBSession)PBSession.CurrentSession).DestroyObject(this.rb_top);
+		((Sybase.PowerBuilder.IPBSession)PBSession.CurrentSession).DestroyObject(this.rb_left);
+		((Sybase.PowerBuilder.IPBSession)PBSession.CurrentSession).DestroyObject(this.cb_2);
+		((Sybase.PowerBuilder.IPBSession)PBSession.CurrentSession).DestroyObject(this.cb_visible);
+		((Sybase.PowerBuilder.IPBSession)PBSession.CurrentSession).DestroyObject(this.cbx_showtips);
+		((Sybase.PowerBuilder.IPBSession)PBSession.CurrentSession).DestroyObject(this.cbx_showtext);
+		((Sybase.PowerBuilder.IPBSession)PBSession.CurrentSession).DestroyObject(this.gb_1);
 	}
 
 
 	[PBEventAttribute("key")]
 	[PBEventTokenAttribute(PBEventTokens.pbm_keydown)]
 	public override Sybase.PowerBuilder.PBLong key(Sybase.PowerBuilder.PBKeyCodeValue key,Sybase.PowerBuilder.PBULong keyflags){
-		PBLong lTMO=PBLong.DefaultValue;
 		{
 			if(((bool)(((Sybase.PowerBuilder.PBSystemFunctions.KeyDown(new PBKeyCodeValue(PBKeyCode.Escape))))))){
 				Sybase.PowerBuilder.Web.PBSystemFunctions.Close(this);
@@ -112,8 +110,7 @@ public partial class c__w_toolbars : PBWindow
 		[PBEventTokenAttribute(PBEventTokens.pbm_bnclicked)]
 		[PBEventAttribute("clicked")]
 		public override Sybase.PowerBuilder.PBLong clicked(){
-			PBLong lTMO=PBLong.DefaultValue;
-			((c__w_toolbars)(object)(this.Parent)).iw_window.ToolbarAlignment=new PBToolbarAlignmentValue(PBToolbarAlignment.Floating);
+			((c__w_toolbars)this.Parent).iw_window.ToolbarAlignment=new PBToolbarAlignmentValue(PBToolbarAlignment.Floating);
 			return new PBLong(0);
 		}
 
@@ -149,8 +146,7 @@ public partial class c__w_toolbars : PBWindow
 		[PBEventAttribute("clicked")]
 		[PBEventTokenAttribute(PBEventTokens.pbm_bnclicked)]
 		public override Sybase.PowerBuilder.PBLong clicked(){
-			PBLong lTMO=PBLong.DefaultValue;
-			((c__w_toolbars)(object)(this.Parent)).iw_window.ToolbarAlignment=new PBToolbarAlignmentValue(PBToolbarAlignment.AlignAtBottom);
+			((c__w_toolbars)this.Parent).iw_window.ToolbarAlignment=new PBToolbarAlignmentValue(PBToolbarAlignment.AlignAtBottom);
 			return new PBLong(0);
 		}
 
@@ -186,8 +182,7 @@ public partial class c__w_toolbars : PBWindow
 		[PBEventAttribute("clicked")]
 		[PBEventTokenAttribute(PBEventTokens.pbm_bnclicked)]
 		public override Sybase.PowerBuilder.PBLong clicked(){
-			PBLong lTMO=PBLong.DefaultValue;
-			((c__w_toolbars)(object)(this.Parent)).iw_window.ToolbarAlignment=new PBToolbarAlignmentValue(PBToolbarAlignment.AlignAtRight);
+			((c__w_toolbars)this.Parent).iw_window.ToolbarAlignment=new PBToolbarAlignmentValue(PBToolbarAlignment.AlignAtRight);
 			return new PBLong(0);
 		}
 
@@ -223,8 +218,7 @@ public partial class c__w_toolbars : PBWindow
 		[PBEventAttribute("clicked")]
 		[PBEventTokenAttribute(PBEventTokens.pbm_bnclicked)]
 		public override Sybase.PowerBuilder.PBLong clicked(){
-			PBLong lTMO=PBLong.DefaultValue;
-			((c__w_toolbars)(object)(this.Parent)).iw_window.ToolbarAlignment=new PBToolbarAlignmentValue(PBToolbarAlignment.AlignAtTop);
+			((c__w_toolbars)this.Parent).iw_window.ToolbarAlignment=new PBToolbarAlignmentValue(PBToolbarAlignment.AlignAtTop);
 			return new PBLong(0);
 		}
 
@@ -260,8 +254,7 @@ public partial class c__w_toolbars : PBWindow
 		[PBEventAttribute("clicked")]
 		[PBEventTokenAttribute(PBEventTokens.pbm_bnclicked)]
 		public override Sybase.PowerBuilder.PBLong clicked(){
-			PBLong lTMO=PBLong.DefaultValue;
-			((c__w_toolbars)(object)(this.Parent)).iw_window.ToolbarAlignment=new PBToolbarAlignmentValue(PBToolbarAlignment.AlignAtLeft);
+			((c__w_toolbars)this.Parent).iw_window.ToolbarAlignment=new PBToolbarAlignmentValue(PBToolbarAlignment.AlignAtLeft);
 			return new PBLong(0);
 		}
 
@@ -297,9 +290,8 @@ public partial class c__w_toolbars : PBWindow
 		[PBEventAttribute("clicked")]
 		[PBEventTokenAttribute(PBEventTokens.pbm_bnclicked)]
 		public override Sybase.PowerBuilder.PBLong clicked(){
-			PBLong lTMO=PBLong.DefaultValue;
 			{
-				Sybase.PowerBuilder.Web.PBSystemFunctions.Close((PBWindow)((c__w_toolbars)(object)(this.Parent)));
+				Sybase.PowerBuilder.Web.PBSystemFunctions.Close((c__w_toolbars)this.Parent);
 			}
 			return new PBLong(0);
 		}
@@ -336,12 +328,11 @@ public partial class c__w_toolbars : PBWindow
 		[PBEventTokenAttribute(PBEventTokens.pbm_bnclicked)]
 		[PBEventAttribute("clicked")]
 		public override Sybase.PowerBuilder.PBLong clicked(){
-			PBLong lTMO=PBLong.DefaultValue;
 			if(((bool)((Text==new PBString("隐藏"))))){
-				((c__w_toolbars)(object)(this.Parent)).iw_window.ToolbarVisible=new PBBoolean(false);
+				((c__w_toolbars)this.Parent).iw_window.ToolbarVisible=new PBBoolean(false);
 				Text=new PBString("显示");
 			}else{
-				((c__w_toolbars)(object)(this.Parent)).iw_window.ToolbarVisible=new PBBoolean(true);
+				((c__w_toolbars)this.Parent).iw_window.ToolbarVisible=new PBBoolean(true);
 				Text=new PBString("隐藏");
 			}
 			return new PBLong(0);
@@ -378,8 +369,7 @@ public partial class c__w_toolbars : PBWindow
 		[PBEventAttribute("clicked")]
 		[PBEventTokenAttribute(PBEventTokens.pbm_bnclicked)]
 		public override Sybase.PowerBuilder.PBLong clicked(){
-			PBLong lTMO=PBLong.DefaultValue;
-			((c__w_toolbars)(object)(this.Parent)).iapp_application.ToolbarTips=base.Checked;
+			((c__w_toolbars)this.Parent).iapp_application.ToolbarTips=base.Checked;
 			return new PBLong(0);
 		}
 
@@ -415,8 +405,7 @@ public partial class c__w_toolbars : PBWindow
 		[PBEventTokenAttribute(PBEventTokens.pbm_bnclicked)]
 		[PBEventAttribute("clicked")]
 		public override Sybase.PowerBuilder.PBLong clicked(){
-			PBLong lTMO=PBLong.DefaultValue;
-			((c__w_toolbars)(object)(this.Parent)).iapp_application.ToolbarText=base.Checked;
+			((c__w_toolbars)this.Parent).iapp_application.ToolbarText=base.Checked;
 			return new PBLong(0);
 		}
 
