@@ -8,7 +8,7 @@ namespace Sybase.PowerBuilder
     public enum PBGroupType { Application, Window, Menu, Visual, PBFunction, LocalFunctionGroup }
     public enum PBEventTokens
     {
-        CREATE, Clicked, RETURN, WINDOW, WM_NULL, dberror, doubleclicked, losefocus, mousemove, pbm_bnclicked,
+        Clicked, WM_NULL, dberror, doubleclicked, losefocus, mousemove, pbm_bnclicked,
         pbm_cbnmodified, pbm_close, pbm_closequery, pbm_dwnchanging, pbm_dwnitemchange, pbm_dwnitemvalidationerror,
         pbm_dwnkey, pbm_dwnlbuttonclk, pbm_dwnprocessenter, pbm_dwnrbuttondown, pbm_dwnrowchange, pbm_dwnrowchanging,
         pbm_dwnvscroll, pbm_enmodified, pbm_keydown, pbm_lbuttonup, pbm_open, pbm_setfocus, pbm_size, selectionchanged, timer
